@@ -1,0 +1,71 @@
+Namespace RCP
+Partial Class Drukowanie_karty
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ch_T11_baza As System.Windows.Forms.CheckBox
+    Friend WithEvents ch_T10_baza As System.Windows.Forms.CheckBox
+    Friend WithEvents ch_T9_baza As System.Windows.Forms.CheckBox
+    Friend WithEvents K8 As System.Windows.Forms.Button
+    Friend WithEvents K7 As System.Windows.Forms.Button
+    Friend WithEvents K6 As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Pobierz_Koniec As System.Windows.Forms.Button
+    Friend WithEvents K5 As System.Windows.Forms.Button
+    Friend WithEvents K4 As System.Windows.Forms.Button
+    Friend WithEvents K3 As System.Windows.Forms.Button
+    Friend WithEvents T8 As System.Windows.Forms.TextBox
+    Friend WithEvents T7 As System.Windows.Forms.TextBox
+    Friend WithEvents Czcionka As System.Windows.Forms.FontDialog
+    Friend WithEvents Klawisz_Pobierz_Zapisz As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_obracanie_zdjecia As System.Windows.Forms.Button
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Klawisz_Zapisz_ustawienia As System.Windows.Forms.Button
+    Friend WithEvents T6 As System.Windows.Forms.TextBox
+    Friend WithEvents T5 As System.Windows.Forms.TextBox
+    Friend WithEvents T4 As System.Windows.Forms.TextBox
+    Friend WithEvents T3 As System.Windows.Forms.TextBox
+    Friend WithEvents K2 As System.Windows.Forms.Button
+    Friend WithEvents T9_tekst_z_bazy As System.Windows.Forms.Label
+    Friend WithEvents K1 As System.Windows.Forms.Button
+    Friend WithEvents T2 As System.Windows.Forms.TextBox
+    Friend WithEvents T1 As System.Windows.Forms.TextBox
+    Friend WithEvents K0 As System.Windows.Forms.Button
+    Friend WithEvents ch_T8_staly As System.Windows.Forms.CheckBox
+    Friend WithEvents ch_T7_staly As System.Windows.Forms.CheckBox
+    Friend WithEvents ch_T6_staly As System.Windows.Forms.CheckBox
+    Friend WithEvents Karta_Tylko_tlo As System.Windows.Forms.RadioButton
+    Friend WithEvents Karta_Wszystko As System.Windows.Forms.RadioButton
+    Friend WithEvents ch0 As System.Windows.Forms.CheckBox
+    Friend WithEvents T10_tekst_z_bazy As System.Windows.Forms.Label
+    Friend WithEvents ch_T2_staly As System.Windows.Forms.CheckBox
+    Friend WithEvents TabTlo As System.Windows.Forms.DataGridView
+    Friend WithEvents Tlo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ch_T5_staly As System.Windows.Forms.CheckBox
+    Friend WithEvents frmPobierz As System.Windows.Forms.GroupBox
+    Friend WithEvents ch_T4_staly As System.Windows.Forms.CheckBox
+    Friend WithEvents ch_T3_staly As System.Windows.Forms.CheckBox
+    Friend WithEvents ch_T1_staly As System.Windows.Forms.CheckBox
+    Friend WithEvents T11_tekst_z_bazy As System.Windows.Forms.Label
+    Friend WithEvents Zdjecie As System.Windows.Forms.PictureBox
+    Friend WithEvents Klawisz_Pobierz As System.Windows.Forms.Button
+    Friend WithEvents frmKarta As System.Windows.Forms.GroupBox
+    Friend WithEvents T16_tekst_z_bazy As System.Windows.Forms.Label
+    Friend WithEvents T15_tekst_z_bazy As System.Windows.Forms.Label
+    Friend WithEvents T14_tekst_z_bazy As System.Windows.Forms.Label
+    Friend WithEvents T13_tekst_z_bazy As System.Windows.Forms.Label
+    Friend WithEvents T12_tekst_z_bazy As System.Windows.Forms.Label
+    Friend WithEvents Klawisz_Drukuj As System.Windows.Forms.Button
+    Friend WithEvents frmTlo As System.Windows.Forms.GroupBox
+    Friend WithEvents Otworz_zdjecia As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents PrintDialogKarta As System.Windows.Forms.PrintDialog
+    Friend WithEvents Pionowa1 As System.Windows.Forms.Button
+    Friend WithEvents PrintDocumentKarta As System.Drawing.Printing.PrintDocument
+    Friend WithEvents Pionowo As System.Windows.Forms.Button
+    Friend WithEvents Pionowa As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents ramka_UWAGA As System.Windows.Forms.GroupBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+End Class
+End Namespace

@@ -1,0 +1,73 @@
+Namespace RCP
+Partial Class Konfiguracja
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Fr_klawisze As System.Windows.Forms.GroupBox
+    Friend WithEvents ramka_czytnik_USB As System.Windows.Forms.GroupBox
+    Friend WithEvents CzKart_USB As System.Windows.Forms.RadioButton
+    Friend WithEvents CzKart_BRAK As System.Windows.Forms.RadioButton
+    Friend WithEvents cboPortCz As System.Windows.Forms.ComboBox
+    Friend WithEvents Klawisz_Koniec As System.Windows.Forms.Button
+    Friend WithEvents Nazwa As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Linia As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Status As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Parametr As System.Windows.Forms.DataGridView
+    Friend WithEvents Data As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Godzina As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Urzadzenie As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Pusty As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Tasma As System.Windows.Forms.ProgressBar
+    Friend WithEvents Nazwa_urzadzenia As System.Windows.Forms.TextBox
+    Friend WithEvents Klawisz_Zapisz As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Anuluj As System.Windows.Forms.Button
+    Friend WithEvents ramka_zapisz_anuluj As System.Windows.Forms.GroupBox
+    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Pionowa1 As System.Windows.Forms.Button
+    Friend WithEvents Pionowa As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Ustaw_czas As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_usun_linie As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Dodaj_linie As System.Windows.Forms.Button
+    Friend WithEvents ramka_zdarzenia_odczytuje As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_zdarzenia_odczytuje As System.Windows.Forms.Label
+    Friend WithEvents zdarzenia_RCP As System.Windows.Forms.RadioButton
+    Friend WithEvents zdarzenia_RCP_TRX As System.Windows.Forms.RadioButton
+    Friend WithEvents zdarzenia_DS3000 As System.Windows.Forms.RadioButton
+    Friend WithEvents ramka_transmisja As System.Windows.Forms.GroupBox
+    Friend WithEvents Klawisz_Zmien_IP As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_IP As System.Windows.Forms.TextBox
+    Friend WithEvents ch_Linia_zablokowana As System.Windows.Forms.CheckBox
+    Friend WithEvents Klawisz_usun_nazwe_serwera As System.Windows.Forms.Button
+    Friend WithEvents ramka_usuwanie_raportów As System.Windows.Forms.GroupBox
+    Friend WithEvents Klawisz_Usun_raporty As System.Windows.Forms.Button
+    Friend WithEvents txt_Port As System.Windows.Forms.ComboBox
+    Friend WithEvents napis_Port As System.Windows.Forms.Label
+    Friend WithEvents Informacja As System.Windows.Forms.GroupBox
+    Friend WithEvents boxInformacja As System.Windows.Forms.TextBox
+    Friend WithEvents Frame2440 As System.Windows.Forms.GroupBox
+    Friend WithEvents ramka_funkcje_2440 As System.Windows.Forms.GroupBox
+    Friend WithEvents cbo_2440_standard As System.Windows.Forms.RadioButton
+    Friend WithEvents DS2440_nieuprawnione As System.Windows.Forms.CheckBox
+    Friend WithEvents ramka_PIN_2440 As System.Windows.Forms.GroupBox
+    Friend WithEvents DS2440Ln3pin As System.Windows.Forms.TextBox
+    Friend WithEvents DS2440Ln2pin As System.Windows.Forms.TextBox
+    Friend WithEvents DS2440Ln1pin As System.Windows.Forms.TextBox
+    Friend WithEvents DS2440Ln0pin As System.Windows.Forms.TextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents DS2440_przek As System.Windows.Forms.ComboBox
+    Friend WithEvents ramka_2440_przejscia As System.Windows.Forms.GroupBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents DS2440Ln3 As System.Windows.Forms.TextBox
+    Friend WithEvents DS2440Ln2 As System.Windows.Forms.TextBox
+    Friend WithEvents DS2440Ln1 As System.Windows.Forms.TextBox
+    Friend WithEvents DS2440Ln0 As System.Windows.Forms.TextBox
+    Friend WithEvents DS2440_kasowanie_kart As System.Windows.Forms.Button
+    Friend WithEvents DS2440_kasowanie_zdarzen As System.Windows.Forms.Button
+    Friend WithEvents ramka_Par16_2440 As System.Windows.Forms.GroupBox
+End Class
+End Namespace

@@ -1,0 +1,6 @@
+namespace RCP
+{
+    public class LanguageControl
+    {
+    }
+}

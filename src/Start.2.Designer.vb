@@ -1,0 +1,73 @@
+Namespace RCP
+Partial Class Start
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Public WithEvents Klawisz_Zapisz_Pin As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Info_tworzenie As System.Windows.Forms.Label
+    Public WithEvents Klawisz_Czytaj_Pin As System.Windows.Forms.Button
+    Public WithEvents TextNowyPin As System.Windows.Forms.TextBox
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents TextPin As System.Windows.Forms.TextBox
+    Public WithEvents NapisRodzaj As System.Windows.Forms.Label
+    Friend WithEvents Klawisz_koniec As System.Windows.Forms.Button
+    Public WithEvents RamkaNowyPin As System.Windows.Forms.GroupBox
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents TextPowtorzPin As System.Windows.Forms.TextBox
+    Public WithEvents NapisWersja As System.Windows.Forms.Label
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Timer_otwieranie_formy As System.Windows.Forms.Timer
+    Public WithEvents RamkaSecure As System.Windows.Forms.GroupBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Klawisz_potwierdzenie As System.Windows.Forms.Button
+    Public WithEvents Text_info As System.Windows.Forms.TextBox
+    Public WithEvents Text_rozb As System.Windows.Forms.TextBox
+    Public WithEvents Text_blok As System.Windows.Forms.TextBox
+    Public WithEvents RamkaPIN As System.Windows.Forms.GroupBox
+    Friend WithEvents Klawisz_Zaloga As System.Windows.Forms.Button
+    Friend WithEvents Ramka_Klawisze As System.Windows.Forms.GroupBox
+    Friend WithEvents Klawisz_Lista_obecnosci As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Raporty As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Zdarzenia As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Szablony As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Ustawienia As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_PIN As System.Windows.Forms.Button
+    Friend WithEvents Klawisz_Konfiguracja As System.Windows.Forms.Button
+    Public WithEvents NapisZalogowany As System.Windows.Forms.Label
+    Friend WithEvents Pionowa As System.Windows.Forms.Button
+    Public WithEvents NapisSerwer As System.Windows.Forms.Label
+    Friend WithEvents Pionowa1 As System.Windows.Forms.Button
+    Public WithEvents NiebieskaPlansza As System.Windows.Forms.Label
+    Friend WithEvents SerialPortCzytnik As System.IO.Ports.SerialPort
+    Friend WithEvents TimerPinKod As System.Windows.Forms.Timer
+    Public WithEvents Napis_Nazwisko As System.Windows.Forms.Label
+    Public WithEvents Text_Nazwisko As System.Windows.Forms.TextBox
+    Friend WithEvents ZapiszPIN_prosze_czekac As System.Windows.Forms.Label
+    Friend WithEvents Klawisz_DEMO As System.Windows.Forms.Button
+    Public WithEvents Ramka_Serwer As System.Windows.Forms.GroupBox
+    Friend WithEvents nazwa_baz_SQL As System.Windows.Forms.Label
+    Public WithEvents txtNazwa_serwera As System.Windows.Forms.TextBox
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents txtNazwa_SQL As System.Windows.Forms.TextBox
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents Klawisz_zapisz_nazwe_serwera As System.Windows.Forms.Button
+    Friend WithEvents ramka_Wpisywanie_demo As System.Windows.Forms.GroupBox
+    Friend WithEvents Tx11 As System.Windows.Forms.TextBox
+    Friend WithEvents Tx9 As System.Windows.Forms.TextBox
+    Friend WithEvents Tx8 As System.Windows.Forms.TextBox
+    Friend WithEvents Tx7 As System.Windows.Forms.TextBox
+    Friend WithEvents Tx6 As System.Windows.Forms.TextBox
+    Friend WithEvents Tx5 As System.Windows.Forms.TextBox
+    Friend WithEvents Tx4 As System.Windows.Forms.TextBox
+    Friend WithEvents Tx3 As System.Windows.Forms.TextBox
+    Friend WithEvents Tx2 As System.Windows.Forms.TextBox
+    Friend WithEvents Pionowo As System.Windows.Forms.Button
+End Class
+End Namespace
