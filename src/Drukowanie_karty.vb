@@ -26,12 +26,12 @@ Partial Public Class Drukowanie_karty
     ''' "03". Day 7 gives "07" the same way, so the result is always four-digit year, dash,
     ''' two-digit month, dash, two-digit day.
     ''' </summary>
-    Dim Dzisiaj As String = Year(Now) & "-" & Mid$(Month(Now) + 100, 2, 2) & "-" & Mid$(Day(Now) + 100, 2, 2)
+    Dim Dzisiaj As String = Year(Now) & "-" & Mid$(Month(Now) + 100, 2, 2) & "-" & Mid$(DateAndTime.Day(Now) + 100, 2, 2)
     ''' <summary>
     ''' This is the same date with no separators. It is always 8 digits, so comparing two such
     ''' strings as text orders them by date.
     ''' </summary>
-    Dim Dzis_DEC As String = Year(Now) & Mid$(Month(Now) + 100, 2, 2) & Mid$(Day(Now) + 100, 2, 2)
+    Dim Dzis_DEC As String = Year(Now) & Mid$(Month(Now) + 100, 2, 2) & Mid$(DateAndTime.Day(Now) + 100, 2, 2)
     Dim KolorTla As String
     ''' <summary>
     ''' In VB.NET a single As clause applies to every name in the list, so Font1 through Font16 are
@@ -51,7 +51,6 @@ Partial Public Class Drukowanie_karty
     ''' Sleep blocks the calling thread. Called from the UI thread, the form neither repaints nor
     ''' responds to clicks until it returns.
     ''' </summary>
-    Private Declare Ansi Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' Field initializers, including the captured date, run before InitializeComponent. The

@@ -10,7 +10,6 @@ Namespace RCP
 Partial Public Class Konfiguracja
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' Sends the clear-events command to device Ktora and waits for a reply whose checksum matches.
@@ -74,7 +73,7 @@ PONOWNIE:
           do_wyslania9 + do_wyslania10 + do_wyslania11 + do_wyslania12 + do_wyslania13 + do_wyslania14 + do_wyslania15 + do_wyslania16 + _
           CRC_Do_Wyslania_1 + CRC_Do_Wyslania_2 + CRC_Do_Wyslania_3 + CRC_Do_Wyslania_4 + CRC_Do_Wyslania_5 + CRC_Do_Wyslania_6 + _
           CRC_Do_Wyslania_7 + CRC_Do_Wyslania_8 + CRC_Do_Wyslania_9
-        LICZENIE_CCITT_ELARM()
+        LICZENIE_CCITT_ZALVANIX()
         ' CRC_H goes into byte 24 and CRC_L into byte 25, the same positions checked in the reply.
         CRC_Do_Wyslania_8 = Dec_Hex(CRC_H)
         CRC_Do_Wyslania_9 = Dec_Hex(CRC_L)
@@ -168,7 +167,7 @@ PONOWNIE:
                         Od9A + Od10A + Od11A + Od12A + Od13A + Od14A + Od15A + Od16A + _
                         Od17A + Od18A + Od19A + Od20A + Od21A + Od22A + Od23A + "0000"
 
-                    LICZENIE_CCITT_ELARM()
+                    LICZENIE_CCITT_ZALVANIX()
                     GoTo X_Kasowanie_Zdarzen_1
                 End If
             End If

@@ -9,7 +9,6 @@ Namespace RCP
     Partial Public Class Konfiguracja
         Inherits System.Windows.Forms.Form
 
-        Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
         ''' <summary>
         ''' Sends one 25-byte telegram to the terminal at AdresBR:PortBR and waits for a 25-byte
@@ -128,7 +127,7 @@ Namespace RCP
                 ' The checksum is taken while a24 and a25 are still "00". They are overwritten
                 ' only afterwards, so this order must stay.
                 LiczbaCCITTdoPoliczenia = a1 & a2 & a3 & a4 & a5 & a6 & a7 & a8 & a9 & a10 & a11 & a12 & a13 & a14 & a15 & a16 & a17 & a18 & a19 & a20 & a21 & a22 & a23 & a24 & a25
-                LICZENIE_CCITT_ELARM()
+                LICZENIE_CCITT_ZALVANIX()
                 a24 = Dec_Hex(CRC_H)
                 a25 = Dec_Hex(CRC_L)
                 Refresh()
@@ -148,8 +147,8 @@ Namespace RCP
                 Przyszlo_LAN = ""
                 ' Timer counts seconds since midnight. Storing it in an Integer rounds it to a
                 ' whole second, so each wait lasts roughly 1.5 to 2.5 seconds.
-                CzasStart = Timer
-                Do While CzasStart + 2 > Timer
+                CzasStart = DateAndTime.Timer
+                Do While CzasStart + 2 > DateAndTime.Timer
                     ' Keeps the form painting while the loop polls Przyszlo_LAN.
                     Application.DoEvents()
                     ' At least 25 characters must have arrived before any byte is read.
@@ -211,7 +210,7 @@ Namespace RCP
                             ' "0000" replaces the received checksum bytes, matching how the
                             ' outgoing frame was checksummed with a24 and a25 as "00".
                             LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000"
-                            LICZENIE_CCITT_ELARM()
+                            LICZENIE_CCITT_ZALVANIX()
                             Exit Do
                         End If
                     End If

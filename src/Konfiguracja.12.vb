@@ -5,7 +5,6 @@ Namespace RCP
 Partial Public Class Konfiguracja
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Integer)
 
     Private Sub X_Sprawdz_parametry_uzytkownika()
 
@@ -81,8 +80,8 @@ Partial Public Class Konfiguracja
             Przyszlo_LAN = ""
             ' CzasStart is an Integer, so Timer's fraction is rounded. At 100.6 s the wait lasts
             ' until 103 (about 2.4 s); at 100.4 s it lasts until 102 (about 1.6 s).
-            CzasStart = Timer
-            Do While CzasStart + 2 > Timer
+            CzasStart = DateAndTime.Timer
+            Do While CzasStart + 2 > DateAndTime.Timer
                 ' Lets the form repaint and handle input while this loop spins.
                 Application.DoEvents()
                 ' At least 25 characters must be present; anything after the 25th is ignored.

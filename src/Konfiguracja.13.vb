@@ -2,7 +2,6 @@ Namespace RCP
 Partial Public Class Konfiguracja
     Inherits Form
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' Sends a 25-character frame (three header bytes, twenty parameters and a two-byte checksum)
@@ -68,11 +67,11 @@ PonownyOdczyt:
         ThreadProcesEvents.Start()
         Zmienne_publiczne.Client.Send(BytesSend, BytesSend.Length, EP)
         Przyszlo_LAN = ""
-        CzasStart = Timer
+        CzasStart = DateAndTime.Timer
         ' Timer counts seconds as a Double but CzasStart is an Integer, so the start time is
         ' rounded. The wait is therefore between about 1.5 and 2.5 seconds: with Timer at 100.4
         ' the loop stops at 102, after 1.6 s.
-        Do While CzasStart + 2 > Timer
+        Do While CzasStart + 2 > DateAndTime.Timer
             ' Keeps the window painting and responding during the wait. The Sleep below does not.
             Application.DoEvents()
             ' A full reply is 25 characters, and shorter data keeps the loop waiting.

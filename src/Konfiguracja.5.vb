@@ -342,11 +342,11 @@ Partial Public Class Konfiguracja
         data = System.Text.Encoding.Default.GetBytes(dane_wysylanie)
         Client.Send(data, data.Length, RemoteIP)
 
-        CzasStart = Timer
+        CzasStart = DateAndTime.Timer
 
         ' Waits at most 2 seconds, since Timer counts seconds. DoEvents keeps the form responsive
         ' while polling.
-        Do While CzasStart + 2 > Timer
+        Do While CzasStart + 2 > DateAndTime.Timer
             Application.DoEvents()
 
             ' More than 24 characters means a full 25-byte reply has arrived.

@@ -6,7 +6,6 @@ Namespace RCP
 Partial Public Class Konfiguracja
     Inherits System.Windows.Forms.Form
 
-        Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
         Private Sub X_Ustaw_Czas()
             ' Any failing statement is skipped and execution continues, so a failed bind or send
             ' still waits out the reply window and is counted as a failed attempt.
@@ -74,7 +73,7 @@ Partial Public Class Konfiguracja
       Czytnik1 & Czytnik2 & Czytnik3 & OdebranaWartosc_W1 & OdebranaWartosc_W2 & _
       OdebranaWartosc_W3 & OdebranaWartosc_W4 & OdebranaWartosc_W5 & OdebranaWartosc_W6
 
-                LICZENIE_CCITT_ELARM()
+                LICZENIE_CCITT_ZALVANIX()
                 OdebranaWartosc_W5 = Dec_Hex(CRC_H)
                 OdebranaWartosc_W6 = Dec_Hex(CRC_L)
 
@@ -103,8 +102,8 @@ Partial Public Class Konfiguracja
                 Client.Send(Data, Data.Length, sendPoint3)
                 ' Timer is seconds since midnight and is rounded into an Integer, so the wait
                 ' lasts roughly two seconds.
-                CzasStart = Timer
-                While Timer < (CzasStart + 2)
+                CzasStart = DateAndTime.Timer
+                While DateAndTime.Timer < (CzasStart + 2)
                     Application.DoEvents()
                     ' At least 25 characters are needed. Only the first 25 are read, and replies
                     ' not starting with EB are ignored until the window ends.
@@ -128,7 +127,7 @@ Partial Public Class Konfiguracja
                                                      Od18A & Od19A & Od20A & Od21A & Od22A & _
                                                      Od23A & "0000"
 
-                            LICZENIE_CCITT_ELARM()
+                            LICZENIE_CCITT_ZALVANIX()
 
                             Exit While
                         End If

@@ -8,7 +8,6 @@ Namespace RCP
 Partial Public Class Konfiguracja
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Int32)
 
     Private Sub X_Test_linii()
         'nadawanie komendy testującej linię
@@ -79,7 +78,7 @@ Partial Public Class Konfiguracja
             ' Bytes 23 and 24 are still "00" here. The checksum results fill those two slots
             ' afterwards.
             LiczbaCCITTdoPoliczenia = BAJT0 + BAJT1 + BAJT2 + BAJT3 + BAJT4 + BAJT5 + BAJT6 + BAJT7 + BAJT8 + BAJT9 + BAJT10 + BAJT11 + BAJT12 + BAJT13 + BAJT14 + BAJT15 + BAJT16 + BAJT17 + BAJT18 + BAJT19 + BAJT20 + BAJT21 + BAJT22 + BAJT23 + BAJT24
-            LICZENIE_CCITT_ELARM()
+            LICZENIE_CCITT_ZALVANIX()
             BAJT23 = Dec_Hex(CRC_H)
             BAJT24 = Dec_Hex(CRC_L)
             Me.Refresh()
@@ -97,8 +96,8 @@ Partial Public Class Konfiguracja
             Przyszlo_LAN = ""
             ' Timer counts seconds since midnight, and CInt rounds it. At 10.4 the wait runs until
             ' 12 (1.6 s); at 10.6 it runs until 13 (2.4 s).
-            CzasStart = CInt(Timer)
-            While CzasStart + 2 > Timer 'przez przynajmniej 2 sekundy ma mielic i ladowac w bufor
+            CzasStart = CInt(DateAndTime.Timer)
+            While CzasStart + 2 > DateAndTime.Timer 'przez przynajmniej 2 sekundy ma mielic i ladowac w bufor
 
                 ' DoEvents keeps the form painting and responding during the busy wait.
                 Application.DoEvents()
@@ -162,7 +161,7 @@ Partial Public Class Konfiguracja
                         ' itself.
                         LiczbaCCITTdoPoliczenia = Od1A + Od2A + Od3A + Od4A + Od5A + Od6A + Od7A + Od8A + Od9A + Od10A + Od11A + Od12A + Od13A + Od14A + Od15A + Od16A + Od17A + Od18A + Od19A + Od20A + Od21A + Od22A + Od23A + "0000"
 
-                        LICZENIE_CCITT_ELARM()
+                        LICZENIE_CCITT_ZALVANIX()
                         ' This leaves only the wait loop. A frame that starts with EB but fails
                         ' the checksum test still ends the wait and counts as a failed attempt.
                         Exit While

@@ -127,10 +127,10 @@ NowaPetla:
         ' The buffer is cleared after the send, so only data that arrives after it counts as the
         ' reply.
         Przyszlo_LAN = ""
-        CzasStart = Timer
+        CzasStart = DateAndTime.Timer
 
         ' Timer counts seconds, so each attempt waits about 2 seconds for a reply.
-        While CzasStart + 2 > Timer
+        While CzasStart + 2 > DateAndTime.Timer
 
             ' Lets the form and the progress bar repaint while this method polls.
             Application.DoEvents()

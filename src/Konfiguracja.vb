@@ -228,7 +228,6 @@ Partial Public Class Konfiguracja
     ''' until the call returns. The native argument is an unsigned DWORD, so -1 arrives as INFINITE
     ''' and the thread never wakes; pass only zero or positive values.
     ''' </summary>
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
 End Class
 

@@ -26,7 +26,6 @@ Public Class ListaOb
     Dim NazwaDzialu As String = ""
     'Zmienne używane przez arkusz XLS do połączeń
     Dim Scieszka_do_XLS = ""
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' The export button is hidden when Blokada_Excel is "tak".

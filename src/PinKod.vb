@@ -1,7 +1,6 @@
 Imports ADODB
 Namespace RCP
 Public Class PinKod
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     Dim Now As Date = Date.Now
     ''' <summary>

@@ -120,7 +120,7 @@ Partial Public Class Start
                 RamkaSecure.Location = New Point(0, 0)
                 RamkaSecure.Visible = True
                 Me.Refresh()
-                Text_blok.Text = Timer
+                Text_blok.Text = DateAndTime.Timer
                 Dim l As Integer = Len(Text_blok.Text)
                 Dim p As String = ""
                 Do While l > 0

@@ -24,7 +24,6 @@ Partial Public Class Start
     ''' Sleep blocks the calling thread. Called from the UI thread, it freezes the form and its
     ''' timers for the whole interval.
     ''' </summary>
-    Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Int32)
 
 #Region "zmienne"
     Dim Now As Date = Date.Now

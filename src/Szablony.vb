@@ -82,7 +82,6 @@ Partial Public Class Szablony
     ''' Blocks the calling thread for the given number of milliseconds. Called from the UI thread,
     ''' the window stops repainting and ignores input for that time.
     ''' </summary>
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' InitializeComponent must run before any control or WithEvents handler is used.

@@ -1,7 +1,6 @@
 Imports ADODB
 Namespace RCP
 Public Class Ustawienia
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' Taken once when the form is created, so a form left open past midnight or New Year keeps the

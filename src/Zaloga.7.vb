@@ -6,7 +6,6 @@ Namespace RCP
 Partial Public Class Zaloga
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Integer)
 
     'Program sprawdza karty w rejestratorze
     Private Sub Klawisz_sprawdz_karty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_sprawdz_karty.Click
@@ -219,11 +218,11 @@ Powtarzaj:
 
         Dim Buff_ASCII As Byte() = System.Text.Encoding.Default.GetBytes(AsciiS)
         Client.Send(Buff_ASCII, Buff_ASCII.Length, EndPointBR)
-        CzasStart = Timer
+        CzasStart = DateAndTime.Timer
 
         ' Waits while the whole-second start value plus 2 is above Timer; the Integer assignment
         ' rounds Timer, so a wait lasts roughly 1.5 to 2.5 seconds.
-        Do While CzasStart + 2 > Timer 'odczekanie na sekundy zadane powyżej
+        Do While CzasStart + 2 > DateAndTime.Timer 'odczekanie na sekundy zadane powyżej
             Application.DoEvents()
 
             ' A reply is taken only once it has at least 25 characters and starts with EB, like

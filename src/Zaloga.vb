@@ -105,7 +105,6 @@ Partial Public Class Zaloga
     ''' Blocks the calling thread for the given number of milliseconds. Called on the UI thread, the
     ''' form neither repaints nor reacts to input until it returns.
     ''' </summary>
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Int32)
 
     ''' <summary>
     ''' InitializeComponent creates every control declared above. The field initializers have

@@ -2,7 +2,6 @@ Namespace RCP
 Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     Private Sub Klawisz_Import_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Klawisz_Import.Click
         ' Errors are skipped, so Kill failing on a missing tmp.txt does not stop the copy.

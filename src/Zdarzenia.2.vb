@@ -7,7 +7,6 @@ Partial Public Class Zdarzenia
 
 
     ' deklaracja funkcji Sleep
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
 
     Private Sub Zdarzenia_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

@@ -100,8 +100,8 @@ wyslij:
         ' Timer is seconds since midnight as a Double, and storing it in an Integer rounds it. The
         ' wait therefore lasts about 1.5 to 2.5 seconds: a start of 100.6 becomes 101, and the
         ' loop ends at 103.
-        CzasStart = Timer
-        While CzasStart + 2 > Timer
+        CzasStart = DateAndTime.Timer
+        While CzasStart + 2 > DateAndTime.Timer
             ' Keeps the form responsive while polling, so the bar can repaint during the wait.
             System.Windows.Forms.Application.DoEvents()
             ' Only a reply of at least 25 characters is parsed. Shorter data keeps the loop

@@ -80,9 +80,9 @@ Partial Public Class Zdarzenia
             ' Timer counts seconds since midnight and is rounded when stored as Integer. With
             ' Timer at 100.6 the start becomes 101 and the wait ends at 103, about 2.4 s later. At
             ' 100.4 it ends 1.6 s later.
-            CzasStart = Timer
+            CzasStart = DateAndTime.Timer
 
-            Do Until CzasStart + 2 <= Timer
+            Do Until CzasStart + 2 <= DateAndTime.Timer
                 System.Windows.Forms.Application.DoEvents()
 
                 ' A reply counts only once it holds at least 25 characters and starts with byte

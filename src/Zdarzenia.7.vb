@@ -96,7 +96,7 @@ poczatek_probowania:
         LiczbaCCITTdoPoliczenia = R1 & R2 & R3 & R4 & R5 & R6 & R7 & R8 & R9 & R10 & R11 & R12 & R13 & R14 & R15 & R16 & R17 & R18 & R19 & R20 & R21 & R22 & R23 & R24 & R25
         ' The checksum is computed over all 25 bytes while R24 and R25 are still "00". The reply
         ' check below also zeroes those two positions, so both sides cover the same bytes.
-        LICZENIE_CCITT_ZALVANIX()
+        LICZENIE_CCITT_ELARM()
         R24 = Dec_Hex(CRC_H)
         R25 = Dec_Hex(CRC_L)
         Refresh()
@@ -177,7 +177,7 @@ poczekanie11:
                     ' Bytes 24 and 25 are replaced by "0000" so the checksum is computed the same
                     ' way as for the outgoing frame.
                     LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000"
-                    LICZENIE_CCITT_ZALVANIX()
+                    LICZENIE_CCITT_ELARM()
                 Else
                     GoTo poczekanie11
                 End If

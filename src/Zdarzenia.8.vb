@@ -4,7 +4,6 @@ Namespace RCP
 Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
 
     'Kasowanie zdarzen w pamieci FLASH
@@ -64,7 +63,7 @@ Partial Public Class Zdarzenia
             ' The checksum covers the 23 command bytes followed by "0000" in place of the checksum
             ' bytes; the reply is checked the same way.
             LiczbaCCITTdoPoliczenia = Rozkaz_FLASH_P1 & Rozkaz_FLASH_P2 & Rozkaz_FLASH_P3 & Rozkaz_FLASH_P4 & Rozkaz_FLASH_P5 & Rozkaz_FLASH_P6 & Rozkaz_FLASH_P7 & Rozkaz_FLASH_P8 & Rozkaz_FLASH_P9 & Dane1 & Dane2 & Dane3 & Dane4 & Dane5 & Dane6 & Dane7 & Dane8 & Dane9 & Dane10 & Dane11 & Rozkaz_FLASH_P10 & Rozkaz_FLASH_P11 & Rozkaz_FLASH_P12 & CRC_H_FLASH & CRC_L_FLASH
-            LICZENIE_CCITT_ZALVANIX()
+            LICZENIE_CCITT_ELARM()
 
             ' CRC_H and CRC_L are read only after the calculation above; the same fields are
             ' overwritten when the reply is checked.
@@ -86,9 +85,9 @@ Partial Public Class Zdarzenia
             Odczyt = System.Text.Encoding.Default.GetBytes(Wysylana_Ramka) ' wyslanie
             Client.Send(Odczyt, Odczyt.Length, wysylka)
             Przyszlo_LAN = ""
-            CzasStart = CInt(Timer)
+            CzasStart = CInt(DateAndTime.Timer)
             ' Each attempt waits about two seconds by Timer, in seconds.
-            Do While CzasStart + 2 > Timer
+            Do While CzasStart + 2 > DateAndTime.Timer
                 ' Keeps the form responsive while Przyszlo_LAN is polled.
                 Application.DoEvents()
 
@@ -105,7 +104,7 @@ Partial Public Class Zdarzenia
                         ' checksum after the wait loop.
                         LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000"
 
-                        LICZENIE_CCITT_ZALVANIX()
+                        LICZENIE_CCITT_ELARM()
 
                         Exit Do
                     End If

@@ -10,7 +10,7 @@ Partial Public Class Zdarzenia
     ''' Reads records one by one until the end marker is seen, the address limit is reached, or
     ''' retries run out. Only the last of these sets Blad_Odczytu_Danych to "tak".
     ''' </summary>
-    Private Sub X_Czytanie_linii_RAM()
+    Private Sub X_Czytanie_linii_RAM(Optional ByVal Rozkaz As String = "58")
         On Error Resume Next
         Zmienne_publiczne.Client.Close()
         Zmienne_publiczne.Client = New UdpClient(PortBR)
@@ -39,7 +39,7 @@ Partial Public Class Zdarzenia
             Dim S, DT, L, C, A0, A1, A2, NK, NK1, NK2, D1, D2, D3, D4, D5, D6, D7, D8, D9, D10, D11, D12, D13, CH, CL As String
             S = "EB"
             DT = "BB"
-            L = "58"
+            L = Rozkaz
             C = Dec_Hex(Ktora)
             A0 = Dec_Hex(Adres_HHI)
             A1 = Dec_Hex(Adres_HI)
@@ -64,7 +64,7 @@ Partial Public Class Zdarzenia
             CL = "00"
             '****************************************************************************************************
             Me.LiczbaCCITTdoPoliczenia = S & DT & L & C & A0 & A1 & A2 & NK1 & NK2 & NK & D1 & D2 & D3 & D4 & D5 & D6 & D7 & D8 & D9 & D10 & D11 & D12 & D13 & CH & CL
-            LICZENIE_CCITT_ZALVANIX()
+            LICZENIE_CCITT_ELARM()
             CH = Dec_Hex(CRC_H)
             CL = Dec_Hex(CRC_L)
             Me.Refresh()
@@ -142,7 +142,7 @@ Partial Public Class Zdarzenia
                         ' its first 23 bytes with two zero bytes in place of the checksum. It is
                         ' then compared with bytes 24 and 25.
                         Me.LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000"
-                        LICZENIE_CCITT_ZALVANIX()
+                        LICZENIE_CCITT_ELARM()
                         Exit While
                     End If
                 End If
@@ -192,6 +192,15 @@ Partial Public Class Zdarzenia
                 '***************************************
             End If
         End While
+    End Sub
+
+    ''' <summary>
+    ''' Reads the FLASH records the same way as RAM, with command 59 and the FLASH count.
+    ''' </summary>
+    Private Sub X_Czytanie_linii_FLASH()
+        DoOdczytania.Text = DoOdczytaniaFlash.Text
+        X_Czytanie_linii_RAM("59")
+        OdczytanychFlash.Text = Odczytanych.Text
     End Sub
 
 End Class

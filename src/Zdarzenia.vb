@@ -59,7 +59,6 @@ Partial Public Class Zdarzenia
     ''' This blocks the calling thread for the given milliseconds, so the form neither repaints nor
     ''' handles clicks or timer ticks while it waits.
     ''' </summary>
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
 
 #Region " Windows Form Designer generated code "

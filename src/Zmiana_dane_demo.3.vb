@@ -80,7 +80,7 @@ wstawianie_danych:
         dzien_poczatkowy = 0
         ' Builds a zero-padded yyyy-MM-dd string, so text comparison follows date order. For
         ' example, month 3 gives "103" and then "03".
-        Data_ostatniego_dnia_w_miesiacu = Year(Data) & "-" & Mid(CStr(Month(Data) + 100), 2, 2) & "-" & Mid(CStr(Day(Data) + 100), 2, 2)
+        Data_ostatniego_dnia_w_miesiacu = Year(Data) & "-" & Mid(CStr(Month(Data) + 100), 2, 2) & "-" & Mid(CStr(DateAndTime.Day(Data) + 100), 2, 2)
 
         ' A start after January 1 of the current year is counted forward to today, and filling
         ' starts today. An earlier start is counted to January 1, and filling starts there.
@@ -89,7 +89,7 @@ wstawianie_danych:
         Else
             Do While Data_ostatniego_dnia_w_miesiacu <> Year(Now) & "-01-01"
                 Data = DateAdd("d", 1, Data)
-                Data_ostatniego_dnia_w_miesiacu = Year(Data) & "-" & Mid(CStr(Month(Data) + 100), 2, 2) & "-" & Mid(CStr(Day(Data) + 100), 2, 2)
+                Data_ostatniego_dnia_w_miesiacu = Year(Data) & "-" & Mid(CStr(Month(Data) + 100), 2, 2) & "-" & Mid(CStr(DateAndTime.Day(Data) + 100), 2, 2)
                 dzien_poczatkowy = dzien_poczatkowy + 1
             Loop
             ' Days elapsed modulo the cycle length gives the template row for the first filled
@@ -100,13 +100,13 @@ wstawianie_danych:
             GoTo wstawianie_formatki
         End If
 dod_dzien:
-        Do While Data_ostatniego_dnia_w_miesiacu <> Year(Now) & "-" & Mid(CStr(Month(Now) + 100), 2, 2) & "-" & Mid(CStr(Day(Now) + 100), 2, 2)
+        Do While Data_ostatniego_dnia_w_miesiacu <> Year(Now) & "-" & Mid(CStr(Month(Now) + 100), 2, 2) & "-" & Mid(CStr(DateAndTime.Day(Now) + 100), 2, 2)
             Data = DateAdd("d", 1, Data)
-            Data_ostatniego_dnia_w_miesiacu = Year(Data) & "-" & Mid(CStr(Month(Data) + 100), 2, 2) & "-" & Mid(CStr(Day(Data) + 100), 2, 2)
+            Data_ostatniego_dnia_w_miesiacu = Year(Data) & "-" & Mid(CStr(Month(Data) + 100), 2, 2) & "-" & Mid(CStr(DateAndTime.Day(Data) + 100), 2, 2)
             dzien_poczatkowy = dzien_poczatkowy + 1
         Loop
         dzien_poczatkowy = dzien_poczatkowy Mod ile_swiat
-        Data_filtr = Year(Now) & "-" & Mid(CStr(Month(Now) + 100), 2, 2) & "-" & Mid(CStr(Day(Now) + 100), 2, 2)
+        Data_filtr = Year(Now) & "-" & Mid(CStr(Month(Now) + 100), 2, 2) & "-" & Mid(CStr(DateAndTime.Day(Now) + 100), 2, 2)
 
 
 wstawianie_formatki:

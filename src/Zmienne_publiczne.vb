@@ -18,7 +18,9 @@ Module Zmienne_publiczne
 
     Public FolderPlikow As String = ""
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+    Public Sub Sleep(ByVal dwMilliseconds As Integer)
+        System.Threading.Thread.Sleep(dwMilliseconds)
+    End Sub
     Public Pokazuj_obliczenia_do_testowania = "nie"
 
     Public Druk_karty_Nazwisko
