@@ -59,20 +59,20 @@ namespace RCP
                 colortypes.Add(new Calendarcolor());
             }
 
-            colortypes[(int)daytypes.noday].color = new SolidColorBrush((Color)Application.Current.Resources["nonexistingcolor"]);
-            colortypes[(int)daytypes.noday].description = Properties.Resources.textdaynotexist;
-            colortypes[(int)daytypes.workday].color = new SolidColorBrush((Color)Application.Current.Resources["normalworkcolor"]);
-            colortypes[(int)daytypes.workday].description = Properties.Resources.textworkday;
-            colortypes[(int)daytypes.vacationday].color = new SolidColorBrush((Color)Application.Current.Resources["vacationcolor"]);
-            colortypes[(int)daytypes.vacationday].description = Properties.Resources.textvacation;
-            colortypes[(int)daytypes.requesteavetday].color = new SolidColorBrush((Color)Application.Current.Resources["requestcolor"]);
-            colortypes[(int)daytypes.requesteavetday].description = Properties.Resources.textrequestleave;
-            colortypes[(int)daytypes.healthleavetday].color = new SolidColorBrush((Color)Application.Current.Resources["healthcolor"]);
-            colortypes[(int)daytypes.healthleavetday].description = Properties.Resources.texthealthleave;
-            colortypes[(int)daytypes.absencetday].color = new SolidColorBrush((Color)Application.Current.Resources["absencecolor"]);
-            colortypes[(int)daytypes.absencetday].description = Properties.Resources.textabsence;
-            colortypes[(int)daytypes.unpaidleavetday].color = new SolidColorBrush((Color)Application.Current.Resources["unpaidvacationcolor"]);
-            colortypes[(int)daytypes.unpaidleavetday].description = Properties.Resources.textunpaidleave;
+            colortypes[(int)daytypes.nonexisting].color = new SolidColorBrush((Color)Application.Current.Resources["nonexistingcolor"]);
+            colortypes[(int)daytypes.nonexisting].description = Properties.Resources.textdaynotexist;
+            colortypes[(int)daytypes.normalwork].color = new SolidColorBrush((Color)Application.Current.Resources["normalworkcolor"]);
+            colortypes[(int)daytypes.normalwork].description = Properties.Resources.textworkday;
+            colortypes[(int)daytypes.vacation].color = new SolidColorBrush((Color)Application.Current.Resources["vacationcolor"]);
+            colortypes[(int)daytypes.vacation].description = Properties.Resources.textvacation;
+            colortypes[(int)daytypes.request].color = new SolidColorBrush((Color)Application.Current.Resources["requestcolor"]);
+            colortypes[(int)daytypes.request].description = Properties.Resources.textrequestleave;
+            colortypes[(int)daytypes.health].color = new SolidColorBrush((Color)Application.Current.Resources["healthcolor"]);
+            colortypes[(int)daytypes.health].description = Properties.Resources.texthealthleave;
+            colortypes[(int)daytypes.absence].color = new SolidColorBrush((Color)Application.Current.Resources["absencecolor"]);
+            colortypes[(int)daytypes.absence].description = Properties.Resources.textabsence;
+            colortypes[(int)daytypes.unpaidvacation].color = new SolidColorBrush((Color)Application.Current.Resources["unpaidvacationcolor"]);
+            colortypes[(int)daytypes.unpaidvacation].description = Properties.Resources.textunpaidleave;
             colortypes[(int)daytypes.nodata].color = new SolidColorBrush((Color)Application.Current.Resources["nodatacolor"]);
             colortypes[(int)daytypes.nodata].description = Properties.Resources.textnodata;
             colortypes[(int)daytypes.holiday].color = new SolidColorBrush((Color)Application.Current.Resources["holidaycolor"]);
@@ -243,7 +243,7 @@ namespace RCP
                     }
                     catch (Exception)
                     {
-                        monthslist[i].days[j] = (byte)daytypes.noday;
+                        monthslist[i].days[j] = (byte)daytypes.nonexisting;
                     }
                 }
 

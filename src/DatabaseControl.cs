@@ -1759,7 +1759,7 @@ namespace RCP {
 				SQLiteDataReader reader = command.ExecuteReader();
 				while (reader.Read()) {
 					int id = Convert.ToInt32(reader[0]);
-					ReportType type = (ReportType)Convert.ToInt32(reader[1]);
+					reportType type = (reportType)Convert.ToInt32(reader[1]);
 					string tabs = reader[2].ToString();
 					string timeString = reader[3].ToString();
 					// The value is read back as seconds. For example, 3600 becomes 01:00:00.

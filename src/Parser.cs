@@ -156,7 +156,7 @@ namespace RCP
 
         public List<Abstractevent> ParseEventFrames(byte[] data, int reportsperread, ref bool endspotted, ref bool possibleendspotted, uint address, ref int wrongdatecounter)
         {
-            byte[] emptyreport = Reportargs.Emptyreport;
+            Reportargs emptyreport = Reportargs.Emptyreport;
             List<Abstractevent> events = new List<Abstractevent>();
 
             for (int i = 0; i < reportsperread; i++)
