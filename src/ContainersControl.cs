@@ -72,12 +72,13 @@ namespace RCP
         }
         
         /// <summary>
-        /// Returns the first DataGrid among the button's sibling elements, or null if there is
-        /// none.
+        /// Returns the first DataGrid among the children of the button's nearest ancestor that
+        /// holds one, or null if there is none.
         /// </summary>
         public static DataGrid FindConnectedDataGrid(Button button)
         {
-            foreach (DependencyObject element in TreeHelper.GetChildObjects(button.Parent, false))
+            for (DependencyObject parent = button.Parent; parent != null; parent = LogicalTreeHelper.GetParent(parent))
+            foreach (DependencyObject element in TreeHelper.GetChildObjects(parent, false))
             {
                 if (element is DataGrid)
                 {

@@ -295,7 +295,7 @@ namespace RCP {
 						actionsCommand.Parameters.AddWithValue("is_correct", e.isCorrect);
 						string typeString = e.GetType().ToString();
 						switch (typeString) {
-							case "RCP.Cardevent":
+							case "RCP.CardEvent":
 								CardEvent cardEvent = e as CardEvent;
 								ulong ULRFID = tokenmethods.returnrfidint(cardEvent.RFID);
 								// The token row must exist before the insert so the rfid subselect
@@ -308,13 +308,13 @@ namespace RCP {
 								// action_time2.
 								actionsCommand.Parameters.AddWithValue("action_time2", new DateTime());
 								break;
-							case "RCP.Poweronevent":
+							case "RCP.PowerOnEvent":
 								actionsCommand.Parameters.AddWithValue("rfid", 0);
 								actionsCommand.Parameters.AddWithValue("type", 5);
 								actionsCommand.Parameters.AddWithValue("action_time2", new DateTime());
 
 								break;
-							case "RCP.Datechangeevent":
+							case "RCP.DateChangeEvent":
 								DateChangeEvent dateChangeEvent = e as DateChangeEvent;
 								actionsCommand.Parameters.AddWithValue("rfid", 0);
 								actionsCommand.Parameters.AddWithValue("type", 6);

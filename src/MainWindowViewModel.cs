@@ -126,8 +126,8 @@ namespace RCP
                 }
             }
 
-            parsedTokens = outputTokens;
-            parsedWorkers = outputWorkers;
+            parsedTokens.Clear(); parsedTokens.AddRange(outputTokens);
+            parsedWorkers.Clear(); parsedWorkers.AddRange(outputWorkers);
         }
 
         /// <summary>

@@ -65,7 +65,7 @@ namespace RCP
                         string workname = splittedline[2].Replace("$", "");
 
                         //токен парсится
-                        Worker newworker = new Worker(worksurname, workname, new List<Token>(), 0, "", "", "", "", 0 , false);
+                        Worker newworker = new Worker(workname, worksurname, new List<Token>(), 0, "", "", "", "", 0 , false);
 
                         Token newtoken = new Token(splittedline[0], 0, "");
                         //сравниваем объекты, чтобы при была ссылочная целостность

@@ -61,7 +61,7 @@ namespace RCP {
 
     public sealed class ReportUsageInfo : ReportUsage {
 
-        private readonly string[] tabsnames = { "Employees", "Device events", "Calendar", "Reports", "Settings" };
+        private readonly string[] tabsnames = { "Employees", "Device events", "Calendar", "Reports", "Device", "Settings" };
         public string tabs {
             get;
             private set;

@@ -4,7 +4,7 @@ namespace RCP {
     public static class Spy {
         public static DateTime appstarttime;
         public static DateTime tabchangetime;
-        public static TimeSpan[] tabtime { get; set; } = new TimeSpan[5];
+        public static TimeSpan[] tabtime { get; set; } = new TimeSpan[6];
         public static int connectingcounter = 0;
         public static int synchronizationcounter = 0;
         public static int readingeventscounter = 0;

@@ -78,7 +78,7 @@ namespace RCP
                 Templateworkday workertemplate = token.worker.templateworkday;
                 // A worker template equal to the empty one counts as unset, so the global template
                 // is used instead.
-                if (workertemplate != new Templateworkday(new DateTime(), new DateTime(), false, false, false))
+                if (!workertemplate.IsEmpty())
                     templateworkday = token.worker.templateworkday;
                 else
                     templateworkday = globaltemplateworkday;

@@ -1916,8 +1916,8 @@ namespace RCP
             int index = Convert.ToInt32((sender as Button).Tag);
 
             DataGrid dgrid = ContainersControl.FindConnectedDataGrid(sender as Button);
+            if (dgrid == null) return;
             dgrid.Tag = index;
-            if(dgrid !=null)
                 ContainersControl.ShowContextMenuWithColumns(dgrid, SettingParser.ColumnVisibilityUInts[index]);
 
         }
