@@ -1,0 +1,53 @@
+' Test helpers: a fresh data folder for each test, the program's message loop, message boxes answered as they come.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Pomoc
+    ' Texts of the message boxes closed since the last NowaBaza.
+    Public Komunikaty As New List(Of String)
+    ' The answer given to the next message boxes.
+    Public Odpowiedz As DialogResult = DialogResult.OK
+    Private WithEvents Zamykacz As New Timer With {.Interval = 50}
+
+    ' An empty folder as current directory and database folder (RCP_DATA), with this computer saved as the server.
+    Public Function NowaBaza() As String
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "rcp-test-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Environment.CurrentDirectory = folder
+        Environment.SetEnvironmentVariable("RCP_DATA", folder)
+        SaveSetting("Zalvanix", "Properties", "zalvanixSerwer", My.Computer.Name)
+        SaveSetting("Zalvanix", "Properties", "zalvanixSQL", "")
+        Komunikaty.Clear()
+        Odpowiedz = DialogResult.OK
+        Zamykacz.Start()
+        Return folder
+    End Function
+
+    ' Runs the message loop until the condition holds or the time runs out.
+    Public Function Czekaj(Warunek As Func(Of Boolean), Optional ms As Integer = 20000) As Boolean
+        Dim Koniec = Date.Now.AddMilliseconds(ms)
+        Do Until Warunek()
+            If Date.Now > Koniec Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return True
+    End Function
+
+    ' Shows form Start as the program does and waits until its opening timer has opened (and built) the database.
+    Public Function Uruchom() As Start
+        Dim f As New Start
+        f.Show()
+        Assert.True(Czekaj(Function() Not f.Timer_otwieranie_formy.Enabled AndAlso Not f.Info_tworzenie.Visible, 120000))
+        Return f
+    End Function
+
+    Private Sub Zamykacz_Tick(sender As Object, e As EventArgs) Handles Zamykacz.Tick
+        For Each f As Form In Application.OpenForms
+            If f.GetType().Name = "MessageBoxForm" Then
+                Komunikaty.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = Odpowiedz
+                Exit For
+            End If
+        Next
+    End Sub
+End Module
