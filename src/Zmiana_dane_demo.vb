@@ -215,5 +215,121 @@ Partial Module Zmiana_dane_demo
 
     End Sub
 
+    ''' <summary>
+    ''' Seeds the szablony table with the templates named in Wypelnianie_tabeli_zaloga, only when the
+    ''' table is empty. Each template starts on the Sunday on or before 1 January (row "1" is nd).
+    ''' </summary>
+    Public Sub Wypelnianie_tabeli_szablony()
+        On Error Resume Next
+
+        Dim BazaSzablony As New ADODB.Connection
+        BazaSzablony.Open(string_bazy)
+
+        Dim Pierwszy As Date = CDate(Now.Year & "-01-01")
+        Pierwszy = Pierwszy.AddDays(-Pierwszy.DayOfWeek)
+        Dim Pierwszy_dzien As String = Pierwszy.Year & "-" & Mid(Pierwszy.Month + 100, 2, 2) & "-" & Mid(Pierwszy.Day + 100, 2, 2)
+
+        Dim RecordSetSzablony As New ADODB.Recordset
+        Dim StringSql0 As String = "SELECT * FROM szablony ORDER BY Lp"
+        With RecordSetSzablony
+            .ActiveConnection = BazaSzablony
+            .Open(StringSql0, BazaSzablony, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+            If .RecordCount = 0 Then
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "1 tydzień", "1", "10", "7:00", "15:00", "8:00", "0:30", 5, Pierwszy_dzien)
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "1 tydzień - ruchomy", "1", "", "8:00", "16:00", "8:00", "", 5, Pierwszy_dzien)
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "1 tydzień + nadl", "1", "10", "7:00", "15:00", "8:00", "0:15", 5, Pierwszy_dzien)
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "2 tygodnie", "1", "20", "6:00", "14:00", "8:00", "0:30", 5, Pierwszy_dzien)
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "2 tygodnie", "2", "20", "14:00", "22:00", "8:00", "0:30", 5, Pierwszy_dzien)
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "3 tygodnie", "1", "30", "6:00", "14:00", "8:00", "0:30", 5, Pierwszy_dzien)
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "3 tygodnie", "2", "30", "14:00", "22:00", "8:00", "0:30", 5, Pierwszy_dzien)
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "3 tygodnie", "3", "30", "10:00", "18:00", "8:00", "0:30", 5, Pierwszy_dzien)
+                Dodaj_tydzien_szablonu(RecordSetSzablony, "równoważny", "1", "60", "7:00", "17:00", "10:00", "", 4, Pierwszy_dzien)
+            End If
+            .Close()
+        End With
+        BazaSzablony.Close()
+
+    End Sub
+
+    ' One week of a template, nd (Sz_Dz_tyg 1) to sb (7); the first Dni_pracy days from pn get the hours.
+    Private Sub Dodaj_tydzien_szablonu(ByVal rs As ADODB.Recordset, ByVal Nazwa As String, ByVal Ktory As String, ByVal Kod As String, _
+            ByVal Rozp As String, ByVal Zak As String, ByVal Nomin As String, ByVal Tolerancja As String, ByVal Dni_pracy As Integer, ByVal Pierwszy_dzien As String)
+        Dim Dz As Integer
+        For Dz = 1 To 7
+            rs.AddNew()
+            rs.Fields("Sz_Nazwa").Value = Nazwa
+            rs.Fields("Sz_Ktory").Value = Ktory
+            rs.Fields("Sz_Dz_tyg").Value = CStr(Dz)
+            If Dz >= 2 And Dz <= Dni_pracy + 1 Then
+                rs.Fields("Sz_RozpT").Value = Tolerancja
+                rs.Fields("Sz_Rozp").Value = Rozp
+                rs.Fields("Sz_Zak").Value = Zak
+                rs.Fields("Sz_ZakT").Value = Tolerancja
+                rs.Fields("Sz_Nomin").Value = Nomin
+            End If
+            rs.Fields("Sz_PierwszyDzienSzablonu").Value = Pierwszy_dzien
+            rs.Fields("Sz_KodSzabl").Value = Kod
+            rs.Fields("Sz_PracaCiagla").Value = "0"
+            rs.Fields("Sz_Progr").Value = "Szab"
+            rs.Update()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Writes demo clock records into Fil2010 from 1 January up to yesterday for every employee with
+    ''' RCP 'tak': on each working day of the template (hours set, Wolne empty) that holds no record
+    ''' yet, Zdarz1 is the entry (HHMM10) and Zdarz2 the exit (HHMM20), both a few minutes off the
+    ''' template's hours, varying with the day and the employee.
+    ''' </summary>
+    Public Sub Wpisywanie_zapisow_zegara_do_Fil2010()
+        On Error Resume Next
+
+        Dim cn_zegar As New ADODB.Connection
+        cn_zegar.Open(string_bazy)
+        Dim Dzisiaj As String = Now.Year & "-" & Mid(Now.Month + 100, 2, 2) & "-" & Mid(Now.Day + 100, 2, 2)
+        Dim Polecenie As ADODB.Command
+        Dim Rs_fil2010 As ADODB.Recordset
+        Dim Przesuniecie As Integer
+
+        Dim Rs_zaloga As New ADODB.Recordset
+        Rs_zaloga.ActiveConnection = cn_zegar
+        Rs_zaloga.Open("SELECT * FROM zaloga WHERE [RCP] = 'tak' ORDER BY Lp", cn_zegar, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        Do While Rs_zaloga.EOF = False
+            Polecenie = New ADODB.Command
+            Polecenie.ActiveConnection = cn_zegar
+            Polecenie.CommandText = "SELECT * FROM Fil2010 WHERE [Autonumer] = ? AND [Data] LIKE ? ORDER BY Lp"
+            Polecenie.Parameters.Append(Polecenie.CreateParameter("Autonumer", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, CStr(Rs_zaloga.Fields("Lp").Value)))
+            Polecenie.Parameters.Append(Polecenie.CreateParameter("Data", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, Now.Year & "-%"))
+            Przesuniecie = CInt(Rs_zaloga.Fields("Lp").Value) * 7
+            Rs_fil2010 = New ADODB.Recordset
+            With Rs_fil2010
+                .Open(Polecenie, , ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+                Do While .EOF = False
+                    If .Fields("Data").Value >= Dzisiaj Then Exit Do
+                    If Mid(.Fields("Data").Value, 9, 2) <> "xx" And ("A" & .Fields("Wolne").Value) = "A" And ("A" & .Fields("Zdarz1").Value) = "A" _
+                        And ("A" & .Fields("Sz_Rozp").Value) <> "A" And ("A" & .Fields("Sz_Zak").Value) <> "A" Then
+                        Przesuniecie = Przesuniecie + 13
+                        ' Entry from 15 minutes before to 9 after the start, exit up to 44 minutes after the end.
+                        .Fields("Zdarz1").Value = Godzina_zegara(.Fields("Sz_Rozp").Value, (Przesuniecie Mod 25) - 15) & "10"
+                        .Fields("Zdarz2").Value = Godzina_zegara(.Fields("Sz_Zak").Value, Przesuniecie Mod 45) & "20"
+                        .Update()
+                    End If
+                    .MoveNext()
+                Loop
+                .Close()
+            End With
+            Rs_zaloga.MoveNext()
+        Loop
+        Rs_zaloga.Close()
+        cn_zegar.Close()
+
+    End Sub
+
+    ' Template time (e.g. 7:00) moved by Minuty, as HHMM.
+    Private Function Godzina_zegara(ByVal Czas As String, ByVal Minuty As Integer) As String
+        Dim m As Integer = (Na_minuty("A" & Czas) + Minuty + 1440) Mod 1440
+        Godzina_zegara = Mid(CStr(m \ 60 + 100), 2, 2) & Mid(CStr(m Mod 60 + 100), 2, 2)
+    End Function
+
 End Module
 End Namespace
