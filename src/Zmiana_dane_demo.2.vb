@@ -2,10 +2,9 @@ Imports ADODB
 Namespace RCP
 Partial Module Zmiana_dane_demo
     ''' <summary>
-    ''' Every Now.Year in this module reads this field, not the system clock, so the field's value
-    ''' sets the year both routines write.
+    ''' Every Now.Year in this module reads this field, set to the date the module is first used.
     ''' </summary>
-    Dim Now As Date
+    Dim Now As Date = Date.Now
 
     Public Sub Wpisywanie_tabeli_Fil_wszystkim_pracownikom()
         ' Any failing step is skipped and execution continues with the next line, so a failed Open
