@@ -36,7 +36,7 @@ Public Class Raporty
     Private Function Wiersze_Fil2010(ByVal Polaczenie As Connection, ByVal Kod As String, ByVal Wzor As String) As Recordset
         Dim Polecenie As New ADODB.Command
         Polecenie.ActiveConnection = Polaczenie
-        Polecenie.CommandText = "SELECT * FROM [Fil2010] WHERE [Autonumer] = ? AND [Data] LIKE ? ORDER BY Lp"
+        Polecenie.CommandText = "SELECT * FROM [Fil2010] WHERE [Autonumer] = ? AND [Data] LIKE ? ORDER BY Data"
         Polecenie.Parameters.Append(Polecenie.CreateParameter("Autonumer", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, Kod))
         Polecenie.Parameters.Append(Polecenie.CreateParameter("Data", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, Wzor))
         Wiersze_Fil2010 = New Recordset

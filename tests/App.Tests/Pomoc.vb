@@ -4,6 +4,8 @@
 Public Module Pomoc
     ' Texts of the message boxes closed since the last NowaBaza.
     Public Komunikaty As New List(Of String)
+    ' Forms (by type name) closed as soon as they are shown; each is added to Komunikaty as "okno:<name>".
+    Public DoZamkniecia As New List(Of String)
     ' The answer given to the next message boxes.
     Public Odpowiedz As DialogResult = DialogResult.OK
     Private WithEvents Zamykacz As New Timer With {.Interval = 50}
@@ -17,6 +19,7 @@ Public Module Pomoc
         SaveSetting("Zalvanix", "Properties", "zalvanixSerwer", My.Computer.Name)
         SaveSetting("Zalvanix", "Properties", "zalvanixSQL", "")
         Komunikaty.Clear()
+        DoZamkniecia.Clear()
         Odpowiedz = DialogResult.OK
         Zamykacz.Start()
         Return folder
@@ -46,6 +49,10 @@ Public Module Pomoc
             If f.GetType().Name = "MessageBoxForm" Then
                 Komunikaty.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Odpowiedz
+                Exit For
+            ElseIf DoZamkniecia.Contains(f.GetType().Name) AndAlso f.Visible Then
+                Komunikaty.Add("okno:" & f.GetType().Name)
+                f.Close()
                 Exit For
             End If
         Next

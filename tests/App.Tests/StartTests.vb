@@ -55,3 +55,78 @@ Public Class StartTests
         f.Close()
     End Sub
 End Class
+
+Public Class MenuTests
+    <Fact>
+    Public Sub KazdyKlawiszMenuOtwieraSwojModul()
+        NowaBaza()
+        Uruchom().Close()
+        StartTests.DodajPracownika("Kowalski", "9876", "0")
+        Dim f = Uruchom()
+        f.TextPin.Text = "9876"
+        f.Klawisz_Czytaj_Pin.PerformClick()
+        DoZamkniecia.AddRange({"Zaloga", "ListaOb", "Raporty", "Zdarzenia", "Szablony", "Ustawienia", "PinKod", "Konfiguracja"})
+        For Each k In {f.Klawisz_Zaloga, f.Klawisz_Lista_obecnosci, f.Klawisz_Raporty, f.Klawisz_Zdarzenia, f.Klawisz_Szablony, f.Klawisz_Ustawienia, f.Klawisz_PIN, f.Klawisz_Konfiguracja}
+            k.PerformClick()
+        Next
+        Assert.Equal({"okno:Zaloga", "okno:ListaOb", "okno:Raporty", "okno:Zdarzenia", "okno:Szablony", "okno:Ustawienia", "okno:PinKod", "okno:Konfiguracja"}, Komunikaty.Where(Function(k) k.StartsWith("okno:")).ToArray())
+        f.Close()
+    End Sub
+End Class
+
+Public Class RaportyTests
+    <Fact>
+    Public Sub PokazujeWierszeMiesiecyIRokuWybranegoPracownika()
+        NowaBaza()
+        Uruchom().Close()
+        StartTests.DodajPracownika("Nowak", "4321", "0")
+        Dim con As New ADODB.ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New ADODB.RecordsetClass
+        rs.Open("SELECT * FROM zaloga", con, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        rs.Fields("RCP").Value = "tak"
+        Dim Kod = CStr(rs.Fields("Lp").Value)
+        rs.Update()
+        rs.Close()
+        rs.Open("Fil2010", con, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        For Each Wiersz In {({"2026-01-15", "8:00"}), ({"2026-01-xx", "160:00"}), ({"2026-02-xx", "152:30"}), ({"2026-xx-xx", "312:30"}), ({"2025-xx-xx", "1:00"})}
+            rs.AddNew()
+            rs.Fields("Autonumer").Value = Kod
+            rs.Fields("Data").Value = Wiersz(0)
+            rs.Fields("Faktyczny").Value = Wiersz(1)
+            rs.Update()
+        Next
+        rs.Close()
+        con.Close()
+        Dim r As New Raporty
+        r.Show()
+        r.cboPracownik.SelectedIndex = 0
+        Assert.Equal({"2025", "2026"}, r.cboRok.Items.Cast(Of String).ToArray())
+        Assert.Equal({"styczeń 160:00", "luty 152:30", "Rok 2026 312:30"}, (From w As DataGridViewRow In r.TabelaRaport.Rows Select w.Cells("Okres").Value & " " & w.Cells("Faktyczny").Value).ToArray())
+        r.Close()
+    End Sub
+End Class
+
+Public Class DemoTests
+    <Fact>
+    Public Sub KlawiszeDemoWpisujaPracownikowIZapisyZegara()
+        NowaBaza()
+        Uruchom().Close()
+        Dim d As New Demo
+        d.Show()
+        For Each k In {d.Klawisz_szablony, d.Klawisz_dzial, d.Klawisz_zaloga, d.Klawisz_Fil2010, d.Klawisz_szablony_wszystkim, d.Klawisz_zegar}
+            k.PerformClick()
+        Next
+        Dim con As New ADODB.ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New ADODB.RecordsetClass
+        rs.Open("SELECT * FROM zaloga", con, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        Assert.Equal(9, rs.RecordCount)
+        rs.Close()
+        rs.Open("SELECT * FROM Fil2010 WHERE [Zdarz1] LIKE '____10'", con, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        Assert.True(rs.RecordCount > 0)
+        rs.Close()
+        con.Close()
+        d.Close()
+    End Sub
+End Class
