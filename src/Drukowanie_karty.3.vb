@@ -41,8 +41,6 @@ Partial Public Class Drukowanie_karty
             End If
             ZdjecieX.Text = rs.Fields("X").Value
             ZdjecieY.Text = rs.Fields("Y").Value
-            X0 = rs.Fields("X").Value
-            Y0 = rs.Fields("Y").Value
         Else
             MsgBox("Bład pobierania danych 0", vbCritical, "Zalvanix")
         End If
@@ -55,6 +53,8 @@ Partial Public Class Drukowanie_karty
             Karta_pionowa.Checked = 1
             Drukowanie_pionowe()
         End If
+        X0 = rs.Fields("X").Value
+        Y0 = rs.Fields("Y").Value
 
 
         ' Each block first moves one row forward, so one missing or extra row shifts every later

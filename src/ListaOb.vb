@@ -268,7 +268,7 @@ Public Class ListaOb
             End If
         End If
     End Function
-    Private Sub DataListy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DataListy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataListy.ValueChanged
         On Error Resume Next
         TabelaLO.Rows.Clear()
         TabelaDZ.RowsDefaultCellStyle.SelectionBackColor = Color.White

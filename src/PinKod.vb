@@ -99,7 +99,7 @@ Public Class PinKod
     End Sub
 
     Private Sub TabelaZA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabelaZA.Click
-        ' On Error Resume Next
+        On Error Resume Next
 
         TabelaZA.RowsDefaultCellStyle.SelectionBackColor = Color.Yellow
         TabelaZA.RowsDefaultCellStyle.SelectionForeColor = Color.Black
@@ -427,7 +427,7 @@ Public Class PinKod
     Private Sub Klawisz_Tymczasowy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Tymczasowy.Click
         ' On Error Resume Next
 
-        txtPin.Text = LosowyPin()
+        txtPin.Text = CStr(1000 + Autonumer)
         txtPin.Refresh()
     End Sub
 

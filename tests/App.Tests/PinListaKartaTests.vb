@@ -1,0 +1,157 @@
+Imports ADODB
+
+Public Class PinListaKartaTests
+    ' An employee as Zaloga saves one (RCP 'tak', Przepustki 'nie'), optionally with a day row in Fil2010.
+    Private Shared Function Pracownik(Nazwisko As String, Dzial As String, Optional Data As String = "", Optional Zdarz1 As String = "", Optional Nb_Uw As String = "") As Integer
+        Dim con As New ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New RecordsetClass
+        rs.Open("zaloga", con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        rs.AddNew()
+        rs.Fields("Nazwisko").Value = Nazwisko : rs.Fields("Imie").Value = "Jan" : rs.Fields("Dzial").Value = Dzial
+        rs.Fields("RCP").Value = "tak" : rs.Fields("Przepustki").Value = "nie"
+        rs.Update()
+        rs.MoveLast()
+        Pracownik = rs.Fields("Lp").Value
+        rs.Close()
+        If Data <> "" Then
+            rs.Open("Fil2010", con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+            rs.AddNew()
+            rs.Fields("Autonumer").Value = CStr(Pracownik) : rs.Fields("Data").Value = Data
+            rs.Fields("Zdarz1").Value = Zdarz1 : rs.Fields("Nb_Uw").Value = Nb_Uw
+            rs.Update()
+            rs.Close()
+        End If
+        con.Close()
+    End Function
+
+    Private Shared Sub Wywolaj(f As Form, Nazwa As String)
+        f.GetType().GetMethod(Nazwa, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    End Sub
+
+    ' PinKod's form with its list loaded.
+    Private Shared Function OtworzPinKod() As PinKod
+        Dim p As New PinKod
+        p.Show()
+        Assert.True(Czekaj(Function() p.TabelaZA.Rows.Count > 0))
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub TymczasowyPinZPinKodWymagaWlasnegoIUstawiaRole()
+        NowaBaza()
+        Uruchom().Close()
+        StartTests.DodajPracownika("Kowalski", "9876", "0")
+        Pracownik("Nowak", "Biuro")
+        Dim p = OtworzPinKod()
+        p.TabelaZA.CurrentCell = p.TabelaZA.Rows(0).Cells(1)
+        Wywolaj(p, "TabelaZA_Click")
+        p.Klawisz_Zmiany.PerformClick()
+        p.StatusPin4.Checked = True
+        p.Klawisz_Tymczasowy.PerformClick()
+        Dim Tymczasowy = p.txtPin.Text
+        p.Klawisz_Zapisz.PerformClick()
+        p.Klawisz_Koniec.PerformClick()
+
+        Dim f = Uruchom()
+        f.TextPin.Text = "1111"
+        f.Klawisz_Czytaj_Pin.PerformClick()
+        Assert.True(f.RamkaPIN.Visible)
+        f.TextPin.Text = Tymczasowy
+        f.Klawisz_Czytaj_Pin.PerformClick()
+        Assert.True(f.RamkaNowyPin.Visible)
+        f.TextNowyPin.Text = "4321" : f.TextPowtorzPin.Text = "4321"
+        f.Klawisz_Zapisz_Pin.PerformClick()
+        Assert.False(f.RamkaNowyPin.Visible)
+        Assert.Equal("zalogowany: Nowak Jan", f.NapisZalogowany.Text)
+        Assert.False(f.Klawisz_Zaloga.Enabled)
+        Assert.True(f.Klawisz_Lista_obecnosci.Enabled)
+        f.TimerPinKod.Enabled = False
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LogowanieNazwiskoIPinWymagaNazwiska()
+        NowaBaza()
+        Uruchom().Close()
+        StartTests.DodajPracownika("Kowalski", "9876", "0")
+        Pracownik("Nowak", "Biuro")
+        Dim p = OtworzPinKod()
+        p.nazwiskoPIN.Checked = True
+        p.Klawisz_Koniec.PerformClick()
+
+        Dim f = Uruchom()
+        Assert.True(f.Text_Nazwisko.Visible)
+        f.TextPin.Text = "9876"
+        f.Klawisz_Czytaj_Pin.PerformClick()
+        Assert.True(Czekaj(Function() Komunikaty.Contains("Pole nazwisko musi zawierać minimum 3 znaki")))
+        Assert.True(f.RamkaPIN.Visible)
+        f.Text_Nazwisko.Text = "Kow"
+        f.Klawisz_Czytaj_Pin.PerformClick()
+        Assert.False(f.RamkaPIN.Visible)
+        Assert.Equal("zalogowany: Kowalski Jan", f.NapisZalogowany.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ListaObecnosciDniaWedlugDzialu()
+        NowaBaza()
+        Uruchom().Close()
+        Dim con As New ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New RecordsetClass
+        rs.Open("dzial", con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        For Each Nazwa In {"Biuro", "Hala"}
+            rs.AddNew() : rs.Fields("Nazwa").Value = Nazwa : rs.Update()
+        Next
+        rs.Close() : con.Close()
+        Pracownik("Nowak", "Biuro", "2026-03-02", "073010")
+        Pracownik("Wiśniewska", "Hala", "2026-03-02", "", "1")
+        Pracownik("Zieliński", "Hala", "2026-03-02", "060511")
+        Pracownik("Dudek", "Hala", "2026-03-03", "080010")
+
+        Dim l As New ListaOb
+        l.Show()
+        l.DataListy.Value = New Date(2026, 3, 2)
+        l.TabelaDZ.CurrentCell = l.TabelaDZ.Rows(1).Cells(0)
+        Wywolaj(l, "TabelaDZ_Click")
+        l.Klawisz_Szukaj.PerformClick()
+        Assert.Equal(2, l.TabelaLO.Rows.Count)
+        Assert.Equal({"Wiśniewska Jan", "urlop"}, {l.TabelaLO.Rows(0).Cells(0).Value, l.TabelaLO.Rows(0).Cells(1).Value})
+        Assert.Equal({"Zieliński Jan", "06:05weS"}, {l.TabelaLO.Rows(1).Cells(0).Value, l.TabelaLO.Rows(1).Cells(2).Value})
+        l.ch_wszyscy_pracownicy.Checked = True
+        l.Klawisz_Szukaj.PerformClick()
+        Assert.Equal(3, l.TabelaLO.Rows.Count)
+        Assert.Equal("07:30we", l.TabelaLO.Rows(0).Cells(2).Value)
+        l.DataListy.Value = New Date(2026, 3, 3)
+        Assert.Equal(0, l.TabelaLO.Rows.Count)
+        l.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UkladKartyZapisanyWracaZFoto()
+        NowaBaza()
+        Uruchom().Close()
+        ' The shipped background, where the program reads it.
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TLO", "zalvanix_pionowe.jpg"), FolderPlikow & "\TLO\zalvanix_pionowe.jpg")
+        Dim k As New Drukowanie_karty
+        k.Show()
+        k.K1.PerformClick()
+        k.T1.Text = "FIRMA" : k.TextX.Text = "10" : k.TextY.Text = "5"
+        k.Klawisz_Teksty_Zapisz.PerformClick()
+        k.K0.PerformClick()
+        k.ZdjecieX.Text = "30" : k.ZdjecieY.Text = "8"
+        k.Klawisz_Zdjecie_Zapisz.PerformClick()
+        k.Karta_pionowa.Checked = True
+        k.Klawisz_Zapisz_ustawienia.PerformClick()
+        k.Close()
+
+        k = New Drukowanie_karty
+        k.Show()
+        Assert.True(k.Karta_pionowa.Checked)
+        Assert.Equal("FIRMA", k.T1.Text)
+        Assert.Equal(New Drawing.Point(50, 25), k.T1_tekst_staly.Location)
+        Assert.Equal(New Drawing.Point(150, 40), k.Karta_foto.Location)
+        k.Close()
+    End Sub
+End Class
