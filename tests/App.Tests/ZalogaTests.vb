@@ -1,0 +1,158 @@
+Imports ADODB
+
+Public Class ZalogaTests
+    Private Shared ReadOnly Repo As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
+
+    ' Form Zaloga as the start's Załoga button shows it, after its opening timer has filled the lists.
+    Private Shared Function Otworz() As Zaloga
+        Dim z As New Zaloga
+        z.Show()
+        Assert.True(Czekaj(Function() Not z.Timer_otwieranie_formy.Enabled))
+        Return z
+    End Function
+
+    ' A control's Click event, for the grids (DataGridView has no PerformClick).
+    Private Shared Sub Klik(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ' Nowy pracownik, surname and card, Zapisz.
+    Private Shared Sub NowyPracownik(z As Zaloga, Nazwisko As String, Karta As String)
+        z.Klawisz_Nowy_pracownik.PerformClick()
+        z.txtNazwisko.Text = Nazwisko
+        z.txtNumKarty.Text = Karta
+        z.Klawisz_Zapisz.PerformClick()
+        Assert.True(Czekaj(Function() Not z.Timer_otwieranie_formy.Enabled))
+    End Sub
+
+    ' A row written straight into a table (field, value, field, value...).
+    Private Shared Sub Dodaj(Tabela As String, ParamArray Pola() As String)
+        Dim con As New ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New RecordsetClass
+        rs.Open(Tabela, con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        rs.AddNew()
+        For i = 0 To Pola.Length - 1 Step 2
+            rs.Fields(Pola(i)).Value = Pola(i + 1)
+        Next
+        rs.Update()
+        rs.Close()
+        con.Close()
+    End Sub
+
+    ' A field of the first row the query gives (or its row count); the values go in as parameters.
+    Private Shared Function Pole(Nazwa As String, Sql As String, ParamArray Wartosci() As String) As Object
+        Dim k As New Command With {.ActiveConnection = New ConnectionClass, .CommandText = Sql}
+        k.ActiveConnection.Open(string_bazy)
+        For Each w In Wartosci
+            k.Parameters.Append(k.CreateParameter("", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, w))
+        Next
+        Dim rs As New RecordsetClass
+        rs.Open(k, Nothing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+        Pole = If(Nazwa = "RecordCount", rs.RecordCount, rs.Fields(Nazwa).Value)
+        rs.Close()
+        k.ActiveConnection.Close()
+    End Function
+
+    ' Starts a stand-in and waits for its first console line (it listens from then on).
+    Private Shared Function Program(Plik As String, Argumenty As String) As Process
+        Dim p = Process.Start(New ProcessStartInfo(Plik, Argumenty) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        p.StandardOutput.ReadLine()
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub NowyPracownikDostajeRokDniZGodzinamiSzablonu()
+        NowaBaza()
+        Uruchom().Close()
+        Dodaj("szablony", "Sz_Nazwa", "Dzienna", "Sz_Progr", "Szab", "Sz_Ktory", "1", "Sz_PierwszyDzienSzablonu", "2020-01-01", "Sz_Rozp", "07:00", "Sz_Zak", "15:00", "Sz_Nomin", "8:00", "Sz_PracaCiagla", "-1")
+        Dim z = Otworz()
+        z.Klawisz_Nowy_pracownik.PerformClick()
+        z.txtNazwisko.Text = "Nowak"
+        z.txtNumKarty.Text = "1234abcd"
+        z.cboSzab.Checked = True
+        z.cboSzablon.Text = "Dzienna"
+        z.Klawisz_Zapisz.PerformClick()
+        Dim Rok = Date.Today.ToString("yyyy"), Dzis = Date.Today.ToString("yyyy-MM-dd")
+        Assert.Equal("1234ABCD", Pole("NumKarty", "SELECT * FROM zaloga WHERE [Nazwisko] = ?", "Nowak"))
+        Assert.Equal(Pole("RecordCount", "SELECT * FROM Fil WHERE [Data] LIKE ?", Rok & "%"), Pole("RecordCount", "SELECT * FROM Fil2010 WHERE [Autonumer] = ? AND [Data] LIKE ?", "1", Rok & "%"))
+        Assert.Equal("07:00", Pole("Sz_Rozp", "SELECT * FROM Fil2010 WHERE [Autonumer] = ? AND [Data] = ?", "1", Dzis))
+        z.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PowtorzonaKartaJestOdrzucona()
+        NowaBaza()
+        Uruchom().Close()
+        Dim z = Otworz()
+        NowyPracownik(z, "Kowalski", "00AB12CD")
+        NowyPracownik(z, "Nowak", "00ab12cd")
+        Assert.Contains("W wykazie jest już karta o takim numerze, posiada ją Kowalski", Komunikaty.Last())
+        Assert.Equal(1, Pole("RecordCount", "SELECT * FROM zaloga"))
+        z.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ZwolnionyZnikaZListyIWidacGoWsrodZwolnionych()
+        NowaBaza()
+        Uruchom().Close()
+        Dim z = Otworz()
+        NowyPracownik(z, "Kowalski", "00AB12CD")
+        z.TabelaZA.CurrentCell = z.TabelaZA.Rows(0).Cells(1)
+        Klik(z.TabelaZA)
+        z.Klawisz_Zmiany.PerformClick()
+        z.Klawisz_Zwolnienie.PerformClick()
+        z.Klawisz_Zapisz.PerformClick()
+        Assert.True(Czekaj(Function() Not z.Timer_otwieranie_formy.Enabled))
+        Assert.Equal(0, z.TabelaZA.Rows.Count)
+        z.Klawisz_Pokaz_zwolnionych.PerformClick()
+        Assert.Equal("Kowalski ", z.TabelaZA.Rows(0).Cells(1).Value)
+        z.Close()
+    End Sub
+
+    <Fact>
+    Public Sub KartaZCzytnikaWpadaWPoleNumeruKarty()
+        Dim folder = NowaBaza()
+        Uruchom().Close()
+        Dim Klucz = New ApplicationServices.AssemblyInfo(GetType(Zaloga).Assembly).Title
+        SaveSetting(Klucz, "Properties", "RodzajCzytnika", "3")
+        SaveSetting(Klucz, "Properties", "PortCz", folder & "/ttyA")
+        Dim Linia = Process.Start("socat", String.Format("pty,raw,echo=0,link={0}/ttyA pty,raw,echo=0,link={0}/ttyB", folder))
+        Dim Czytnik As Process = Nothing
+        Try
+            Assert.True(Czekaj(Function() IO.File.Exists(folder & "/ttyB")))
+            Czytnik = Program("mono", Repo & "/stubs/CardReader/bin/Debug/net48/CardReader.exe " & folder & "/ttyB 00C0FFEE")
+            Dim z = Otworz()
+            z.Klawisz_Nowy_pracownik.PerformClick()
+            z.Klawisz_Czytaj_karte.PerformClick()
+            Assert.Equal("00C0FFEE", z.txtNumKarty.Text)
+            z.Close()
+        Finally
+            If Czytnik IsNot Nothing Then Czytnik.Kill()
+            Linia.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub KartyWpisaneDoTerminalaSaOdczytaneTakSamo()
+        NowaBaza()
+        Uruchom().Close()
+        Dodaj("zaloga", "Nazwisko", "Kowalski", "RCP", "tak", "NumKarty", "00AB12CD")
+        Dodaj("zaloga", "Nazwisko", "Nowak", "RCP", "tak", "NumKarty", "1234ABCD")
+        Dodaj("gate", "Num", "0", "Nazwa", "Wejście", "Typ", "E3", "Adres", "127.0.0.2", "Port", "1007")
+        Dim Terminal = Program("mono", Repo & "/stubs/Terminal/bin/Debug/net48/Terminal.exe 127.0.0.2 1007 E3")
+        Try
+            Dim z = Otworz()
+            z.TabelaRejestratory.CurrentCell = z.TabelaRejestratory.Rows(0).Cells(0)
+            Klik(z.TabelaRejestratory)
+            z.Klawisz_wpisz_karty.PerformClick()
+            Assert.Equal("0", z.Wpisywany_blad.Text)
+            z.Klawisz_sprawdz_karty.PerformClick()
+            Assert.Equal("2", z.Wpisywany_rekord.Text)
+            Assert.Equal("0", z.Wpisywany_blad.Text)
+            z.Close()
+        Finally
+            Terminal.Kill()
+        End Try
+    End Sub
+End Class
