@@ -200,8 +200,8 @@ Partial Public Class Szablony
 
         Połączenie_FIL.Open(string_bazy)
 
-        ' Rows are loaded only while Wiersz is still 0. Wiersz advances for every record read,
-        ' including skipped ones, and is not reset here.
+        ' Wiersz counts the records read, skipped ones included, from the first row of the grid.
+        Wiersz = 0
         If Wiersz = 0 Then
 
             Pobierz_z_FIL = "SELECT * FROM Fil WHERE [Data] like ? ORDER BY Data"

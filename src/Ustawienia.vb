@@ -728,9 +728,9 @@ Public Class Ustawienia
         Zaloga.Open(ZmiennaSQL, SerwerBaz, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
         Do While Zaloga.EOF = False
             RokDoPoliczenia = cboRok.Text
-            ' Autonumer here is the form-level field, not a local. RokDoPoliczenia is set from
-            ' cboRok before each call.
-            Autonumer = Zaloga.Fields("Lp").Value
+            ' Liczenie_roku_jednej_osobie reads the module's Autonumer and RokDoPoliczenia, set
+            ' before each call.
+            Zmienne_publiczne.Autonumer = Zaloga.Fields("Lp").Value
             Liczenie_roku_jednej_osobie()
             Liczenie += 1
             Ramka_sprawdzanie_baz_tekst.Text = Liczenie

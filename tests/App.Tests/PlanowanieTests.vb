@@ -1,0 +1,184 @@
+Imports ADODB
+
+Public Class PlanowanieTests
+    ' A fresh database whose second start writes the year's Fil2010 rows of the given employees (RCP 'tak', department Biuro).
+    Private Shared Sub Baza(ParamArray Szablony As String())
+        NowaBaza()
+        Uruchom().Close()
+        For Each Szablon In Szablony
+            Wiersze("zaloga", Sub(rs)
+                                  rs.AddNew()
+                                  rs.Fields("Nazwisko").Value = "Nowak"
+                                  rs.Fields("Dzial").Value = "Biuro"
+                                  rs.Fields("RCP").Value = "tak"
+                                  rs.Fields("Szablon").Value = Szablon
+                              End Sub, False)
+        Next
+        Uruchom().Close()
+    End Sub
+
+    ' Calls Akcja once (Kazdy False) or for every row the source gives, saving its changes.
+    Private Shared Sub Wiersze(Zrodlo As String, Akcja As Action(Of Recordset), Optional Kazdy As Boolean = True)
+        Dim con As New ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New RecordsetClass
+        rs.Open(Zrodlo, con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        If Kazdy Then
+            Do Until rs.EOF
+                Akcja(rs)
+                rs.MoveNext()
+            Loop
+        Else
+            Akcja(rs)
+        End If
+        rs.Close()
+        con.Close()
+    End Sub
+
+    ' A field of the employee's Fil2010 row of that date.
+    Private Shared Function Pole(Autonumer As String, Data As String, Nazwa As String) As String
+        Dim Wynik = ""
+        Wiersze("SELECT * FROM Fil2010 WHERE [Autonumer] = '" & Autonumer & "' AND [Data] = '" & Data & "'", Sub(rs) Wynik = rs.Fields(Nazwa).Value & "")
+        Return Wynik
+    End Function
+
+    Private Shared Sub Klik(f As Form, Metoda As String)
+        f.GetType().GetMethod(Metoda, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    End Sub
+
+    ' A day of 7:00-15:00 (8:00, tolerances 0:30, code 10) with an entry at 6:55 and an exit at 17:00.
+    Private Shared Sub Dzien(Autonumer As String, Data As String)
+        Wiersze("SELECT * FROM Fil2010 WHERE [Autonumer] = '" & Autonumer & "' AND [Data] = '" & Data & "'",
+                Sub(rs)
+                    For Each p In {"Sz_KodSzabl=10", "Sz_Rozp=7:00", "Sz_Zak=15:00", "Sz_Nomin=8:00", "Sz_RozpT=0:30", "Sz_ZakT=0:30", "Zdarz1=065510", "Zdarz2=170020"}
+                        rs.Fields(Split(p, "=")(0)).Value = Split(p, "=")(1)
+                    Next
+                    rs.Update()
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ZapisanySzablonWpisujeSiePracownikom()
+        Baza("Biuro8", "")
+        ' The form reads a date back from the first 10 characters of its text, as the Polish dd.MM.yyyy gives.
+        Dim Kultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pl-PL")
+        Try
+            Dim f As New Szablony
+            f.Show()
+            f.Klawisz_Dodaj_szablon.PerformClick()
+            f.txtNazwaSzablonu.Text = "Biuro8"
+            f.TypSzablonu_0.Checked = True
+            For w = 1 To 5
+                f.TabelaSzablon.Rows(w).Cells("Sz_Rozp").Value = "7:00"
+                f.TabelaSzablon.Rows(w).Cells("Sz_Zak").Value = "15:00"
+                f.TabelaSzablon.Rows(w).Cells("Sz_Nomin").Value = "8:00"
+            Next
+            f.Klawisz_Zapisz_Szablon.PerformClick()
+            Assert.Equal(1, f.TabelaNazwySzablonow.RowCount)
+            f.Close()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Kultura
+        End Try
+        Dim Dzis = Format(Date.Today, "yyyy-MM-dd"), Dni = 0
+        Wiersze("SELECT * FROM Fil2010 WHERE [Data] >= '" & Dzis & "' AND [Data] NOT LIKE '%xx' ORDER BY Lp",
+                Sub(rs)
+                    Dim Pracuje = rs.Fields("Autonumer").Value = "1" AndAlso rs.Fields("Wolne").Value & "" = ""
+                    Assert.Equal(If(Pracuje, "Biuro8 8:00", " "), rs.Fields("Sz_Nazwa").Value & " " & rs.Fields("Sz_Nomin").Value)
+                    Dni += 1
+                End Sub)
+        Assert.True(Dni > 0)
+    End Sub
+
+    <Fact>
+    Public Sub HarmonogramDodanyPonowniePokazujeDniMiesiaca()
+        Baza()
+        Dim f As New Szablony
+        f.Show()
+        f.Zakladki.SelectedTab = f.tab_Harmonogramy
+        f.cboMiesiac.SelectedIndex = 0
+        f.Klawisz_Dodaj_harmonogram.PerformClick()
+        Assert.Equal(31, f.TabelaHarmonogram.RowCount)
+        f.cboMiesiac.SelectedIndex = 1
+        f.Klawisz_Dodaj_harmonogram.PerformClick()
+        Assert.Equal(If(Date.IsLeapYear(Now.Year), 29, 28), f.TabelaHarmonogram.RowCount)
+        f.txtNazwaHarmonogramu.Text = "Luty"
+        f.TabelaHarmonogram.Rows(2).Cells("H_Nomin").Value = "8:00"
+        f.Klawisz_Zapisz_Harmonogram.PerformClick()
+        Assert.Equal(1, f.TabelaNazwyHarmonogramow.RowCount)
+        Dim Dni As New List(Of String)
+        Wiersze("SELECT * FROM szablony WHERE [Sz_Nazwa] = 'Luty' AND [Sz_Progr] = 'Harm' ORDER BY Lp", Sub(rs) Dni.Add(rs.Fields("Sz_PierwszyDzienSzablonu").Value & " " & rs.Fields("Sz_Nomin").Value))
+        Assert.Equal(If(Date.IsLeapYear(Now.Year), 29, 28), Dni.Count)
+        Assert.Equal(Now.Year & "-02-03 8:00", Dni(2))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SwietoOznaczoneWUstawieniachJestWFilIFil2010()
+        Baza("")
+        Dim u As New Ustawienia
+        u.Show()
+        u.Klawisz_Pokaz_istniejaca.PerformClick()
+        Dim Wiersz = u.TabelaTworz.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("WolnyT").Value = "")
+        Dim Data As String = Wiersz.Cells("DataT").Value
+        u.TabelaTworz.CurrentCell = Wiersz.Cells(0)
+        Klik(u, "TabelaTworz_Click")
+        u.Klawisz_Swieta.PerformClick()
+        Assert.Equal("S", Wiersz.Cells("WolnyT").Value)
+        Dim Fil = ""
+        Wiersze("SELECT * FROM Fil WHERE [Data] = '" & Data & "'", Sub(rs) Fil &= rs.Fields("Wolne").Value)
+        Assert.Equal("S", Fil)
+        Assert.Equal("S", Pole("1", Data, "Wolne"))
+        u.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PrzeliczenieRokuDajeCzasPracyNadgodzinyISumeMiesiaca()
+        Baza("")
+        Dim Rok = CStr(Now.Year)
+        Dzien("1", Rok & "-02-03")
+        Autonumer = "1"
+        RokDoPoliczenia = Rok
+        Liczenie_roku_jednej_osobie()
+        Assert.Equal("10:05", Pole("1", Rok & "-02-03", "Bilans"))
+        Assert.Equal("10:00", Pole("1", Rok & "-02-03", "Faktyczny"))
+        Assert.Equal("2:00", Pole("1", Rok & "-02-03", "Nadliczbowe"))
+        For Each Suma In {Rok & "-02-xx", Rok & "-xx-xx"}
+            Assert.Equal("10:00 2:00 8:00 1", Pole("1", Suma, "Faktyczny") & " " & Pole("1", Suma, "Nadliczbowe") & " " & Pole("1", Suma, "Sz_Nomin") & " " & Pole("1", Suma, "Sz_NomDni"))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PrzeliczanieBazyLiczyKazdegoPracownika()
+        Baza("", "")
+        Dim Data = Now.Year & "-02-03"
+        Dzien("1", Data)
+        Dzien("2", Data)
+        Dim u As New Ustawienia
+        u.Show()
+        u.Klawisz_Przeliczanie_bazy.PerformClick()
+        Assert.Equal("10:00", Pole("1", Data, "Faktyczny"))
+        Assert.Equal("10:00", Pole("2", Data, "Faktyczny"))
+        u.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DzialUzywanyNieJestUsuwany()
+        Baza("")
+        Dim u As New Ustawienia
+        u.Show()
+        For Each Dzial In {"Biuro", "Magazyn"}
+            u.txtNazwaDzialu.Text = Dzial
+            u.Klawisz_Dzial_dodaj.PerformClick()
+        Next
+        Assert.Equal(2, u.Tabela_Dzial.RowCount)
+        Odpowiedz = DialogResult.Yes
+        For Each Dzial In {"Biuro", "Magazyn"}
+            u.txtNazwaDzialu.Text = Dzial
+            u.Klawisz_Dzial_usun.PerformClick()
+        Next
+        Assert.Equal("Biuro", u.Tabela_Dzial.Rows.Cast(Of DataGridViewRow).Single().Cells(0).Value)
+        Assert.Contains(Komunikaty, Function(k) k.StartsWith("Nie można usunąć nazwy działu Biuro"))
+        u.Close()
+    End Sub
+End Class
