@@ -216,7 +216,7 @@ Partial Public Class Szablony
         For licznik = 0 To TabelaHarmonogram.RowCount - 1
             ' This compares strings, so it orders by date only while both values share the same
             ' zero-padded year-month-day form. Rows dated before today become read-only.
-            If TabelaHarmonogram.Rows(licznik).Cells("Sz_Data").Value < Mid(Dzisiaj, 1, 10) Then
+            If TabelaHarmonogram.Rows(licznik).Cells("H_Data").Value < Mid(Dzisiaj, 1, 10) Then
                 TabelaHarmonogram.Rows(licznik).ReadOnly = True
             End If
         Next

@@ -566,7 +566,7 @@ Public Class Ustawienia
                         szablony_sz_dat = szablony.Fields("Sz_PierwszyDzienSzablonu").Value
                         szablony_ilosc_wpisow = szablony.RecordCount
                     End If
-                    Dim pozycja As Integer = 0
+                    Dim pozycja As Integer = 0, DataStartu As String
                     Dim pozycja_string As String = szablony_sz_dat.Year & "-" &
                                 Mid(szablony_sz_dat.Month + 100, 2, 2) & "-" &
                                 Mid(szablony_sz_dat.Day + 100, 2, 2)
@@ -583,7 +583,7 @@ Public Class Ustawienia
                             pozycja += 1
                         Loop
                         pozycja = pozycja Mod szablony_ilosc_wpisow
-                        Dim DataStartu As String = Dzisiaj
+                        DataStartu = Dzisiaj
                     Else
                         ' Counts days from the template's first day to 1 January of the current
                         ' year. For example, a first day of 2023-12-29 gives 3, and 3 Mod 7 = 3
@@ -596,7 +596,7 @@ Public Class Ustawienia
                             pozycja += 1
                         Loop
                         pozycja = pozycja Mod szablony_ilosc_wpisow
-                        Dim DataStartu As String = Mid(Dzisiaj, 1, 4) & "-01-01"
+                        DataStartu = Mid(Dzisiaj, 1, 4) & "-01-01"
                     End If
                     ' The same year as above, since Dzis_DEC and Dzisiaj start with the same four
                     ' digits.
@@ -609,9 +609,9 @@ Public Class Ustawienia
                     ' the template cycle.
                     szablony.Move(pozycja)
                     Do While EKB.EOF = False
-                        ' Month and year marker rows ("-xx") are skipped and do not advance the
-                        ' template, so only real days use up template rows.
-                        If Mid(EKB.Fields("Data").Value, 9, 2) <> "xx" Then
+                        ' Month and year marker rows ("-xx") and days before DataStartu, the day the
+                        ' offset was counted to, are skipped and do not advance the template.
+                        If Mid(EKB.Fields("Data").Value, 9, 2) <> "xx" And EKB.Fields("Data").Value >= DataStartu Then
                             ' After the last template row the cycle wraps to the first, so a
                             ' template repeats from its first row once it runs out.
                             If szablony.EOF = True Then szablony.MoveFirst()

@@ -60,26 +60,19 @@ Public Class PlanowanieTests
     <Fact>
     Public Sub ZapisanySzablonWpisujeSiePracownikom()
         Baza("Biuro8", "")
-        ' The form reads a date back from the first 10 characters of its text, as the Polish dd.MM.yyyy gives.
-        Dim Kultura = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pl-PL")
-        Try
-            Dim f As New Szablony
-            f.Show()
-            f.Klawisz_Dodaj_szablon.PerformClick()
-            f.txtNazwaSzablonu.Text = "Biuro8"
-            f.TypSzablonu_0.Checked = True
-            For w = 1 To 5
-                f.TabelaSzablon.Rows(w).Cells("Sz_Rozp").Value = "7:00"
-                f.TabelaSzablon.Rows(w).Cells("Sz_Zak").Value = "15:00"
-                f.TabelaSzablon.Rows(w).Cells("Sz_Nomin").Value = "8:00"
-            Next
-            f.Klawisz_Zapisz_Szablon.PerformClick()
-            Assert.Equal(1, f.TabelaNazwySzablonow.RowCount)
-            f.Close()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = Kultura
-        End Try
+        Dim f As New Szablony
+        f.Show()
+        f.Klawisz_Dodaj_szablon.PerformClick()
+        f.txtNazwaSzablonu.Text = "Biuro8"
+        f.TypSzablonu_0.Checked = True
+        For w = 1 To 5
+            f.TabelaSzablon.Rows(w).Cells("Sz_Rozp").Value = "7:00"
+            f.TabelaSzablon.Rows(w).Cells("Sz_Zak").Value = "15:00"
+            f.TabelaSzablon.Rows(w).Cells("Sz_Nomin").Value = "8:00"
+        Next
+        f.Klawisz_Zapisz_Szablon.PerformClick()
+        Assert.Equal(1, f.TabelaNazwySzablonow.RowCount)
+        f.Close()
         Dim Dzis = Format(Date.Today, "yyyy-MM-dd"), Dni = 0
         Wiersze("SELECT * FROM Fil2010 WHERE [Data] >= '" & Dzis & "' AND [Data] NOT LIKE '%xx' ORDER BY Lp",
                 Sub(rs)
@@ -91,25 +84,30 @@ Public Class PlanowanieTests
     End Sub
 
     <Fact>
-    Public Sub HarmonogramDodanyPonowniePokazujeDniMiesiaca()
+    Public Sub HarmonogramDodanyZapisanyIZmieniony()
         Baza()
-        Dim f As New Szablony
+        Dim f As New Szablony, Dzis = Date.Today, Dni = Date.DaysInMonth(Dzis.Year, Dzis.Month)
         f.Show()
         f.Zakladki.SelectedTab = f.tab_Harmonogramy
-        f.cboMiesiac.SelectedIndex = 0
+        f.cboMiesiac.SelectedIndex = Dzis.Month Mod 12
         f.Klawisz_Dodaj_harmonogram.PerformClick()
-        Assert.Equal(31, f.TabelaHarmonogram.RowCount)
-        f.cboMiesiac.SelectedIndex = 1
+        f.cboMiesiac.SelectedIndex = Dzis.Month - 1
         f.Klawisz_Dodaj_harmonogram.PerformClick()
-        Assert.Equal(If(Date.IsLeapYear(Now.Year), 29, 28), f.TabelaHarmonogram.RowCount)
-        f.txtNazwaHarmonogramu.Text = "Luty"
-        f.TabelaHarmonogram.Rows(2).Cells("H_Nomin").Value = "8:00"
+        Assert.Equal(Dni, f.TabelaHarmonogram.RowCount)
+        f.txtNazwaHarmonogramu.Text = "Plan"
+        f.TabelaHarmonogram.Rows(Dzis.Day - 1).Cells("H_Nomin").Value = "8:00"
         f.Klawisz_Zapisz_Harmonogram.PerformClick()
-        Assert.Equal(1, f.TabelaNazwyHarmonogramow.RowCount)
-        Dim Dni As New List(Of String)
-        Wiersze("SELECT * FROM szablony WHERE [Sz_Nazwa] = 'Luty' AND [Sz_Progr] = 'Harm' ORDER BY Lp", Sub(rs) Dni.Add(rs.Fields("Sz_PierwszyDzienSzablonu").Value & " " & rs.Fields("Sz_Nomin").Value))
-        Assert.Equal(If(Date.IsLeapYear(Now.Year), 29, 28), Dni.Count)
-        Assert.Equal(Now.Year & "-02-03 8:00", Dni(2))
+        f.TabelaNazwyHarmonogramow.CurrentCell = f.TabelaNazwyHarmonogramow.Rows(0).Cells(0)
+        Klik(f, "TabelaNazwyHarmonogramow_Click")
+        Dim Dzien = f.TabelaHarmonogram.Rows(Dzis.Day - 1)
+        Assert.Equal("8:00", Dzien.Cells("H_Nomin").Value)
+        Assert.False(Dzien.ReadOnly)
+        Dzien.Cells("H_Nomin").Value = "7:00"
+        f.Klawisz_Zapisz_Harmonogram.PerformClick()
+        Dim Zapisane As New List(Of String)
+        Wiersze("SELECT * FROM szablony WHERE [Sz_Nazwa] = 'Plan' AND [Sz_Progr] = 'Harm' ORDER BY Lp", Sub(rs) Zapisane.Add(rs.Fields("Sz_PierwszyDzienSzablonu").Value & " " & rs.Fields("Sz_Nomin").Value))
+        Assert.Equal(Dni, Zapisane.Count)
+        Assert.Equal(Format(Dzis, "yyyy-MM-dd") & " 7:00", Zapisane(Dzis.Day - 1))
         f.Close()
     End Sub
 
@@ -129,6 +127,33 @@ Public Class PlanowanieTests
         Wiersze("SELECT * FROM Fil WHERE [Data] = '" & Data & "'", Sub(rs) Fil &= rs.Fields("Wolne").Value)
         Assert.Equal("S", Fil)
         Assert.Equal("S", Pole("1", Data, "Wolne"))
+        u.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SprawdzanieBazyOdtwarzaKartotekeZSzablonem()
+        Baza("Biuro8")
+        For d = 1 To 7
+            Wiersze("szablony", Sub(rs)
+                                    rs.AddNew()
+                                    rs.Fields("Sz_Nazwa").Value = "Biuro8"
+                                    rs.Fields("Sz_Dz_tyg").Value = CStr(d)
+                                    rs.Fields("Sz_Nomin").Value = If(d > 1 And d < 7, "8:00", "")
+                                    rs.Fields("Sz_PierwszyDzienSzablonu").Value = Format(Date.Today.AddDays(-Date.Today.DayOfWeek), "yyyy-MM-dd")
+                                End Sub, False)
+        Next
+        Wiersze("Fil2010", Sub(rs) rs.Delete())
+        Dim u As New Ustawienia
+        u.Show()
+        u.Klawisz_Sprawdzanie_bazy.PerformClick()
+        Dim Dni = 0
+        Wiersze("SELECT * FROM Fil2010 WHERE [Data] >= '" & Format(Date.Today, "yyyy-MM-dd") & "' AND [Data] NOT LIKE '%xx' ORDER BY Lp",
+                Sub(rs)
+                    Assert.Equal(If(InStr("pn wt sr cz pt", rs.Fields("Dz_tyg").Value) > 0, "8:00", ""), rs.Fields("Sz_Nomin").Value & "")
+                    Dni += 1
+                End Sub)
+        Assert.Equal(CInt((New Date(Now.Year, 12, 31) - Date.Today).TotalDays) + 1, Dni)
+        Assert.Contains("tworzenie kartoteki", IO.File.ReadAllText(FolderPlikow & "\Logi_sprawdzenie_baz.txt"))
         u.Close()
     End Sub
 
