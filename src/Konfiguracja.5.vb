@@ -189,9 +189,9 @@ Partial Public Class Konfiguracja
             End If
             i = i + 1
         Loop
-        ' The frame always goes to this fixed address on port 1007, not to the typed address. The
-        ' typed address only travels inside the frame as po1A to po4A.
-        AdresBR = "192.168.0.100"
+        ' The frame goes to the programming address (setting AdresPROG, default 192.168.0.100) on
+        ' port 1007, not to the typed address, which only travels inside the frame as po1A to po4A.
+        AdresBR = GetSetting("Zalvanix", "Properties", "AdresPROG", "192.168.0.100")
         ' Ktora is sent as the port-number byte in Pytanie4A, so it must be set before the frame
         ' is built.
         Ktora = "0"

@@ -206,7 +206,7 @@ Partial Public Class Konfiguracja
         rr = MsgBox("UWAGA:" + vbNewLine + "program skasuje wszystkie zdarzenia zapisane w pamięci kontrolera", MsgBoxStyle.OkCancel, "Zalvanix")
         If rr = 1 Then
             X_Kasowanie_Zdarzen_RAM()
-            If Mid(Frame2410.Text, 5, 2) = "64" Then X_Kasowanie_Zdarzen_FLASH()
+            If Mid(Frame2420.Text, 5, 2) = "64" Then X_Kasowanie_Zdarzen_FLASH()
             MsgBox("Pamięć zdarzeń została skasowana", MsgBoxStyle.Information, "Zalvanix")
         End If
     End Sub

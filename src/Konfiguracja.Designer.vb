@@ -1319,7 +1319,7 @@ Partial Class Konfiguracja
         Me.Ustaw_ten_czas.TabIndex = 1526
         Me.Ustaw_ten_czas.TabStop = False
         Me.Ustaw_ten_czas.Text = "Ustaw ten czas"
-        Me.Ustaw_ten_czas.Visible = False
+        Me.Ustaw_ten_czas.Visible = True
         '
         'Taka_data
         '

@@ -118,7 +118,7 @@ Partial Public Class Start
         End If
 
         ' Empty when no port is stored.
-        Dim NazwaPortuklawiatura As Object = GetSetting("Zalvanix", "Properties", "PortCz", "")
+        Dim NazwaPortuklawiatura As Object = GetSetting(My.Application.Info.Title, "Properties", "PortCz", "")
         PortCz = CStr(NazwaPortuklawiatura)
         StatusPin = "0"
         RamkaPIN.Location = New Point(0, 0)

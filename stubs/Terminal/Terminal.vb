@@ -3,7 +3,7 @@
 ' Plik zdarzeń, jedno zdarzenie w linii:  [F] yyyy-MM-dd HH:mm <karta 8 lub 14 cyfr hex> <kod zdarzenia hex> [przejście 0-7]
 '   F na początku = zdarzenie w pamięci FLASH (terminal ma wtedy FLASH), bez F = w RAM; puste linie i linie od # są pomijane.
 '   Przykład: 2024-03-15 07:45 0012AB34 00 1
-' Odczyt 0x58: adres / 16 = numer rekordu RAM; od adresu 02 00 00 (koniec RAM, 8192 rekordy) numer rekordu FLASH.
+' Odczyt 0x58: adres / 16 = numer rekordu RAM; 0x59 tak samo z pamięci FLASH.
 Module Terminal
     Dim Model As Byte = &HE3
     Dim JestFlash As Boolean
@@ -13,7 +13,6 @@ Module Terminal
     Dim Karty As New Dictionary(Of Integer, Byte())
     Dim PamiecRAM As New List(Of Byte()), PamiecFLASH As New List(Of Byte())
     Dim NowyAdres(5) As Byte
-    Const KoniecRAM As Integer = &H20000
 
     Sub Main(ByVal args() As String)
         If args.Length < 2 Then
@@ -95,17 +94,16 @@ Module Terminal
                 If Karty.ContainsKey(Miejsce) Then Array.Copy(Karty(Miejsce), 0, o, 5, 12)
                 Opis = If(r(2) = &H56, "zapis", "odczyt") & " karty " & Miejsce & ": " & BitConverter.ToString(o, 5, 12)
                 Return o
-            Case &H58
-                Dim Adres As Integer = r(4) * 65536 + r(5) * 256 + r(6)
-                Dim Lista As List(Of Byte()) = If(Adres < KoniecRAM, PamiecRAM, PamiecFLASH)
-                Dim Nr As Integer = If(Adres < KoniecRAM, Adres, Adres - KoniecRAM) \ 16
+            Case &H58, &H59
+                Dim Lista As List(Of Byte()) = If(r(2) = &H58, PamiecRAM, PamiecFLASH)
+                Dim Nr As Integer = (r(4) * 65536 + r(5) * 256 + r(6)) \ 16
                 If Nr < Lista.Count Then
                     o = CType(Lista(Nr).Clone(), Byte())
                     o(4) = r(3)
                 Else
                     o(0) = &HEC : o(1) = Model
                 End If
-                Opis = "zdarzenie " & If(Adres < KoniecRAM, "RAM ", "FLASH ") & Nr & ": " & BitConverter.ToString(o, 0, 23)
+                Opis = "zdarzenie " & If(r(2) = &H58, "RAM ", "FLASH ") & Nr & ": " & BitConverter.ToString(o, 0, 23)
                 Return o
             Case &H3
                 Array.Copy(r, 9, NowyAdres, 0, 4)

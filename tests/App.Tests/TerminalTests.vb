@@ -1,0 +1,172 @@
+Imports ADODB
+
+Public Class TerminalTests
+    ' Starts the terminal stand-in at 127.0.0.2:1007 (the program binds port 1007 on all addresses).
+    Friend Shared Function Terminal(Model As String, Optional Zdarzenia As String = "") As Process
+        Dim exe = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/Terminal/bin/Debug/net48/Terminal.exe"))
+        IO.File.WriteAllText("zdarzenia.txt", Zdarzenia)
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 127.0.0.2 1007 " & Model & " zdarzenia.txt") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        p.StandardOutput.ReadLine()
+        Return p
+    End Function
+
+    ' Konfiguracja opened after the start, with one terminal added through Dodaj linie and Zapisz.
+    Friend Shared Function Konfiguracja(Optional Adres As String = "127.0.0.2") As Konfiguracja
+        NowaBaza()
+        Uruchom().Close()
+        Dim k As New Konfiguracja
+        k.Show()
+        DodajLinie(k, "Brama", Adres)
+        Return k
+    End Function
+
+    Private Shared Sub DodajLinie(k As Konfiguracja, Nazwa As String, Adres As String)
+        k.Klawisz_Dodaj_linie.PerformClick()
+        k.Nazwa_urzadzenia.Text = Nazwa
+        k.txt_IP.Text = Adres
+        k.Klawisz_Zapisz.PerformClick()
+    End Sub
+
+    Private Shared Sub KliknijWiersz(k As Konfiguracja)
+        k.Parametr.CurrentCell = k.Parametr.Rows(0).Cells(0)
+        GetType(Konfiguracja).GetMethod("Parametr_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(k, {k.Parametr, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub DodanyTerminalMaBrameIKolumneOstatniUsuniety()
+        Dim k = Konfiguracja()
+        DodajLinie(k, "Magazyn", "127.0.0.5")
+        Assert.Equal("Magazyn", k.Parametr.Rows(1).Cells("Nazwa").Value)
+        Dim con As New ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New RecordsetClass
+        rs.Open("SELECT * FROM gate WHERE [Num] LIKE '1'", con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+        Assert.Equal("127.0.0.5", rs.Fields("Adres").Value)
+        rs.Close()
+        rs.Open("SELECT [L1] FROM zaloga", con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+        Assert.Equal(1, rs.State)
+        rs.Close()
+        con.Close()
+        k.Klawisz_usun_linie.PerformClick()
+        Assert.Equal(1, k.Parametr.RowCount)
+        k.Close()
+    End Sub
+
+    <Fact>
+    Public Sub WierszPokazujeModelIZapisaneParametry()
+        Dim t = Terminal("E1")
+        Try
+            Dim k = Konfiguracja()
+            KliknijWiersz(k)
+            Assert.Equal("DS-2410", k.Parametr.Rows(0).Cells("Urzadzenie").Value)
+            Assert.True(k.Frame2410.Visible)
+            Assert.False(k.DS2410_nieuprawnione.Checked)
+            k.DS2410_nieuprawnione.Checked = True
+            k.txt2410_IP1.Text = "10"
+            k.Klawisz_Zapisz.PerformClick()
+            k.Close()
+            k = New Konfiguracja
+            k.Show()
+            KliknijWiersz(k)
+            Assert.True(k.DS2410_nieuprawnione.Checked)
+            Assert.Equal("10", k.txt2410_IP1.Text)
+            SaveSetting("Zalvanix", "Properties", "AdresPROG", "127.0.0.2")
+            k.Klawisz_Zmien_IP.PerformClick()
+            Assert.Contains("Polecenie zostało wykonane", Komunikaty)
+            k.Close()
+        Finally
+            t.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UstawiaWybranyCzasIZegarKomputera()
+        Dim t = Terminal("E3")
+        Try
+            Dim k = Konfiguracja()
+            KliknijWiersz(k)
+            k.Taka_data.Value = New Date(2021, 5, 3)
+            k.Klawisz_Ustaw_ten_czas.PerformClick()
+            KliknijWiersz(k)
+            Assert.Equal("03-05-2021", k.Parametr.Rows(0).Cells("Data").Value)
+            Assert.Equal("23:58", k.Parametr.Rows(0).Cells("Godzina").Value)
+            k.Klawisz_Ustaw_czas.PerformClick()
+            Assert.Equal(Format(Now, "dd-MM-yyyy"), k.Parametr.Rows(0).Cells("Data").Value)
+            k.Close()
+        Finally
+            t.Kill()
+        End Try
+    End Sub
+
+    ' Runs Sprawdź wszystkie in Zdarzenia and returns a cell of the first row.
+    Private Shared Function Sprawdz(Kolumna As String) As Object
+        Dim z As New Zdarzenia
+        z.Show()
+        z.Klawisz_Sprawdz.PerformClick()
+        Sprawdz = z.Parametr.Rows(0).Cells(Kolumna).Value
+        z.Close()
+    End Function
+
+    <Fact>
+    Public Sub KasujeKartyIZdarzenia()
+        Dim t = Terminal("E2F", "2024-03-15 07:45 0012AB34 00" & vbLf & "F 2024-03-14 16:00 0012AB34 01")
+        Try
+            Dim k = Konfiguracja()
+            KliknijWiersz(k)
+            Assert.Equal("2", Sprawdz("Zdarzen"))
+            k.DS2420_kasowanie_kart.PerformClick()
+            Assert.Contains("Polecenie wykonane", Komunikaty)
+            k.DS2420_kasowanie_zdarzen.PerformClick()
+            Assert.Equal("0", Sprawdz("Zdarzen"))
+            k.Close()
+        Finally
+            t.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CzytaZdarzeniaDoRptxtIKasujeTerminal()
+        Dim Plik = ""
+        For i = 0 To 15
+            Plik &= "F 2024-03-14 16:" & Format(i, "00") & " 0012AB34 01" & vbLf
+        Next
+        Dim t = Terminal("E3F", Plik & "2024-03-15 07:45 0012AB34 00 1" & vbLf & "2024-03-15 15:50 00C0FFEE 01")
+        Try
+            Dim k = Konfiguracja()
+            KliknijWiersz(k)
+            k.Close()
+            Dim z As New Zdarzenia
+            z.Show()
+            z.Klawisz_Czytaj.PerformClick()
+            Dim Zapisane = IO.File.ReadAllLines(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt")
+            Assert.Equal(18, Zapisane.Length)
+            Assert.StartsWith("ECE3000000010012AB3400000024031507450000", Zapisane(0))
+            Assert.Equal("OK", z.Parametr.Rows(0).Cells("Status").Value)
+            Assert.Equal("0", z.Parametr.Rows(0).Cells("Zdarzen").Value)
+            z.Close()
+        Finally
+            t.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TerminalBezOdpowiedziMaBlad()
+        ' Nothing answers at 127.0.0.3 (a bound socket, so the program does not hear its own frames).
+        Dim Gluchy As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse("127.0.0.3"), 1007))
+        Try
+            Dim k = Konfiguracja("127.0.0.3")
+            k.Close()
+            Dim con As New ConnectionClass
+            con.Open(string_bazy)
+            Dim rs As New RecordsetClass
+            rs.Open("gate", con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+            rs.Fields("Typ").Value = "E3"
+            rs.Update()
+            rs.Close()
+            con.Close()
+            Assert.Equal("ERR", Sprawdz("Status"))
+        Finally
+            Gluchy.Close()
+        End Try
+    End Sub
+End Class
