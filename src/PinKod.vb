@@ -26,7 +26,7 @@ Public Class PinKod
         ' The reader type decides where the port setting comes from. Type 0 has no reader port;
         ' type 3 reads PortCz.
         RodzajCzytnika = GetSetting(My.Application.Info.Title, "Properties", "RodzajCzytnika", "")
-        PortUSB = GetSetting(My.Application.Info.Title, "Properties", "PortUSB", "")
+        PortUSB = GetSetting(My.Application.Info.Title, "Properties", "PortCz", "")
 
         If RodzajCzytnika = "0" Then
             CzytnikKart = Nothing

@@ -2,7 +2,7 @@ Imports ADODB
 
 Public Class TerminalTests
     ' Starts the terminal stand-in at 127.0.0.2:1007 (the program binds port 1007 on all addresses).
-    Friend Shared Function Terminal(Model As String, Optional Zdarzenia As String = "") As Process
+    Private Shared Function Terminal(Model As String, Optional Zdarzenia As String = "") As Process
         Dim exe = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/Terminal/bin/Debug/net48/Terminal.exe"))
         IO.File.WriteAllText("zdarzenia.txt", Zdarzenia)
         Dim p = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 127.0.0.2 1007 " & Model & " zdarzenia.txt") With {.UseShellExecute = False, .RedirectStandardOutput = True})
@@ -11,7 +11,7 @@ Public Class TerminalTests
     End Function
 
     ' Konfiguracja opened after the start, with one terminal added through Dodaj linie and Zapisz.
-    Friend Shared Function Konfiguracja(Optional Adres As String = "127.0.0.2") As Konfiguracja
+    Private Shared Function Konfiguracja(Optional Adres As String = "127.0.0.2") As Konfiguracja
         NowaBaza()
         Uruchom().Close()
         Dim k As New Konfiguracja
