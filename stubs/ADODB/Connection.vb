@@ -12,7 +12,7 @@ Public Class Connection
     End Property
 
     ' SQLOLEDB: one file per server and catalog in folder RCP_DATA (default: current folder), made when missing.
-    ' Jet .mdb: the Data Source itself, as the program names it (the same literal path its own file calls use); it must exist.
+    ' Jet .mdb and Excel 8.0 .xls: the Data Source itself, as the program names it (the same literal path its own file calls use); it must exist.
     Public Sub Open(Optional ConnectionString As String = "", Optional UserID As String = "", Optional Password As String = "", Optional Options As Integer = -1)
         If Dostawca IsNot Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is open.")
         Dim b As New DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
@@ -25,9 +25,10 @@ Public Class Connection
             Dostawca = New SqliteProvider(Path.Combine(Folder, Zrodlo.Replace("\", "_").Replace("/", "_") & "_" & Wartosc("Initial Catalog") & ".sqlite"), False)
         ElseIf Wartosc("Provider").StartsWith("Microsoft.Jet.OLEDB", StringComparison.OrdinalIgnoreCase) Then
             If Wartosc("Extended Properties").IndexOf("Excel", StringComparison.OrdinalIgnoreCase) >= 0 Then
-                Throw New NotSupportedException("No provider for Excel files.")
+                Dostawca = New ExcelProvider(Zrodlo)
+            Else
+                Dostawca = New SqliteProvider(Zrodlo, True)
             End If
-            Dostawca = New SqliteProvider(Zrodlo, True)
         Else
             Throw New ArgumentException("Provider cannot be found: " & Wartosc("Provider"))
         End If

@@ -7,6 +7,8 @@ Public Module Pomoc
     ' The answer given to the next message boxes.
     Public Odpowiedz As DialogResult = DialogResult.OK
     Private WithEvents Zamykacz As New Timer With {.Interval = 50}
+    ' Called with a message box's text before it is answered (NowaBaza clears it).
+    Public PrzedOdpowiedzia As Action(Of String)
 
     ' An empty folder as current directory and database folder (RCP_DATA), with this computer saved as the server.
     Public Function NowaBaza() As String
@@ -18,6 +20,7 @@ Public Module Pomoc
         SaveSetting("Zalvanix", "Properties", "zalvanixSQL", "")
         Komunikaty.Clear()
         Odpowiedz = DialogResult.OK
+        PrzedOdpowiedzia = Nothing
         Zamykacz.Start()
         Return folder
     End Function
@@ -45,6 +48,7 @@ Public Module Pomoc
         For Each f As Form In Application.OpenForms
             If f.GetType().Name = "MessageBoxForm" Then
                 Komunikaty.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                If PrzedOdpowiedzia IsNot Nothing Then PrzedOdpowiedzia(Komunikaty.Last())
                 f.DialogResult = Odpowiedz
                 Exit For
             End If

@@ -1,0 +1,132 @@
+Imports ADODB
+Imports NPOI.HSSF.UserModel
+
+Public Class ExcelTests
+    ' A fresh database, Wz.xls where the program looks for it (CurrentDirectory & "\Wz.xls", literal under Mono), one start.
+    Private Shared Sub Przygotuj()
+        NowaBaza()
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Wz.xls"), Environment.CurrentDirectory & "\Wz.xls")
+        Uruchom().Close()
+    End Sub
+
+    ' A row of a table: column name, value, column name, value...
+    Private Shared Sub Wpisz(Tabela As String, ParamArray Pola As String())
+        Dim con As New ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New RecordsetClass
+        rs.Open(Tabela, con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        rs.AddNew()
+        For i = 0 To Pola.Length - 1 Step 2
+            rs.Fields(Pola(i)).Value = Pola(i + 1)
+        Next
+        rs.Close()
+        con.Close()
+    End Sub
+
+    Private Shared Function Pracownicy() As List(Of String)
+        Dim con As New ConnectionClass, Lista As New List(Of String)
+        con.Open(string_bazy)
+        Dim rs As New RecordsetClass
+        rs.Open("SELECT * FROM zaloga ORDER BY Lp", con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+        Do Until rs.EOF
+            Lista.Add(rs("KodExportu").Value & "|" & rs("Nazwisko").Value & "|" & rs("Imie").Value & "|" & rs("Dzial").Value & "|" & rs("NumKarty").Value)
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        con.Close()
+        Return Lista
+    End Function
+
+    ' The sheet Arkusz1 read with NPOI: its rows that hold anything, the first Kolumn cells joined by "|".
+    Private Shared Function Wiersze(Plik As String, Kolumn As Integer) As String()
+        Using f = IO.File.OpenRead(Plik)
+            Dim s = New HSSFWorkbook(f).GetSheet("Arkusz1")
+            Return Enumerable.Range(0, s.LastRowNum + 1).Select(Function(r) s.GetRow(r)).Where(Function(w) w IsNot Nothing AndAlso w.PhysicalNumberOfCells > 0) _
+                .Select(Function(w) String.Join("|", Enumerable.Range(0, Kolumn).Select(Function(k) If(w.GetCell(k) Is Nothing, "", w.GetCell(k).ToString())))).ToArray()
+        End Using
+    End Function
+
+    Private Shared Function OtworzZaloge() As Zaloga
+        Dim z As New Zaloga
+        z.Show()
+        Assert.True(Czekaj(Function() Not z.Timer_otwieranie_formy.Enabled))
+        Return z
+    End Function
+
+    Private Shared Sub DodajDwoch()
+        Wpisz("zaloga", "KodExportu", "K1", "Nazwisko", "Kowalski", "Imie", "Jan", "Dzial", "Biuro", "NumKarty", "0A1B2C3D")
+        Wpisz("zaloga", "KodExportu", "K2", "Nazwisko", "Nowak", "Imie", "Anna", "Dzial", "Magazyn", "NumKarty", "11223344")
+    End Sub
+
+    <Fact>
+    Public Sub EksportZapisujePracownikowDoXls()
+        Przygotuj()
+        DodajDwoch()
+        Dim z = OtworzZaloge()
+        Assert.True(z.Klawisz_Export.Visible)
+        z.Klawisz_Export.PerformClick()
+        z.Close()
+        Assert.Equal({"KodExportu|KodPracownika|Nazwisko|Imie|Dzial|NumKarty", "K1|S10001|Kowalski|Jan|Biuro|0A1B2C3D", "K2|S10002|Nowak|Anna|Magazyn|11223344"},
+                     Wiersze(FolderPlikow & "\Pracownicy.xls", 6))
+    End Sub
+
+    <Fact>
+    Public Sub ImportWpisujeTychSamychPracownikow()
+        Przygotuj()
+        DodajDwoch()
+        Dim z = OtworzZaloge()
+        z.Klawisz_Export.PerformClick()
+        z.Close()
+        Dim Plik = IO.Path.GetFullPath(FolderPlikow & "\Pracownicy.xls"), Przed = Pracownicy()
+        Przygotuj()
+        IO.File.Copy(Plik, FolderPlikow & "\Pracownicy.xls")
+        z = OtworzZaloge()
+        Odpowiedz = DialogResult.Yes
+        ' The import ends with End (the program stops): the test stops the routine at the message box before it,
+        ' from a timer of its own (a timer aborted in its Tick ticks no more).
+        Dim Stoper As New Timer With {.Interval = 1}
+        AddHandler Stoper.Tick, Sub() Threading.Thread.CurrentThread.Abort()
+        PrzedOdpowiedzia = Sub(t) If t.StartsWith("dane zostały zaimportowane") Then Odpowiedz = DialogResult.None : Stoper.Start()
+        Try
+            z.Klawisz_Import.PerformClick()
+        Catch ex As Threading.ThreadAbortException
+            Threading.Thread.ResetAbort()
+        End Try
+        Stoper.Dispose()
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name = "MessageBoxForm").ToList()
+            f.Dispose()
+        Next
+        z.Close()
+        Assert.Equal(Przed, Pracownicy())
+    End Sub
+
+    <Fact>
+    Public Sub ImportOdmawiaGdyZalogaMaWiersze()
+        Przygotuj()
+        Wpisz("zaloga", "Nazwisko", "Kowalski", "Imie", "Jan", "DataZwol", "2024-01-31")
+        IO.File.Copy(Environment.CurrentDirectory & "\Wz.xls", FolderPlikow & "\Pracownicy.xls")
+        Dim z = OtworzZaloge()
+        Odpowiedz = DialogResult.Yes
+        z.Klawisz_Import.PerformClick()
+        z.Close()
+        Assert.Contains("Nie można importować ponieważ do programu są już wpisane dane pracowników.", Komunikaty)
+        Assert.Single(Pracownicy())
+    End Sub
+
+    <Fact>
+    Public Sub ListaObecnosciEksportujeDzien()
+        Przygotuj()
+        Wpisz("zaloga", "Nazwisko", "Kowalski", "Imie", "Jan", "Dzial", "Biuro", "RCP", "tak")
+        Wpisz("Fil2010", "Autonumer", "1", "Data", Date.Today.ToString("yyyy-MM-dd"), "Zdarz1", "073010", "Zdarz2", "153020")
+        Dim l As New ListaOb
+        l.Show()
+        l.ch_wszyscy_pracownicy.Checked = True
+        l.Klawisz_Szukaj.PerformClick()
+        Dim Plik = IO.Path.Combine(Environment.CurrentDirectory, "lista.xls")
+        ' The path the save dialog of Klawisz_Export would give.
+        GetType(ListaOb).GetField("Scieszka_do_XLS", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(l, Plik)
+        GetType(ListaOb).GetMethod("Eksport_danych", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, Nothing)
+        l.Close()
+        Assert.Equal({"Nazwisko_Imię|Nieobecność|Zapis_1|Zapis_2|Zapis_3", "Kowalski Jan||07:30we|15:30wy|"}, Wiersze(Plik, 5))
+    End Sub
+End Class
