@@ -48,7 +48,7 @@ Public Module Pomoc
     End Function
 
     Private Sub Zamykacz_Tick(sender As Object, e As EventArgs) Handles Zamykacz.Tick
-        For Each f As Form In Application.OpenForms
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If f.GetType().Name = "MessageBoxForm" Then
                 Komunikaty.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 If PrzedOdpowiedzia IsNot Nothing Then PrzedOdpowiedzia(Komunikaty.Last())
