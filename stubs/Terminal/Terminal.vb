@@ -166,7 +166,7 @@ Module Terminal
         Next
     End Sub
 
-    ' CRC jak LICZENIE_CCITT_ZALVANIX: wielomian 1021, start FFFF, bajty 1-23 i dwa bajty zerowe.
+    ' CRC jak LICZENIE_CCITT_* programu: wielomian 1021, start FFFF, bajty 1-23 i dwa bajty zerowe.
     Function CCITT(ByVal r() As Byte) As Integer
         Dim c As Integer = &HFFFF
         For i As Integer = 0 To 24
