@@ -9,20 +9,6 @@ Public Class ExcelTests
         Uruchom().Close()
     End Sub
 
-    ' A row of a table: column name, value, column name, value...
-    Private Shared Sub Wpisz(Tabela As String, ParamArray Pola As String())
-        Dim con As New ConnectionClass
-        con.Open(string_bazy)
-        Dim rs As New RecordsetClass
-        rs.Open(Tabela, con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i = 0 To Pola.Length - 1 Step 2
-            rs.Fields(Pola(i)).Value = Pola(i + 1)
-        Next
-        rs.Close()
-        con.Close()
-    End Sub
-
     Private Shared Function Pracownicy() As List(Of String)
         Dim con As New ConnectionClass, Lista As New List(Of String)
         con.Open(string_bazy)

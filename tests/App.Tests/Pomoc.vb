@@ -28,6 +28,21 @@ Public Module Pomoc
         Return folder
     End Function
 
+    ' A row written straight into a table (field, value, field, value...).
+    Public Sub Wpisz(Tabela As String, ParamArray Pola() As String)
+        Dim con As New ADODB.ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New ADODB.RecordsetClass
+        rs.Open(Tabela, con, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        rs.AddNew()
+        For i = 0 To Pola.Length - 1 Step 2
+            rs.Fields(Pola(i)).Value = Pola(i + 1)
+        Next
+        rs.Update()
+        rs.Close()
+        con.Close()
+    End Sub
+
     ' Runs the message loop until the condition holds or the time runs out.
     Public Function Czekaj(Warunek As Func(Of Boolean), Optional ms As Integer = 20000) As Boolean
         Dim Koniec = Date.Now.AddMilliseconds(ms)

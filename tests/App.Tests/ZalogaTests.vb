@@ -25,21 +25,6 @@ Public Class ZalogaTests
         Assert.True(Czekaj(Function() Not z.Timer_otwieranie_formy.Enabled))
     End Sub
 
-    ' A row written straight into a table (field, value, field, value...).
-    Private Shared Sub Dodaj(Tabela As String, ParamArray Pola() As String)
-        Dim con As New ConnectionClass
-        con.Open(string_bazy)
-        Dim rs As New RecordsetClass
-        rs.Open(Tabela, con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        For i = 0 To Pola.Length - 1 Step 2
-            rs.Fields(Pola(i)).Value = Pola(i + 1)
-        Next
-        rs.Update()
-        rs.Close()
-        con.Close()
-    End Sub
-
     ' A field of the first row the query gives (or its row count); the values go in as parameters.
     Private Shared Function Pole(Nazwa As String, Sql As String, ParamArray Wartosci() As String) As Object
         Dim k As New Command With {.ActiveConnection = New ConnectionClass, .CommandText = Sql}
@@ -65,7 +50,7 @@ Public Class ZalogaTests
     Public Sub NowyPracownikDostajeRokDniZGodzinamiSzablonu()
         NowaBaza()
         Uruchom().Close()
-        Dodaj("szablony", "Sz_Nazwa", "Dzienna", "Sz_Progr", "Szab", "Sz_Ktory", "1", "Sz_PierwszyDzienSzablonu", "2020-01-01", "Sz_Rozp", "07:00", "Sz_Zak", "15:00", "Sz_Nomin", "8:00", "Sz_PracaCiagla", "-1")
+        Wpisz("szablony", "Sz_Nazwa", "Dzienna", "Sz_Progr", "Szab", "Sz_Ktory", "1", "Sz_PierwszyDzienSzablonu", "2020-01-01", "Sz_Rozp", "07:00", "Sz_Zak", "15:00", "Sz_Nomin", "8:00", "Sz_PracaCiagla", "-1")
         Dim z = Otworz()
         z.Klawisz_Nowy_pracownik.PerformClick()
         z.txtNazwisko.Text = "Nowak"
@@ -137,9 +122,9 @@ Public Class ZalogaTests
     Public Sub KartyWpisaneDoTerminalaSaOdczytaneTakSamo()
         NowaBaza()
         Uruchom().Close()
-        Dodaj("zaloga", "Nazwisko", "Kowalski", "RCP", "tak", "NumKarty", "00AB12CD")
-        Dodaj("zaloga", "Nazwisko", "Nowak", "RCP", "tak", "NumKarty", "1234ABCD")
-        Dodaj("gate", "Num", "0", "Nazwa", "Wejście", "Typ", "E3", "Adres", "127.0.0.2", "Port", "1007")
+        Wpisz("zaloga", "Nazwisko", "Kowalski", "RCP", "tak", "NumKarty", "00AB12CD")
+        Wpisz("zaloga", "Nazwisko", "Nowak", "RCP", "tak", "NumKarty", "1234ABCD")
+        Wpisz("gate", "Num", "0", "Nazwa", "Wejście", "Typ", "E3", "Adres", "127.0.0.2", "Port", "1007")
         Dim Terminal = Program("mono", Repo & "/stubs/Terminal/bin/Debug/net48/Terminal.exe 127.0.0.2 1007 E3")
         Try
             Dim z = Otworz()
