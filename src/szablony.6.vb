@@ -133,6 +133,8 @@ dalej14:        RsAdotabela.Update()
 
         RsAdotabela.Close()
         ADO.Close()
+        Harmonogram_Nazwa = txtNazwaHarmonogramu.Text
+        Call Wpisywanie_Harmonogramu_miesiecznego_wszystkim_pracownikom()
 
         ' The name list is reloaded so the new schedule appears in it. The editor is then cleared
         ' for the next schedule.
@@ -191,33 +193,36 @@ dalej14:        RsAdotabela.Update()
             RsAdotabela2.ActiveConnection = ADO
             ' The index is set before Open, with a keyset cursor (1) and optimistic locking (3).
             RsAdotabela2.Index = "FIL2010AutonumerData" : RsAdotabela2.Open(strSQL, ADO, 1, 3)
-            RsAdotabela2("Sz_Nazwa").Value = Harmonogram_Nazwa
-            RsAdotabela2("Sz_Ktory").Value = RsAdotabela("Sz_Ktory").Value
-            RsAdotabela2("Sz_Rozp").Value = RsAdotabela("Sz_Rozp").Value
-            RsAdotabela2("Sz_RozpN").Value = RsAdotabela("Sz_RozpN").Value
-            RsAdotabela2("Sz_ZakN").Value = RsAdotabela("Sz_ZakN").Value
-            RsAdotabela2("Sz_Zak").Value = RsAdotabela("Sz_Zak").Value
-            RsAdotabela2("Sz_RozpT").Value = RsAdotabela("Sz_RozpT").Value
-            RsAdotabela2("Sz_ZakT").Value = RsAdotabela("Sz_ZakT").Value
-            RsAdotabela2("Sz_Nomin").Value = RsAdotabela("Sz_Nomin").Value
-            ' The "A" prefix means an empty nominal value gives exactly "A". For example, a
-            ' nominal of "8" gives "A8", which sets the nominal-day count to "1", while an empty
-            ' nominal leaves it empty.
-            Dim nominalne As String = "A" & RsAdotabela("Sz_Nomin").Value
-            If nominalne = "A" Then RsAdotabela2("Sz_NomDni").Value = "" : GoTo dalej13
-            RsAdotabela2("Sz_NomDni").Value = "1"
-dalej13:    RsAdotabela2("Sz_Niedziele").Value = RsAdotabela("Sz_Niedziele").Value
-            RsAdotabela2("Sz_Dodatkowe").Value = RsAdotabela("Sz_Dodatkowe").Value
-            RsAdotabela2("Sz_Nocne").Value = RsAdotabela("Sz_Nocne").Value
-            RsAdotabela2("Sz_Dyzur").Value = RsAdotabela("Sz_Dyzur").Value
-            ' Code 99 stays on the day record so the next copy of this schedule finds it again.
-            RsAdotabela2("Sz_KodSzabl").Value = "99"
+            While Not RsAdotabela2.EOF
+                RsAdotabela2("Sz_Nazwa").Value = Harmonogram_Nazwa
+                RsAdotabela2("Sz_Ktory").Value = RsAdotabela("Sz_Ktory").Value
+                RsAdotabela2("Sz_Rozp").Value = RsAdotabela("Sz_Rozp").Value
+                RsAdotabela2("Sz_RozpN").Value = RsAdotabela("Sz_RozpN").Value
+                RsAdotabela2("Sz_ZakN").Value = RsAdotabela("Sz_ZakN").Value
+                RsAdotabela2("Sz_Zak").Value = RsAdotabela("Sz_Zak").Value
+                RsAdotabela2("Sz_RozpT").Value = RsAdotabela("Sz_RozpT").Value
+                RsAdotabela2("Sz_ZakT").Value = RsAdotabela("Sz_ZakT").Value
+                RsAdotabela2("Sz_Nomin").Value = RsAdotabela("Sz_Nomin").Value
+                ' The "A" prefix means an empty nominal value gives exactly "A". For example, a
+                ' nominal of "8" gives "A8", which sets the nominal-day count to "1", while an empty
+                ' nominal leaves it empty.
+                Dim nominalne As String = "A" & RsAdotabela("Sz_Nomin").Value
+                If nominalne = "A" Then RsAdotabela2("Sz_NomDni").Value = "" : GoTo dalej13
+                RsAdotabela2("Sz_NomDni").Value = "1"
+dalej13:        RsAdotabela2("Sz_Niedziele").Value = RsAdotabela("Sz_Niedziele").Value
+                RsAdotabela2("Sz_Dodatkowe").Value = RsAdotabela("Sz_Dodatkowe").Value
+                RsAdotabela2("Sz_Nocne").Value = RsAdotabela("Sz_Nocne").Value
+                RsAdotabela2("Sz_Dyzur").Value = RsAdotabela("Sz_Dyzur").Value
+                ' Code 99 stays on the day record so the next copy of this schedule finds it again.
+                RsAdotabela2("Sz_KodSzabl").Value = "99"
 
-            RsAdotabela2("Sz_Nadl").Value = RsAdotabela("Sz_Nadl").Value
-            RsAdotabela2("Sz_Nadl50").Value = RsAdotabela("Sz_Nadl50").Value
-            RsAdotabela2("Sz_Nadl100").Value = RsAdotabela("Sz_Nadl100").Value
+                RsAdotabela2("Sz_Nadl").Value = RsAdotabela("Sz_Nadl").Value
+                RsAdotabela2("Sz_Nadl50").Value = RsAdotabela("Sz_Nadl50").Value
+                RsAdotabela2("Sz_Nadl100").Value = RsAdotabela("Sz_Nadl100").Value
 
-            RsAdotabela2.Update()
+                RsAdotabela2.Update()
+                RsAdotabela2.MoveNext()
+            End While
             RsAdotabela2.Close()
 
             RsAdotabela.MoveNext()

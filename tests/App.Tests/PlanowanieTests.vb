@@ -85,7 +85,7 @@ Public Class PlanowanieTests
 
     <Fact>
     Public Sub HarmonogramDodanyZapisanyIZmieniony()
-        Baza()
+        Baza("", "")
         Dim f As New Szablony, Dzis = Date.Today, Dni = Date.DaysInMonth(Dzis.Year, Dzis.Month)
         f.Show()
         f.Zakladki.SelectedTab = f.tab_Harmonogramy
@@ -103,7 +103,11 @@ Public Class PlanowanieTests
         Assert.Equal("8:00", Dzien.Cells("H_Nomin").Value)
         Assert.False(Dzien.ReadOnly)
         Dzien.Cells("H_Nomin").Value = "7:00"
+        ' Both employees hold the schedule today, their day rows marked as Zaloga's Harmonogram choice marks them.
+        Dim Data = Format(Dzis, "yyyy-MM-dd")
+        Wiersze("Fil2010", Sub(rs) If rs.Fields("Data").Value = Data Then rs.Fields("Sz_Nazwa").Value = "Plan" : rs.Fields("Sz_KodSzabl").Value = "99" : rs.Update())
         f.Klawisz_Zapisz_Harmonogram.PerformClick()
+        Assert.Equal("7:00 7:00", Pole("1", Data, "Sz_Nomin") & " " & Pole("2", Data, "Sz_Nomin"))
         Dim Zapisane As New List(Of String)
         Wiersze("SELECT * FROM szablony WHERE [Sz_Nazwa] = 'Plan' AND [Sz_Progr] = 'Harm' ORDER BY Lp", Sub(rs) Zapisane.Add(rs.Fields("Sz_PierwszyDzienSzablonu").Value & " " & rs.Fields("Sz_Nomin").Value))
         Assert.Equal(Dni, Zapisane.Count)
