@@ -1254,10 +1254,9 @@ Partial Public Class Start
                     rs = New ADODB.RecordsetClass
                     rs.ActiveConnection = con
                     rs.Open(power6, con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
-                    ' A template is applied only when its name matches exactly one row in
-                    ' szablony. Powinien_byc_tu_ktory is taken from that count, so it is 1 here
-                    ' and the offset a below always comes out as 0.
-                    If rs.RecordCount = "1" Then
+                    ' A template is applied when its name has rows in szablony; their count
+                    ' is the cycle Powinien_byc_tu_ktory, as in Ustawienia's database check.
+                    If rs.RecordCount > 0 Then
                         Data_pierwszego_dnia_szablonu = "A" & rs.Fields("Sz_PierwszyDzienSzablonu").Value
                         If Len(Data_pierwszego_dnia_szablonu) > 1 Then
                             Kiedy_rozpocznie = rs.Fields("Sz_PierwszyDzienSzablonu").Value

@@ -54,6 +54,32 @@ Public Class StartTests
         f.TimerPinKod.Enabled = False
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub StartWpisujeSzablonSiedmiuDniDoNowychWierszy()
+        NowaBaza()
+        Uruchom().Close()
+        Wpisz("zaloga", "Nazwisko", "Nowak", "Dzial", "Biuro", "RCP", "tak", "Szablon", "Tydzien")
+        For d = 1 To 7
+            Wpisz("szablony", "Sz_Nazwa", "Tydzien", "Sz_Ktory", CStr(d), "Sz_Nomin", d & ":00", "Sz_PierwszyDzienSzablonu", "2020-01-01")
+        Next
+        Uruchom().Close()
+        Dim con As New ConnectionClass
+        con.Open(string_bazy)
+        Dim rs As New RecordsetClass, Dni = 0
+        rs.Open("Fil2010", con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+        Do Until rs.EOF
+            Dim Data As String = rs.Fields("Data").Value
+            If Not Data.EndsWith("xx") Then
+                Assert.Equal(Data & " " & ((CDate(Data) - #1/1/2020#).Days Mod 7 + 1) & ":00", Data & " " & rs.Fields("Sz_Nomin").Value)
+                Dni += 1
+            End If
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        con.Close()
+        Assert.True(Dni >= 365)
+    End Sub
 End Class
 
 Public Class MenuTests
