@@ -181,9 +181,9 @@ Partial Public Class Start
         rekordy.Fields("PinKod").Value = SzyfrowaniePin(TextNowyPin.Text)
         rekordy.Update()
         rekordy.Close()
+        Autonumer = "999999"
 Wyjscie:
         baza_danych.Close()
-        Autonumer = "999999"
         ZapiszPIN_prosze_czekac.Visible = False
     End Sub
 

@@ -60,12 +60,22 @@ Public Class PinListaKartaTests
         f.TextPin.Text = Tymczasowy
         f.Klawisz_Czytaj_Pin.PerformClick()
         Assert.True(f.RamkaNowyPin.Visible)
+        ' Kowalski's PIN is refused; the retry saves the new PIN for the same employee.
+        f.TextNowyPin.Text = "9876" : f.TextPowtorzPin.Text = "9876"
+        f.Klawisz_Zapisz_Pin.PerformClick()
+        Assert.Contains("Pin powtarza się, proszę wprowadzić inny", Komunikaty)
         f.TextNowyPin.Text = "4321" : f.TextPowtorzPin.Text = "4321"
         f.Klawisz_Zapisz_Pin.PerformClick()
         Assert.False(f.RamkaNowyPin.Visible)
         Assert.Equal("zalogowany: Nowak Jan", f.NapisZalogowany.Text)
         Assert.False(f.Klawisz_Zaloga.Enabled)
         Assert.True(f.Klawisz_Lista_obecnosci.Enabled)
+        f.TimerPinKod.Enabled = False
+        f.Close()
+        f = Uruchom()
+        f.TextPin.Text = "4321"
+        f.Klawisz_Czytaj_Pin.PerformClick()
+        Assert.Equal("zalogowany: Nowak Jan", f.NapisZalogowany.Text)
         f.TimerPinKod.Enabled = False
         f.Close()
     End Sub
