@@ -43,9 +43,8 @@ Partial Public Class Zdarzenia
             Sleep(300)
 
             Analiza_odczytanych_zdarzen()
-            
+            MsgBox("Dane zostały zaimportowane", MsgBoxStyle.Information, "Zalvanix")
         End If
-        MsgBox("Dane zostały zaimportowane", MsgBoxStyle.Information, "Zalvanix")
     End Sub
 
 End Class

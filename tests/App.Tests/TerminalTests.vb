@@ -150,6 +150,19 @@ Public Class TerminalTests
     End Sub
 
     <Fact>
+    Public Sub ImportTrxPrzerwanyNieMowiOImporcie()
+        NowaBaza()
+        Uruchom().Close()
+        ' Mono's form of the file dialog, closed unanswered.
+        DoZamkniecia.Add("DialogForm")
+        Dim z As New Zdarzenia
+        z.Show()
+        z.Klawisz_Import.PerformClick()
+        z.Close()
+        Assert.Equal({"okno:DialogForm"}, Komunikaty.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub TerminalBezOdpowiedziMaBlad()
         ' Nothing answers at 127.0.0.3 (a bound socket, so the program does not hear its own frames).
         Dim Gluchy As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse("127.0.0.3"), 1007))
