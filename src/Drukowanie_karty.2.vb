@@ -60,21 +60,14 @@ Partial Public Class Drukowanie_karty
         ' Z10025.jpg.
         NazwaZdjecia = "Z" & 10000 + Druk_karty_Kod & ".jpg"
 
-        Dim DogWyst0 As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(FolderPlikow & "\TLO\")
-        Dim DogWyst1 As Integer
-        Dim DogWyst2 As Integer
-        Dim DogWyst3 As Integer
-        Dim DogWyst4 As String
+        Dim DogWyst0 As String = Dir(FolderPlikow & "\TLO\*.*")
         TabTlo.Rows.Clear()
-        For DogWyst2 = 0 To DogWyst0.Count - 1
-            ' Strips the folder prefix so the grid lists bare file names. Mid is 1-based, so with
-            ' a 9-character prefix and a 14-character path it returns the last 5 characters. Every
-            ' returned path must begin with exactly this prefix.
-            DogWyst1 = Len(FolderPlikow & "\TLO\")
-            DogWyst3 = Len(DogWyst0(DogWyst2))
-            DogWyst4 = Mid(DogWyst0(DogWyst2), DogWyst1 + 1, DogWyst3 - DogWyst1)
-            TabTlo.Rows.Add(DogWyst4)
-        Next
+        Do While DogWyst0 <> ""
+            ' Dir gives bare file names; under Mono the whole literal name, so only the part
+            ' after the last "\" is listed.
+            TabTlo.Rows.Add(Mid(DogWyst0, InStrRev(DogWyst0, "\") + 1))
+            DogWyst0 = Dir()
+        Loop
 
         Wczytywanie_parametrow_drukowania()
 

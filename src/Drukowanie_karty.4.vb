@@ -10,13 +10,13 @@ Partial Public Class Drukowanie_karty
         frmPobierz.Enabled = True
         ' The open dialog can change the current directory, so the starting folder is kept for the
         ' ChDir below.
-        Dim FolderStartowy As String = FolderPlikow
+        Dim FolderStartowy As String = My.Computer.FileSystem.CurrentDirectory
         Dim PlikWybrany As String = "brak"
         Refresh()
         Refresh()
         Otworz_zdjecia.ShowDialog()
         PlikWybrany = Otworz_zdjecia.FileName
-        ChDir(FolderStartowy) ' przywracam ustawiony folder BAZY
+        ChDir(FolderStartowy) ' przywracam folder startowy
         If PlikWybrany <> "brak" Then
             Dim obraz As Bitmap = Image.FromFile(PlikWybrany)
             Zdjecie.Image = obraz

@@ -87,11 +87,10 @@ Partial Public Class Zaloga
                     Wpisywany_blad.Text = Wpisywany_blad.Text + 1
                     Wpisywany_blad.BackColor = Color.Red
                     Wpisywany_blad.Refresh()
-                    ' The grid row is taken as Lp - 1, so this relies on the grid rows following
-                    ' Lp from 1 with no gaps.
-                    Me.TabelaZA.Rows.Item(Autonumer - 1).Selected = True
-                    Me.TabelaZA.Rows(Autonumer - 1).DefaultCellStyle.BackColor = Color.Red
-                    Me.TabelaZA.Rows(Autonumer - 1).Selected = False
+                    ' The row whose KodPrac is this Lp is marked (a dismissed employee has none).
+                    For Each Wiersz As DataGridViewRow In Me.TabelaZA.Rows
+                        If Wiersz.Cells("KodPrac").Value = Autonumer Then Wiersz.Selected = True : Wiersz.DefaultCellStyle.BackColor = Color.Red : Wiersz.Selected = False
+                    Next
                     Me.TabelaZA.Refresh()
                 End If
 Pomin_niezgodnosc_bo_sa_zgodne:

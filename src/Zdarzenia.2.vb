@@ -215,7 +215,7 @@ Partial Public Class Zdarzenia
                 DoOdczytaniaFlash.Text = ""
                 DoOdczytaniaFlash.Refresh()
             Else
-                DoOdczytaniaFlash.Text = (((Od21 * 256 * 256) + (Od22 * 256)) / 16)
+                DoOdczytaniaFlash.Text = (((Od21 * 256 * 256) + (Od22 * 256) + Od23) / 16)
                 DoOdczytaniaFlash.Refresh()
             End If
 

@@ -181,7 +181,7 @@ RESTART:
                 GoTo Przeskocz_odczyt_flasha
             End If
 
-            DoOdczytaniaFlash.Text = Od21 * 256 * 256 + Od22 * 16
+            DoOdczytaniaFlash.Text = (Od21 * 256 * 256 + Od22 * 256 + Od23) / 16
             DoOdczytaniaFlash.Refresh()
 
 Przeskocz_odczyt_flasha:

@@ -17,7 +17,7 @@ Partial Public Class Zdarzenia
         Tasma.Maximum = 11
         Tasma.Value = 0
         '*****************************************************************************************************************
-        Dim OdczytanychJuz, PozostaloDoOdczytania As Short
+        Dim OdczytanychJuz, PozostaloDoOdczytania As Integer
         Dim strDisp As String
         Dim Wysylane() As Byte
         Dim RemoteEndPoint As IPEndPoint
@@ -178,14 +178,14 @@ Partial Public Class Zdarzenia
                 ' sent each time.
                 If TypBR = "E1" Or TypBR = "E2" Or TypBR = "E3" Or TypBR = "E4" Then
                     ' The reader address is three bytes, HHI:HI:LO, and moves 16 per record with
-                    ' carry. For example, 0:255:240 becomes 1:0:0. Reading stops at 2:0:0, which
-                    ' is 8192 records of 16.
+                    ' carry. For example, 0:255:240 becomes 1:0:0. RAM reading stops at 2:0:0,
+                    ' which is 8192 records of 16; FLASH reading goes on to its end marker.
                     Adres_LO = Adres_LO + 16
                     If Adres_LO = 256 Then
                         Adres_HI = Adres_HI + 1 : Adres_LO = 0
                         If Adres_HI = 256 Then Adres_HHI = Adres_HHI + 1 : Adres_HI = 0
                     End If
-                    If Adres_HHI = 2 And Adres_HI = 0 And Adres_LO = 0 Then
+                    If Adres_HHI = 2 And Adres_HI = 0 And Adres_LO = 0 And Rozkaz = "58" Then
                         Exit Sub
                     End If
                 End If

@@ -48,6 +48,12 @@ Public Class ExcelTests
     Public Sub EksportZapisujePracownikowDoXls()
         Przygotuj()
         DodajDwoch()
+        ' The photo dialog of the card form first (cancelled): it must leave the current folder as it was.
+        Dim k As New Drukowanie_karty
+        k.Show()
+        DoZamkniecia.Add("DialogForm")
+        k.Klawisz_Pobierz.PerformClick()
+        k.Close()
         Dim z = OtworzZaloge()
         Assert.True(z.Klawisz_Export.Visible)
         z.Klawisz_Export.PerformClick()

@@ -136,6 +136,7 @@ Public Class PinListaKartaTests
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TLO", "zalvanix_pionowe.jpg"), FolderPlikow & "\TLO\zalvanix_pionowe.jpg")
         Dim k As New Drukowanie_karty
         k.Show()
+        Assert.Equal("zalvanix_pionowe.jpg", k.TabTlo.Rows(0).Cells(0).Value)
         k.K1.PerformClick()
         k.T1.Text = "FIRMA" : k.TextX.Text = "10" : k.TextY.Text = "5"
         k.Klawisz_Teksty_Zapisz.PerformClick()

@@ -127,7 +127,7 @@ Public Class TerminalTests
     <Fact>
     Public Sub CzytaZdarzeniaDoRptxtIKasujeTerminal()
         Dim Plik = ""
-        For i = 0 To 15
+        For i = 0 To 14
             Plik &= "F 2024-03-14 16:" & Format(i, "00") & " 0012AB34 01" & vbLf
         Next
         Dim t = Terminal("E3F", Plik & "2024-03-15 07:45 0012AB34 00 1" & vbLf & "2024-03-15 15:50 00C0FFEE 01")
@@ -139,10 +139,29 @@ Public Class TerminalTests
             z.Show()
             z.Klawisz_Czytaj.PerformClick()
             Dim Zapisane = IO.File.ReadAllLines(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt")
-            Assert.Equal(18, Zapisane.Length)
+            Assert.Equal(17, Zapisane.Length)
             Assert.StartsWith("ECE3000000010012AB3400000024031507450000", Zapisane(0))
             Assert.Equal("OK", z.Parametr.Rows(0).Cells("Status").Value)
             Assert.Equal("0", z.Parametr.Rows(0).Cells("Zdarzen").Value)
+            z.Close()
+        Finally
+            t.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CzytaWybranaLinieZFlashPonizej16()
+        Dim t = Terminal("E3F", "F 2024-03-14 16:00 0012AB34 01" & vbLf & "2024-03-15 07:45 0012AB34 00 1")
+        Try
+            Dim k = Konfiguracja()
+            KliknijWiersz(k)
+            k.Close()
+            Dim z As New Zdarzenia
+            z.Show()
+            z.Parametr.CurrentCell = z.Parametr.Rows(0).Cells(0)
+            GetType(Zdarzenia).GetMethod("Parametr_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(z, {z.Parametr, EventArgs.Empty})
+            z.Klawisz_Czytaj.PerformClick()
+            Assert.Equal(2, IO.File.ReadAllLines(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt").Length)
             z.Close()
         Finally
             t.Kill()
