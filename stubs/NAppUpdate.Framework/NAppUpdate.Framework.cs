@@ -34,7 +34,6 @@ namespace NAppUpdate.Framework.Common
     public class UpdateProgressInfo
     {
         public int Percentage { get; set; }
-        public string Message { get; set; }
     }
 
     public delegate void ReportProgressDelegate(UpdateProgressInfo currentStatus);
@@ -93,7 +92,7 @@ namespace NAppUpdate.Framework
                     string target = Path.Combine(tempFolder, updates[i].Key);
                     Directory.CreateDirectory(Path.GetDirectoryName(target));
                     UpdateSource.GetData(updates[i].Value, target);
-                    ReportProgress?.Invoke(new UpdateProgressInfo { Percentage = (i + 1) * 100 / updates.Count, Message = updates[i].Key });
+                    ReportProgress?.Invoke(new UpdateProgressInfo { Percentage = (i + 1) * 100 / updates.Count });
                 }
             });
             result.Work.ContinueWith(t => callback?.Invoke(result));
