@@ -78,11 +78,13 @@ namespace RCP
         public static DataGrid FindConnectedDataGrid(Button button)
         {
             for (DependencyObject parent = button.Parent; parent != null; parent = LogicalTreeHelper.GetParent(parent))
-            foreach (DependencyObject element in TreeHelper.GetChildObjects(parent, false))
             {
-                if (element is DataGrid)
+                foreach (DependencyObject element in TreeHelper.GetChildObjects(parent, false))
                 {
-                    return ((DataGrid)element);
+                    if (element is DataGrid)
+                    {
+                        return ((DataGrid)element);
+                    }
                 }
             }
             return null;

@@ -126,8 +126,10 @@ namespace RCP
                 }
             }
 
-            parsedTokens.Clear(); parsedTokens.AddRange(outputTokens);
-            parsedWorkers.Clear(); parsedWorkers.AddRange(outputWorkers);
+            parsedTokens.Clear();
+            parsedTokens.AddRange(outputTokens);
+            parsedWorkers.Clear();
+            parsedWorkers.AddRange(outputWorkers);
         }
 
         /// <summary>
