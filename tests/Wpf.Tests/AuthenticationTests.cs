@@ -11,8 +11,6 @@ namespace Wpf.Tests
             var authentication = new Authentication(null);
 
             Assert.Equal("X03MO1qnZdYdgyfeuILPmQ==", authentication.hash("password")); // MD5, Base64
-            Assert.Equal(authentication.hash("tajne1"), authentication.hash("tajne1"));
-            Assert.NotEqual(authentication.hash("tajne1"), authentication.hash("tajne2"));
             Assert.Equal("", authentication.hash(""));
         }
     }

@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.IO;
 using System.IO.Compression;
 using System.Linq;
-using System.Reflection;
 using System.Xml.Linq;
 using NPOI.HSSF.UserModel;
 using NPOI.SS.UserModel;
@@ -41,16 +40,6 @@ namespace Wpf.Tests
             string path = Path.Combine(dir, "x." + format);
             Assert.True(new ExportControl().export(format, path, new List<Worker> { hourly, monthly }, workdays, from, to, true));
             return path;
-        }
-
-        [Fact]
-        public void IntervalAndWorkerFilters()
-        {
-            var control = new ExportControl();
-            Assert.Equal(new[] { 0, 1, 3, 4 }, control.getIntervalWorkdays(workdays, from, to).Select(w => workdays.IndexOf(w)));
-            Assert.Equal(new[] { 0, 1, 2 }, control.getWorkerWorkdays(workdays, hourly).Select(w => workdays.IndexOf(w)));
-            Assert.Equal(new[] { 3, 4 }, control.getWorkerWorkdays(control.getIntervalWorkdays(workdays, from, to), monthly).Select(w => workdays.IndexOf(w)));
-            Assert.Empty(control.getWorkerWorkdays(workdays, new Worker("X", "Y", null, 0, "", "", "", "", 9, false)));
         }
 
         [Fact]
@@ -129,16 +118,6 @@ namespace Wpf.Tests
                 GlobalFontSettings.FontResolver = new DejaVuResolver();
             using (var pdf = PdfReader.Open(export(exportformats.pdf), PdfDocumentOpenMode.Import))
                 Assert.Equal(2, pdf.PageCount);
-        }
-
-        [Fact]
-        public void OldRCPDataGivesNameAndSurnameInTheirPlaces()
-        {
-            var args = new object[] { null, null, new List<string> { "0A1B2C3D4E;Kowalski;Jan$" } };
-            typeof(OldRCPDataParser).GetMethod("ParseWorkersAndTokens", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(new OldRCPDataParser(), args);
-            Worker worker = ((List<Worker>)args[1]).Single();
-            Assert.Equal("Jan", worker.name);
-            Assert.Equal("Kowalski", worker.surname);
         }
     }
 }

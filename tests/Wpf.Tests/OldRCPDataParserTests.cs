@@ -24,6 +24,8 @@ namespace Wpf.Tests
 
             Assert.Equal(new[] { "0A1B2C3D4E", "0A1B2C3D4F", "1111111111" }, tokens.Select(t => t.RFIDstring));
             Assert.Equal(2, workers.Count);
+            Assert.Equal("Jan", workers[0].name);
+            Assert.Equal("Kowalski", workers[0].surname);
             Assert.Same(tokens[0].worker, tokens[1].worker);
             Assert.Same(workers[1], tokens[2].worker);
         }
