@@ -327,6 +327,7 @@ namespace RCP {
 								throw new ArgumentException(typeString);
 						}
 						actionsCommand.ExecuteNonQuery();
+						e.IDDatabase = (int)connection.LastInsertRowId;
 					}
 					transaction.Commit();
 					return true;
@@ -660,6 +661,9 @@ namespace RCP {
 
 				if (ishidden) {
 					revealToken(token);
+					SQLiteCommand commandid = new SQLiteCommand(@"select id from tokens where rfid = @rfid", connection);
+					commandid.Parameters.AddWithValue("rfid", token.returnrfidint(token.RFID));
+					token.IDdatabase = Convert.ToInt32(commandid.ExecuteScalar());
 					return true;
 				}
 
@@ -675,6 +679,7 @@ namespace RCP {
 					command.Parameters.AddWithValue("workerid", 0);
 				}
 				command.ExecuteNonQuery();
+				token.IDdatabase = (int)connection.LastInsertRowId;
 				return true;
 			}
 			catch (Exception e) {
@@ -1697,6 +1702,7 @@ namespace RCP {
 				reader = command.ExecuteReader();
 				if (reader.Read()) {
 					UUID = reader[0].ToString();
+					reader.Close();
 					return true;
 				}
 				else {
@@ -1818,6 +1824,7 @@ namespace RCP {
 				reader = command.ExecuteReader();
 				if (reader.Read()) {
 					version = reader[0].ToString();
+					reader.Close();
 				}
 				else {
 					return false;

@@ -143,6 +143,12 @@ namespace RCP
                 }
         }
 
+        // PDFsharp 6 reads the Windows fonts (Arial) only when told so, before its first font.
+        static ExportControl()
+        {
+            PdfSharp.Fonts.GlobalFontSettings.UseWindowsFontsUnderWindows = true;
+        }
+
         private void writePdf(string path, List<KeyValuePair<string, List<object[]>>> sheets)
         {
             var document = new PdfDocument();

@@ -11,22 +11,16 @@ namespace RCP
     {
         public bool writeRequest(HttpWebRequest request, byte[] data)
         {
-            // GetRequestStream sits outside the try, so connection errors there reach the caller
-            // as exceptions rather than a false result.
-            using (Stream stream = request.GetRequestStream())
+            try
             {
-                try
+                using (Stream stream = request.GetRequestStream())
                 {
                     stream.Write(data, 0, data.Length);
                 }
-                catch (Exception)
-                {
-                    return false;
-                }
-                finally
-                {
-                    stream.Close(); //can insert trace/throws
-                }
+            }
+            catch (Exception)
+            {
+                return false;
             }
             return true;
         }

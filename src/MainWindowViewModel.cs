@@ -190,10 +190,10 @@ namespace RCP
                 return false;
             }
             // Every item in actionlist is cast to CardEvent. Any other Abstractevent type in that
-            // list throws InvalidCastException here.
+            // list throws InvalidCastException here. The day holds clones, so events go by database id.
             foreach (CardEvent action in workday.actionlist)
             {
-                eventslist.Remove(action);
+                eventslist.RemoveAll(item => item.IDDatabase == action.IDDatabase);
             }
             
             return true;

@@ -53,7 +53,7 @@ namespace RCP {
         public string getCodeInfo(Exception ex) {
             StackTrace st = new StackTrace(ex, true);
             StackFrame frame = st.GetFrame(st.FrameCount - 1);
-            return frame.GetFileName()+ frame.GetFileLineNumber();
+            return frame == null ? "" : frame.GetFileName()+ frame.GetFileLineNumber();
         }
     }
 

@@ -63,5 +63,10 @@ namespace RCP
         {
             return RFID.SequenceEqual(t.RFID);
         }
+
+        public override string ToString()
+        {
+            return string.IsNullOrEmpty(name) ? RFIDstring : name;
+        }
     }
 }

@@ -87,5 +87,10 @@ namespace RCP
         {
             return w.name == name && w.surname == surname;
         }
+
+        public override string ToString()
+        {
+            return name + " " + surname;
+        }
     }
 }

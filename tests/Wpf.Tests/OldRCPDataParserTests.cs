@@ -27,5 +27,16 @@ namespace Wpf.Tests
             Assert.Same(tokens[0].worker, tokens[1].worker);
             Assert.Same(workers[1], tokens[2].worker);
         }
+
+        // A line with a bad card number is left to the parser's catch, which hands it to ExceptionControl
+        // and goes on. That handler shows a message box, which Mono cannot load, so the test reads the
+        // catch clause instead of running it.
+        [Fact]
+        public void CatchesBadCardNumber()
+        {
+            var clause = typeof(OldRCPDataParser).GetMethod("ParseWorkersAndTokens", BindingFlags.NonPublic | BindingFlags.Instance)
+                .GetMethodBody().ExceptionHandlingClauses.Single(c => c.Flags == ExceptionHandlingClauseOptions.Clause);
+            Assert.True(clause.CatchType.IsInstanceOfType(Record.Exception(() => new Token("0A1B2C3D4G", 0, ""))));
+        }
     }
 }
