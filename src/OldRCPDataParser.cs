@@ -90,7 +90,7 @@ namespace RCP
                         throw new ArgumentException("Niewłaściwy format linni pliku" + line,"line");
                     }
                 }
-                catch (Exception ex) //odwołanie przez d0 Worker(params);
+                catch (ArgumentException ex) //odwołanie przez d0 Worker(params);
                 {
                     // The constructor of ExceptionControl is relied on to handle the error. The
                     // instance itself is not used afterwards.

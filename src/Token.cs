@@ -46,12 +46,12 @@ namespace RCP
         }
 
         /// <summary>
-        /// Hex text to bytes, two digits a byte; throws FormatException on anything else.
+        /// Hex text to bytes, two digits a byte; throws ArgumentException on anything else, as OldRCPDataParser expects.
         /// </summary>
         public byte[] StringToByteArray(string hex)
         {
             if (hex.Length % 2 != 0 || !hex.All(Uri.IsHexDigit))
-                throw new FormatException("Niepoprawny numer karty: " + hex);
+                throw new ArgumentException("Niepoprawny numer karty: " + hex, "hex");
             return Enumerable.Range(0, hex.Length / 2).Select(i => Convert.ToByte(hex.Substring(i * 2, 2), 16)).ToArray();
         }
 

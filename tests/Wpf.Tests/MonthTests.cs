@@ -10,7 +10,7 @@ namespace Wpf.Tests
 {
     public class MonthTests
     {
-        static MonthTests() { WpfTypes.Serve(); }
+        static MonthTests() { TestDatabase.LendWpf(); }
 
         [Fact]
         public void HolidaysMarkTheirDaysOfTheYear()

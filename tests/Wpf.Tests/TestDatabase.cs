@@ -10,8 +10,8 @@ using Xunit;
 
 namespace Wpf.Tests
 {
-    // DatabaseControl's methods name WPF's message-box enums in their guards, and Mono has no
-    // PresentationFramework: the tests lend it those two enums (no guard shows a box here).
+    // DatabaseControl's methods name WPF's message-box enums in their guards, and Calendarcontrol keeps a window;
+    // Mono has no PresentationFramework: the tests lend it those types (no guard shows a box here).
     static class TestDatabase
     {
         static readonly Lazy<Assembly> wpf = new Lazy<Assembly>(() =>
@@ -20,6 +20,7 @@ namespace Wpf.Tests
             var module = assembly.DefineDynamicModule("PresentationFramework");
             foreach (string name in new[] { "MessageBoxButton", "MessageBoxResult" })
                 module.DefineEnum("System.Windows." + name, TypeAttributes.Public, typeof(int)).CreateType();
+            module.DefineType("System.Windows.Window", TypeAttributes.Public).CreateType();
             return assembly;
         });
 
@@ -27,6 +28,9 @@ namespace Wpf.Tests
         {
             AppDomain.CurrentDomain.AssemblyResolve += (s, e) => e.Name.StartsWith("PresentationFramework,") ? wpf.Value : null;
         }
+
+        // Called first by a class whose type names the window: the static constructor lends the types.
+        internal static void LendWpf() { }
 
         // Connects db to a new database file, as the start connects it (and makes its tables).
         internal static DatabaseControl Open(DatabaseControl db)

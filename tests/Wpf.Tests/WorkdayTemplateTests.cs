@@ -6,13 +6,10 @@ namespace Wpf.Tests
 {
     public class WorkdayTemplateTests
     {
-        static WorkdayTemplateTests() { WpfTypes.Serve(); }
-
         [Fact]
         public void DefaultWorkdayIsSavedAndReadBack()
         {
-            var database = new DatabaseControl();
-            Assert.True(database.connect(false));
+            var database = TestDatabase.Open(new DatabaseControl());
             // As the window asks: a new database holds no template, so the dialog offers its own defaults.
             var template = new Templateworkday(new DateTime(), new DateTime(), false, false, false);
             Assert.True(database.getSettings(template));
