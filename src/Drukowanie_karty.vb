@@ -48,11 +48,6 @@ Partial Public Class Drukowanie_karty
     Dim Y0, Y1, Y2, Y3, Y4, Y5, Y6, Y7, Y8, Y9, Y10, Y11, Y12, Y13, Y14, Y15, Y16 As Single
 
     ''' <summary>
-    ''' Sleep blocks the calling thread. Called from the UI thread, the form neither repaints nor
-    ''' responds to clicks until it returns.
-    ''' </summary>
-
-    ''' <summary>
     ''' Field initializers, including the captured date, run before InitializeComponent. The
     ''' controls declared above exist only after this call.
     ''' </summary>

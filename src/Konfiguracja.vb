@@ -222,13 +222,6 @@ Partial Public Class Konfiguracja
     Private LiczbaCCITTdoPoliczenia As String
 #End Region
 
-    ''' <summary>
-    ''' Win32 Sleep blocks the calling thread for the given number of milliseconds. Called from a
-    ''' form event handler, it freezes the whole window, which neither repaints nor takes clicks
-    ''' until the call returns. The native argument is an unsigned DWORD, so -1 arrives as INFINITE
-    ''' and the thread never wakes; pass only zero or positive values.
-    ''' </summary>
-
 End Class
 
 End Namespace

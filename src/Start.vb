@@ -20,11 +20,6 @@ Partial Public Class Start
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' Sleep blocks the calling thread. Called from the UI thread, it freezes the form and its
-    ''' timers for the whole interval.
-    ''' </summary>
-
 #Region "zmienne"
     Dim Now As Date = Date.Now
     ''' <summary>

@@ -79,11 +79,6 @@ Partial Public Class Szablony
     Dim Blad As String = "nie"
 
     ''' <summary>
-    ''' Blocks the calling thread for the given number of milliseconds. Called from the UI thread,
-    ''' the window stops repainting and ignores input for that time.
-    ''' </summary>
-
-    ''' <summary>
     ''' InitializeComponent must run before any control or WithEvents handler is used.
     ''' </summary>
     Public Sub New()

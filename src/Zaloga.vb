@@ -102,11 +102,6 @@ Partial Public Class Zaloga
     Private CzasStart As Integer
 
     ''' <summary>
-    ''' Blocks the calling thread for the given number of milliseconds. Called on the UI thread, the
-    ''' form neither repaints nor reacts to input until it returns.
-    ''' </summary>
-
-    ''' <summary>
     ''' InitializeComponent creates every control declared above. The field initializers have
     ''' already run by this point, so none of them may use a control.
     ''' </summary>

@@ -6,7 +6,6 @@ Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
 
-    ' deklaracja funkcji Sleep
 
 
     Private Sub Zdarzenia_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

@@ -55,10 +55,6 @@ Partial Public Class Zdarzenia
     ''' </summary>
     Dim Dzis As DateTime = DateTime.Now
     Dim DataDzisiejsza As String = ""
-    ''' <summary>
-    ''' This blocks the calling thread for the given milliseconds, so the form neither repaints nor
-    ''' handles clicks or timer ticks while it waits.
-    ''' </summary>
 
 
 #Region " Windows Form Designer generated code "
