@@ -7,12 +7,11 @@ Public Class Command
     Public Function CreateParameter(Optional Name As String = "", Optional Type As DataTypeEnum = DataTypeEnum.adVarWChar,
                                     Optional Direction As ParameterDirectionEnum = ParameterDirectionEnum.adParamInput,
                                     Optional Size As Integer = 0, Optional Value As Object = Nothing) As Parameter
-        Return New Parameter With {.Name = Name, .Value = Value}
+        Return New Parameter With {.Value = Value}
     End Function
 End Class
 
 Public Class Parameter
-    Public Property Name As String
     Public Property Value As Object
 End Class
 

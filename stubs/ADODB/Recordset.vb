@@ -183,12 +183,6 @@ Public Class Fields
         Me.Rs = rs
     End Sub
 
-    Public ReadOnly Property Count As Integer
-        Get
-            Return Rs.Names.Length
-        End Get
-    End Property
-
     ' By name (any case) or by position.
     Default Public ReadOnly Property Item(Index As Object) As Field
         Get
