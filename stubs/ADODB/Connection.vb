@@ -36,12 +36,12 @@ Public Class Connection
 
     Public Sub Execute(CommandText As String)
         If Dostawca Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
-        Dostawca.Execute(CommandText)
+        Dostawca.Wykonaj(CommandText)
     End Sub
 
     Public Sub Close()
         If Dostawca Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
-        Dostawca.Close()
+        Dostawca.Zamknij()
         Dostawca = Nothing
     End Sub
 End Class

@@ -29,7 +29,7 @@ Friend Class ExcelProvider
     End Sub
 
     ' CREATE TABLE [Name$] (column type, ...): a new (or empty) sheet whose first row names the columns.
-    Public Overrides Sub Execute(sql As String)
+    Public Overrides Sub Wykonaj(sql As String)
         Dim m = Regex.Match(sql, "^\s*CREATE\s+TABLE\s+\[([^\]]+)\]\s*\((.*)\)\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
         If Not m.Success Then Throw New NotSupportedException("Statement not supported on an Excel file: " & sql)
         Dim s = If(Skoroszyt.GetSheet(m.Groups(1).Value.TrimEnd("$"c)), Skoroszyt.CreateSheet(m.Groups(1).Value.TrimEnd("$"c)))
@@ -43,17 +43,17 @@ Friend Class ExcelProvider
     End Sub
 
     ' SELECT * FROM [Name$]: every row under the first, cells as text or numbers, empty ones Null; the key is the row number.
-    Public Overrides Function Query(sql As String, args As Object(), ByRef names As String(), ByRef isText As Boolean()) As List(Of Row)
+    Public Overrides Function Czytaj(sql As String, argumenty As Object(), ByRef nazwy As String(), ByRef tekstowe As Boolean()) As List(Of Wiersz)
         Dim m = Regex.Match(sql, "^\s*SELECT\s+\*\s+FROM\s+\[([^\]]+)\]\s*$", RegexOptions.IgnoreCase)
         If Not m.Success Then Throw New NotSupportedException("Statement not supported on an Excel file: " & sql)
         Dim s = Arkusz(m.Groups(1).Value)
         Dim Naglowek = s.GetRow(0)
-        names = Enumerable.Range(0, If(Naglowek Is Nothing, 0, Math.Max(CInt(Naglowek.LastCellNum), 0))).Select(Function(i) CStr(Wartosc(Naglowek.GetCell(i)))).ToArray()
-        isText = Enumerable.Repeat(True, names.Length).ToArray()
-        Dim Wiersze As New List(Of Row)
+        nazwy = Enumerable.Range(0, If(Naglowek Is Nothing, 0, Math.Max(CInt(Naglowek.LastCellNum), 0))).Select(Function(i) CStr(Wartosc(Naglowek.GetCell(i)))).ToArray()
+        tekstowe = Enumerable.Repeat(True, nazwy.Length).ToArray()
+        Dim Wiersze As New List(Of Wiersz)
         For r = 1 To s.LastRowNum
             Dim w = s.GetRow(r)
-            Wiersze.Add(New Row(r, Enumerable.Range(0, names.Length).Select(Function(i) If(w Is Nothing, DBNull.Value, Wartosc(w.GetCell(i)))).ToArray()))
+            Wiersze.Add(New Wiersz(r, Enumerable.Range(0, nazwy.Length).Select(Function(i) If(w Is Nothing, DBNull.Value, Wartosc(w.GetCell(i)))).ToArray()))
         Next
         Return Wiersze
     End Function
@@ -69,35 +69,35 @@ Friend Class ExcelProvider
     End Function
 
     ' Values go as text into the columns the first row names; a Null leaves the cell empty.
-    Private Sub Pisz(s As ISheet, w As IRow, names As List(Of String), vals As List(Of Object))
+    Private Sub Pisz(s As ISheet, w As IRow, nazwy As List(Of String), wartosci As List(Of Object))
         Dim Naglowek = s.GetRow(0)
-        For i = 0 To names.Count - 1
-            Dim k = Enumerable.Range(0, Naglowek.LastCellNum).First(Function(j) String.Equals(CStr(Wartosc(Naglowek.GetCell(j))), names(i), StringComparison.OrdinalIgnoreCase))
-            If TypeOf vals(i) Is DBNull Then
+        For i = 0 To nazwy.Count - 1
+            Dim k = Enumerable.Range(0, Naglowek.LastCellNum).First(Function(j) String.Equals(CStr(Wartosc(Naglowek.GetCell(j))), nazwy(i), StringComparison.OrdinalIgnoreCase))
+            If TypeOf wartosci(i) Is DBNull Then
                 If w.GetCell(k) IsNot Nothing Then w.RemoveCell(w.GetCell(k))
             Else
-                w.CreateCell(k).SetCellValue(CStr(vals(i)))
+                w.CreateCell(k).SetCellValue(CStr(wartosci(i)))
             End If
         Next
         Zapisz()
     End Sub
 
-    Public Overrides Function Insert(table As String, names As List(Of String), vals As List(Of Object), ByRef key As Object) As Dictionary(Of String, Object)
-        Dim s = Arkusz(table)
-        key = s.LastRowNum + 1
-        Pisz(s, s.CreateRow(key), names, vals)
+    Public Overrides Function Wstaw(tabela As String, nazwy As List(Of String), wartosci As List(Of Object), ByRef klucz As Object) As Dictionary(Of String, Object)
+        Dim s = Arkusz(tabela)
+        klucz = s.LastRowNum + 1
+        Pisz(s, s.CreateRow(klucz), nazwy, wartosci)
         Return New Dictionary(Of String, Object)
     End Function
 
-    Public Overrides Sub Update(table As String, key As Object, names As List(Of String), vals As List(Of Object))
-        Dim s = Arkusz(table)
-        Pisz(s, If(s.GetRow(key), s.CreateRow(key)), names, vals)
+    Public Overrides Sub Zmien(tabela As String, klucz As Object, nazwy As List(Of String), wartosci As List(Of Object))
+        Dim s = Arkusz(tabela)
+        Pisz(s, If(s.GetRow(klucz), s.CreateRow(klucz)), nazwy, wartosci)
     End Sub
 
-    Public Overrides Sub Delete(table As String, key As Object)
+    Public Overrides Sub Usun(tabela As String, klucz As Object)
         Throw New NotSupportedException("Deleting data in a linked table is not supported by this ISAM.")
     End Sub
 
-    Public Overrides Sub Close()
+    Public Overrides Sub Zamknij()
     End Sub
 End Class

@@ -4,9 +4,9 @@ Imports System.Text.RegularExpressions
 Public Class Recordset
     Public Property ActiveConnection As Connection
     Public Property Index As String
-    Friend Names As String()
-    Friend IsText As Boolean()
-    Private Wiersze As List(Of Row)
+    Friend Nazwy As String()
+    Friend Tekstowe As Boolean()
+    Private Wiersze As List(Of Wiersz)
     Private Tabela As String
     Private Poz As Integer
     Private Tryb As Integer  ' 0 none, 1 edit, 2 AddNew
@@ -40,7 +40,7 @@ Public Class Recordset
     Public ReadOnly Property RecordCount As Integer
         Get
             Otwarty()
-            Return Wiersze.Where(Function(w) Not w.Deleted).Count()
+            Return Wiersze.Where(Function(w) Not w.Usuniety).Count()
         End Get
     End Property
 
@@ -61,7 +61,7 @@ Public Class Recordset
             If Not Regex.IsMatch(Sql, "\s") Then Sql = "SELECT * FROM [" & Sql & "]"
         End If
         If ActiveConnection Is Nothing OrElse ActiveConnection.State = 0 Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
-        Dim w = ActiveConnection.Dostawca.Query(Sql, Argumenty, Names, IsText)
+        Dim w = ActiveConnection.Dostawca.Czytaj(Sql, Argumenty, Nazwy, Tekstowe)
         Tabela = Regex.Match(Sql, "\bFROM\s+(\[[^\]]+\]|[^\s;]+)", RegexOptions.IgnoreCase).Groups(1).Value.Trim("["c, "]"c)
         Poz = 0
         Tryb = 0
@@ -72,19 +72,19 @@ Public Class Recordset
         If Wiersze Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
     End Sub
 
-    Friend Function Biezacy() As Row
+    Friend Function Biezacy() As Wiersz
         Otwarty()
         If Poz < 0 OrElse Poz >= Wiersze.Count Then Throw New InvalidOperationException("Either BOF or EOF is True, or the current record has been deleted.")
-        If Wiersze(Poz).Deleted Then Throw New InvalidOperationException("The current record has been deleted.")
+        If Wiersze(Poz).Usuniety Then Throw New InvalidOperationException("The current record has been deleted.")
         Return Wiersze(Poz)
     End Function
 
     Friend Sub Ustaw(i As Integer, v As Object)
         Dim w = Biezacy()
         If v Is Nothing Then v = DBNull.Value
-        If IsText(i) AndAlso Not TypeOf v Is String AndAlso Not TypeOf v Is DBNull Then v = CStr(v)
-        w.Vals(i) = v
-        w.Changed(i) = True
+        If Tekstowe(i) AndAlso Not TypeOf v Is String AndAlso Not TypeOf v Is DBNull Then v = CStr(v)
+        w.Wartosci(i) = v
+        w.Zmienione(i) = True
         If Tryb = 0 Then Tryb = 1
     End Sub
 
@@ -95,28 +95,28 @@ Public Class Recordset
         Dim w = Wiersze(Poz), tryb_ = Tryb
         Tryb = 0
         Dim n As New List(Of String), v As New List(Of Object)
-        For i = 0 To Names.Length - 1
-            If w.Changed(i) Then n.Add(Names(i)) : v.Add(w.Vals(i))
+        For i = 0 To Nazwy.Length - 1
+            If w.Zmienione(i) Then n.Add(Nazwy(i)) : v.Add(w.Wartosci(i))
         Next
-        Array.Clear(w.Changed, 0, w.Changed.Length)
+        Array.Clear(w.Zmienione, 0, w.Zmienione.Length)
         If tryb_ = 2 Then
             Try
-                Dim z = ActiveConnection.Dostawca.Insert(Tabela, n, v, w.Key)
-                For i = 0 To Names.Length - 1
-                    If z.ContainsKey(Names(i)) Then w.Vals(i) = z(Names(i))
+                Dim z = ActiveConnection.Dostawca.Wstaw(Tabela, n, v, w.Klucz)
+                For i = 0 To Nazwy.Length - 1
+                    If z.ContainsKey(Nazwy(i)) Then w.Wartosci(i) = z(Nazwy(i))
                 Next
             Catch
                 Wiersze.RemoveAt(Poz)
                 Throw
             End Try
         ElseIf n.Count > 0 Then
-            ActiveConnection.Dostawca.Update(Tabela, w.Key, n, v)
+            ActiveConnection.Dostawca.Zmien(Tabela, w.Klucz, n, v)
         End If
     End Sub
 
     Public Sub AddNew()
         Opusc()
-        Wiersze.Add(New Row(Nothing, Enumerable.Repeat(Of Object)(DBNull.Value, Names.Length).ToArray()))
+        Wiersze.Add(New Wiersz(Nothing, Enumerable.Repeat(Of Object)(DBNull.Value, Nazwy.Length).ToArray()))
         Poz = Wiersze.Count - 1
         Tryb = 2
     End Sub
@@ -126,8 +126,8 @@ Public Class Recordset
         If Tryb = 2 Then
             Wiersze.RemoveAt(Poz)
         Else
-            ActiveConnection.Dostawca.Delete(Tabela, w.Key)
-            w.Deleted = True
+            ActiveConnection.Dostawca.Usun(Tabela, w.Klucz)
+            w.Usuniety = True
         End If
         Tryb = 0
     End Sub
@@ -135,7 +135,7 @@ Public Class Recordset
     ' Leaving a row saves its pending change; a deleted row leaves the set, so the next row is at Poz.
     Private Function Opusc() As Boolean
         Update()
-        If Poz < Wiersze.Count AndAlso Wiersze(Poz).Deleted Then
+        If Poz < Wiersze.Count AndAlso Wiersze(Poz).Usuniety Then
             Wiersze.RemoveAt(Poz)
             Return True
         End If
@@ -188,11 +188,11 @@ Public Class Fields
         Get
             Dim i As Integer
             If TypeOf Index Is String Then
-                i = Array.FindIndex(Rs.Names, Function(n) String.Equals(n, CStr(Index), StringComparison.OrdinalIgnoreCase))
+                i = Array.FindIndex(Rs.Nazwy, Function(n) String.Equals(n, CStr(Index), StringComparison.OrdinalIgnoreCase))
             Else
                 i = CInt(Index)
             End If
-            If i < 0 OrElse i >= Rs.Names.Length Then Throw New IndexOutOfRangeException("Item cannot be found in the collection corresponding to the requested name or ordinal.")
+            If i < 0 OrElse i >= Rs.Nazwy.Length Then Throw New IndexOutOfRangeException("Item cannot be found in the collection corresponding to the requested name or ordinal.")
             Return New Field(Rs, i)
         End Get
     End Property
@@ -209,13 +209,13 @@ Public Class Field
 
     Public ReadOnly Property Name As String
         Get
-            Return Rs.Names(Nr)
+            Return Rs.Nazwy(Nr)
         End Get
     End Property
 
     Public Property Value As Object
         Get
-            Return Rs.Biezacy().Vals(Nr)
+            Return Rs.Biezacy().Wartosci(Nr)
         End Get
         Set(v As Object)
             Rs.Ustaw(Nr, v)

@@ -13,32 +13,32 @@ Friend Class SqliteProvider
         Baza = New SqliteConnection("Data Source=" & plik & ";Version=3")
         Baza.Open()
         Try
-            Run("PRAGMA busy_timeout = 30000", Nothing)
-            Run("SELECT count(*) FROM sqlite_master", Nothing)
+            Uruchom("PRAGMA busy_timeout = 30000", Nothing)
+            Uruchom("SELECT count(*) FROM sqlite_master", Nothing)
         Catch
             Baza.Dispose()
             Throw
         End Try
     End Sub
 
-    Private Function Cmd(sql As String, args As IEnumerable(Of Object)) As SqliteCommand
+    Private Function Polecenie(sql As String, argumenty As IEnumerable(Of Object)) As SqliteCommand
         Dim c As New SqliteCommand(sql, Baza)
-        If args IsNot Nothing Then
-            For Each a In args
+        If argumenty IsNot Nothing Then
+            For Each a In argumenty
                 c.Parameters.Add(New SqliteParameter With {.Value = If(a, DBNull.Value)})
             Next
         End If
         Return c
     End Function
 
-    Private Function Run(sql As String, args As IEnumerable(Of Object)) As Integer
-        Using c = Cmd(sql, args)
+    Private Function Uruchom(sql As String, argumenty As IEnumerable(Of Object)) As Integer
+        Using c = Polecenie(sql, argumenty)
             Return c.ExecuteNonQuery()
         End Using
     End Function
 
-    Private Function Tabela(sql As String, args As IEnumerable(Of Object)) As DataTable
-        Using c = Cmd(sql, args), a As New SqliteDataAdapter(c)
+    Private Function Pobierz(sql As String, argumenty As IEnumerable(Of Object)) As DataTable
+        Using c = Polecenie(sql, argumenty), a As New SqliteDataAdapter(c)
             Dim t As New DataTable
             a.Fill(t)
             Return t
@@ -61,63 +61,63 @@ Friend Class SqliteProvider
         Return Regex.Replace(sql, "\bINT\s+IDENTITY(\s*\(\s*\d+\s*,\s*\d+\s*\))?(\s+PRIMARY\s+KEY)?", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
     End Function
 
-    Public Overrides Sub Execute(sql As String)
-        Run(TSql(sql), Nothing)
+    Public Overrides Sub Wykonaj(sql As String)
+        Uruchom(TSql(sql), Nothing)
     End Sub
 
-    Public Overrides Function Query(sql As String, args As Object(), ByRef names As String(), ByRef isText As Boolean()) As List(Of Row)
+    Public Overrides Function Czytaj(sql As String, argumenty As Object(), ByRef nazwy As String(), ByRef tekstowe As Boolean()) As List(Of Wiersz)
         ' The rowid is loaded with each row so that Update/Delete find it again (foto has no key).
         Dim t As DataTable = Nothing, od = 0
         If sql.TrimStart().StartsWith("SELECT ", StringComparison.OrdinalIgnoreCase) Then
             Try
-                t = Tabela("SELECT _ROWID_ AS [$rowid], " & sql.TrimStart().Substring(7), args)
+                t = Pobierz("SELECT _ROWID_ AS [$rowid], " & sql.TrimStart().Substring(7), argumenty)
                 od = 1
             Catch
             End Try
         End If
-        If t Is Nothing Then t = Tabela(sql, args)
-        names = New String(t.Columns.Count - od - 1) {}
-        isText = New Boolean(names.Length - 1) {}
-        For i = 0 To names.Length - 1
-            names(i) = t.Columns(i + od).ColumnName
-            isText(i) = t.Columns(i + od).DataType Is GetType(String)
+        If t Is Nothing Then t = Pobierz(sql, argumenty)
+        nazwy = New String(t.Columns.Count - od - 1) {}
+        tekstowe = New Boolean(nazwy.Length - 1) {}
+        For i = 0 To nazwy.Length - 1
+            nazwy(i) = t.Columns(i + od).ColumnName
+            tekstowe(i) = t.Columns(i + od).DataType Is GetType(String)
         Next
-        Dim wiersze As New List(Of Row)
+        Dim wiersze As New List(Of Wiersz)
         For Each w As DataRow In t.Rows
-            wiersze.Add(New Row(If(od = 1, w(0), Nothing), w.ItemArray.Skip(od).Select(AddressOf Norm).ToArray()))
+            wiersze.Add(New Wiersz(If(od = 1, w(0), Nothing), w.ItemArray.Skip(od).Select(AddressOf Norm).ToArray()))
         Next
         Return wiersze
     End Function
 
-    Public Overrides Function Insert(table As String, names As List(Of String), vals As List(Of Object), ByRef key As Object) As Dictionary(Of String, Object)
-        If names.Count = 0 Then
-            Run("INSERT INTO [" & table & "] DEFAULT VALUES", Nothing)
+    Public Overrides Function Wstaw(tabela As String, nazwy As List(Of String), wartosci As List(Of Object), ByRef klucz As Object) As Dictionary(Of String, Object)
+        If nazwy.Count = 0 Then
+            Uruchom("INSERT INTO [" & tabela & "] DEFAULT VALUES", Nothing)
         Else
-            Run("INSERT INTO [" & table & "] ([" & String.Join("], [", names) & "]) VALUES (" & String.Join(", ", names.Select(Function(n) "?")) & ")", vals)
+            Uruchom("INSERT INTO [" & tabela & "] ([" & String.Join("], [", nazwy) & "]) VALUES (" & String.Join(", ", nazwy.Select(Function(n) "?")) & ")", wartosci)
         End If
-        Dim t = Tabela("SELECT _ROWID_ AS [$rowid], * FROM [" & table & "] WHERE _ROWID_ = last_insert_rowid()", Nothing)
-        key = t.Rows(0)(0)
-        Dim wiersz As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        Dim t = Pobierz("SELECT _ROWID_ AS [$rowid], * FROM [" & tabela & "] WHERE _ROWID_ = last_insert_rowid()", Nothing)
+        klucz = t.Rows(0)(0)
+        Dim zapisany As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         For i = 1 To t.Columns.Count - 1
-            wiersz(t.Columns(i).ColumnName) = Norm(t.Rows(0)(i))
+            zapisany(t.Columns(i).ColumnName) = Norm(t.Rows(0)(i))
         Next
-        Return wiersz
+        Return zapisany
     End Function
 
-    Public Overrides Sub Update(table As String, key As Object, names As List(Of String), vals As List(Of Object))
-        Dim a As New List(Of Object)(vals) From {key}
-        If Run("UPDATE [" & table & "] SET [" & String.Join("] = ?, [", names) & "] = ? WHERE _ROWID_ = ?", a) = 0 Then
+    Public Overrides Sub Zmien(tabela As String, klucz As Object, nazwy As List(Of String), wartosci As List(Of Object))
+        Dim a As New List(Of Object)(wartosci) From {klucz}
+        If Uruchom("UPDATE [" & tabela & "] SET [" & String.Join("] = ?, [", nazwy) & "] = ? WHERE _ROWID_ = ?", a) = 0 Then
             Throw New InvalidOperationException("Row cannot be located for updating.")
         End If
     End Sub
 
-    Public Overrides Sub Delete(table As String, key As Object)
-        If Run("DELETE FROM [" & table & "] WHERE _ROWID_ = ?", {key}) = 0 Then
+    Public Overrides Sub Usun(tabela As String, klucz As Object)
+        If Uruchom("DELETE FROM [" & tabela & "] WHERE _ROWID_ = ?", {klucz}) = 0 Then
             Throw New InvalidOperationException("Row cannot be located for updating.")
         End If
     End Sub
 
-    Public Overrides Sub Close()
+    Public Overrides Sub Zamknij()
         Baza.Dispose()
     End Sub
 End Class
