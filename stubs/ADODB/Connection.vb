@@ -11,7 +11,8 @@ Public Class Connection
         End Get
     End Property
 
-    ' SQLOLEDB: one file per server and catalog in folder RCP_DATA (default: current folder), made when missing.
+    ' SQLOLEDB: one file per server and catalog in folder RCP_DATA (default: current folder), made when missing; only this
+    ' computer's server answers (its name, localhost or ".", with or without an instance), any other is unreachable.
     ' Jet .mdb and Excel 8.0 .xls: the Data Source itself, as the program names it (the same literal path its own file calls use); it must exist.
     Public Sub Open(Optional ConnectionString As String = "", Optional UserID As String = "", Optional Password As String = "", Optional Options As Integer = -1)
         If Dostawca IsNot Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is open.")
@@ -19,6 +20,9 @@ Public Class Connection
         Dim Wartosc = Function(k As String) If(b.ContainsKey(k), CStr(b(k)), "")
         Dim Zrodlo = Wartosc("Data Source")
         If Wartosc("Provider").StartsWith("SQLOLEDB", StringComparison.OrdinalIgnoreCase) Then
+            If Not {Environment.MachineName, "localhost", "."}.Contains(Zrodlo.Split("\"c)(0), StringComparer.OrdinalIgnoreCase) Then
+                Throw New InvalidOperationException("[DBNETLIB][ConnectionOpen (Connect()).]SQL Server does not exist or access denied.")
+            End If
             Dim Folder = Environment.GetEnvironmentVariable("RCP_DATA")
             If String.IsNullOrEmpty(Folder) Then Folder = "."
             Directory.CreateDirectory(Folder)

@@ -32,13 +32,6 @@ Public Class ExcelTests
         End Using
     End Function
 
-    Private Shared Function OtworzZaloge() As Zaloga
-        Dim z As New Zaloga
-        z.Show()
-        Assert.True(Czekaj(Function() Not z.Timer_otwieranie_formy.Enabled))
-        Return z
-    End Function
-
     Private Shared Sub DodajDwoch()
         Wpisz("zaloga", "KodExportu", "K1", "Nazwisko", "Kowalski", "Imie", "Jan", "Dzial", "Biuro", "NumKarty", "0A1B2C3D")
         Wpisz("zaloga", "KodExportu", "K2", "Nazwisko", "Nowak", "Imie", "Anna", "Dzial", "Magazyn", "NumKarty", "11223344")
@@ -48,7 +41,7 @@ Public Class ExcelTests
     Public Sub EksportZapisujePracownikowDoXls()
         Przygotuj()
         DodajDwoch()
-        Dim z = OtworzZaloge()
+        Dim z = ZalogaTests.Otworz()
         Assert.True(z.Klawisz_Export.Visible)
         z.Klawisz_Export.PerformClick()
         z.Close()
@@ -60,28 +53,16 @@ Public Class ExcelTests
     Public Sub ImportWpisujeTychSamychPracownikow()
         Przygotuj()
         DodajDwoch()
-        Dim z = OtworzZaloge()
+        Dim z = ZalogaTests.Otworz()
         z.Klawisz_Export.PerformClick()
         z.Close()
         Dim Plik = IO.Path.GetFullPath(FolderPlikow & "\Pracownicy.xls"), Przed = Pracownicy()
         Przygotuj()
         IO.File.Copy(Plik, FolderPlikow & "\Pracownicy.xls")
-        z = OtworzZaloge()
+        z = ZalogaTests.Otworz()
         Odpowiedz = DialogResult.Yes
-        ' The import ends with End (the program stops): the test stops the routine at the message box before it,
-        ' from a timer of its own (a timer aborted in its Tick ticks no more).
-        Dim Stoper As New Timer With {.Interval = 1}
-        AddHandler Stoper.Tick, Sub() Threading.Thread.CurrentThread.Abort()
-        PrzedOdpowiedzia = Sub(t) If t.StartsWith("dane zostały zaimportowane") Then Odpowiedz = DialogResult.None : Stoper.Start()
-        Try
-            z.Klawisz_Import.PerformClick()
-        Catch ex As Threading.ThreadAbortException
-            Threading.Thread.ResetAbort()
-        End Try
-        Stoper.Dispose()
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name = "MessageBoxForm").ToList()
-            f.Dispose()
-        Next
+        ' The import ends with End (the program stops): the test stops the routine at the message box before it.
+        DoKomunikatu("dane zostały zaimportowane", AddressOf z.Klawisz_Import.PerformClick)
         z.Close()
         Assert.Equal(Przed, Pracownicy())
     End Sub
@@ -91,7 +72,7 @@ Public Class ExcelTests
         Przygotuj()
         Wpisz("zaloga", "Nazwisko", "Kowalski", "Imie", "Jan", "DataZwol", "2024-01-31")
         IO.File.Copy(Environment.CurrentDirectory & "\Wz.xls", FolderPlikow & "\Pracownicy.xls")
-        Dim z = OtworzZaloge()
+        Dim z = ZalogaTests.Otworz()
         Odpowiedz = DialogResult.Yes
         z.Klawisz_Import.PerformClick()
         z.Close()

@@ -3,31 +3,9 @@ Imports ADODB
 Public Class PinListaKartaTests
     ' An employee as Zaloga saves one (RCP 'tak', Przepustki 'nie'), optionally with a day row in Fil2010.
     Private Shared Function Pracownik(Nazwisko As String, Dzial As String, Optional Data As String = "", Optional Zdarz1 As String = "", Optional Nb_Uw As String = "") As Integer
-        Dim con As New ConnectionClass
-        con.Open(string_bazy)
-        Dim rs As New RecordsetClass
-        rs.Open("zaloga", con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        rs.Fields("Nazwisko").Value = Nazwisko : rs.Fields("Imie").Value = "Jan" : rs.Fields("Dzial").Value = Dzial
-        rs.Fields("RCP").Value = "tak" : rs.Fields("Przepustki").Value = "nie"
-        rs.Update()
-        rs.MoveLast()
-        Pracownik = rs.Fields("Lp").Value
-        rs.Close()
-        If Data <> "" Then
-            rs.Open("Fil2010", con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-            rs.AddNew()
-            rs.Fields("Autonumer").Value = CStr(Pracownik) : rs.Fields("Data").Value = Data
-            rs.Fields("Zdarz1").Value = Zdarz1 : rs.Fields("Nb_Uw").Value = Nb_Uw
-            rs.Update()
-            rs.Close()
-        End If
-        con.Close()
+        Pracownik = Wpisz("zaloga", "Nazwisko", Nazwisko, "Imie", "Jan", "Dzial", Dzial, "RCP", "tak", "Przepustki", "nie")
+        If Data <> "" Then Wpisz("Fil2010", "Autonumer", Pracownik, "Data", Data, "Zdarz1", Zdarz1, "Nb_Uw", Nb_Uw)
     End Function
-
-    Private Shared Sub Wywolaj(f As Form, Nazwa As String)
-        f.GetType().GetMethod(Nazwa, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
-    End Sub
 
     ' PinKod's form with its list loaded.
     Private Shared Function OtworzPinKod() As PinKod
@@ -45,7 +23,7 @@ Public Class PinListaKartaTests
         Pracownik("Nowak", "Biuro")
         Dim p = OtworzPinKod()
         p.TabelaZA.CurrentCell = p.TabelaZA.Rows(0).Cells(1)
-        Wywolaj(p, "TabelaZA_Click")
+        Klik(p.TabelaZA)
         p.Klawisz_Zmiany.PerformClick()
         p.StatusPin4.Checked = True
         p.Klawisz_Tymczasowy.PerformClick()
@@ -114,7 +92,7 @@ Public Class PinListaKartaTests
         l.Show()
         l.DataListy.Value = New Date(2026, 3, 2)
         l.TabelaDZ.CurrentCell = l.TabelaDZ.Rows(1).Cells(0)
-        Wywolaj(l, "TabelaDZ_Click")
+        Klik(l.TabelaDZ)
         l.Klawisz_Szukaj.PerformClick()
         Assert.Equal(2, l.TabelaLO.Rows.Count)
         Assert.Equal({"Wiśniewska Jan", "urlop"}, {l.TabelaLO.Rows(0).Cells(0).Value, l.TabelaLO.Rows(0).Cells(1).Value})

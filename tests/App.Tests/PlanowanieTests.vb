@@ -17,12 +17,16 @@ Public Class PlanowanieTests
         Uruchom().Close()
     End Sub
 
-    ' Calls Akcja once (Kazdy False) or for every row the source gives, saving its changes.
-    Private Shared Sub Wiersze(Zrodlo As String, Akcja As Action(Of Recordset), Optional Kazdy As Boolean = True)
+    ' Calls Akcja once (Kazdy False) or for every row the source gives, saving its changes; Wartosci go to the source's "?".
+    Private Shared Sub Wiersze(Zrodlo As String, Akcja As Action(Of Recordset), Optional Kazdy As Boolean = True, Optional Wartosci As String() = Nothing)
         Dim con As New ConnectionClass
         con.Open(string_bazy)
         Dim rs As New RecordsetClass
-        rs.Open(Zrodlo, con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        If Wartosci Is Nothing Then
+            rs.Open(Zrodlo, con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        Else
+            rs.Open(Zapytanie(con, Zrodlo, Wartosci), Nothing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        End If
         If Kazdy Then
             Do Until rs.EOF
                 Akcja(rs)
@@ -38,23 +42,19 @@ Public Class PlanowanieTests
     ' A field of the employee's Fil2010 row of that date.
     Private Shared Function Pole(Autonumer As String, Data As String, Nazwa As String) As String
         Dim Wynik = ""
-        Wiersze("SELECT * FROM Fil2010 WHERE [Autonumer] = '" & Autonumer & "' AND [Data] = '" & Data & "'", Sub(rs) Wynik = rs.Fields(Nazwa).Value & "")
+        Wiersze("SELECT * FROM Fil2010 WHERE [Autonumer] = ? AND [Data] = ?", Sub(rs) Wynik = rs.Fields(Nazwa).Value & "", Wartosci:={Autonumer, Data})
         Return Wynik
     End Function
 
-    Private Shared Sub Klik(f As Form, Metoda As String)
-        f.GetType().GetMethod(Metoda, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
-    End Sub
-
     ' A day of 7:00-15:00 (8:00, tolerances 0:30, code 10) with an entry at 6:55 and an exit at 17:00.
     Private Shared Sub Dzien(Autonumer As String, Data As String)
-        Wiersze("SELECT * FROM Fil2010 WHERE [Autonumer] = '" & Autonumer & "' AND [Data] = '" & Data & "'",
+        Wiersze("SELECT * FROM Fil2010 WHERE [Autonumer] = ? AND [Data] = ?",
                 Sub(rs)
                     For Each p In {"Sz_KodSzabl=10", "Sz_Rozp=7:00", "Sz_Zak=15:00", "Sz_Nomin=8:00", "Sz_RozpT=0:30", "Sz_ZakT=0:30", "Zdarz1=065510", "Zdarz2=170020"}
                         rs.Fields(Split(p, "=")(0)).Value = Split(p, "=")(1)
                     Next
                     rs.Update()
-                End Sub)
+                End Sub, Wartosci:={Autonumer, Data})
     End Sub
 
     <Fact>
@@ -74,12 +74,12 @@ Public Class PlanowanieTests
         Assert.Equal(1, f.TabelaNazwySzablonow.RowCount)
         f.Close()
         Dim Dzis = Format(Date.Today, "yyyy-MM-dd"), Dni = 0
-        Wiersze("SELECT * FROM Fil2010 WHERE [Data] >= '" & Dzis & "' AND [Data] NOT LIKE '%xx' ORDER BY Lp",
+        Wiersze("SELECT * FROM Fil2010 WHERE [Data] >= ? AND [Data] NOT LIKE '%xx' ORDER BY Lp",
                 Sub(rs)
                     Dim Pracuje = rs.Fields("Autonumer").Value = "1" AndAlso rs.Fields("Wolne").Value & "" = ""
                     Assert.Equal(If(Pracuje, "Biuro8 8:00", " "), rs.Fields("Sz_Nazwa").Value & " " & rs.Fields("Sz_Nomin").Value)
                     Dni += 1
-                End Sub)
+                End Sub, Wartosci:={Dzis})
         Assert.True(Dni > 0)
     End Sub
 
@@ -98,7 +98,7 @@ Public Class PlanowanieTests
         f.TabelaHarmonogram.Rows(Dzis.Day - 1).Cells("H_Nomin").Value = "8:00"
         f.Klawisz_Zapisz_Harmonogram.PerformClick()
         f.TabelaNazwyHarmonogramow.CurrentCell = f.TabelaNazwyHarmonogramow.Rows(0).Cells(0)
-        Klik(f, "TabelaNazwyHarmonogramow_Click")
+        Klik(f.TabelaNazwyHarmonogramow)
         Dim Dzien = f.TabelaHarmonogram.Rows(Dzis.Day - 1)
         Assert.Equal("8:00", Dzien.Cells("H_Nomin").Value)
         Assert.False(Dzien.ReadOnly)
@@ -120,11 +120,11 @@ Public Class PlanowanieTests
         Dim Wiersz = u.TabelaTworz.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("WolnyT").Value = "")
         Dim Data As String = Wiersz.Cells("DataT").Value
         u.TabelaTworz.CurrentCell = Wiersz.Cells(0)
-        Klik(u, "TabelaTworz_Click")
+        Klik(u.TabelaTworz)
         u.Klawisz_Swieta.PerformClick()
         Assert.Equal("S", Wiersz.Cells("WolnyT").Value)
         Dim Fil = ""
-        Wiersze("SELECT * FROM Fil WHERE [Data] = '" & Data & "'", Sub(rs) Fil &= rs.Fields("Wolne").Value)
+        Wiersze("SELECT * FROM Fil WHERE [Data] = ?", Sub(rs) Fil &= rs.Fields("Wolne").Value, Wartosci:={Data})
         Assert.Equal("S", Fil)
         Assert.Equal("S", Pole("1", Data, "Wolne"))
         u.Close()
@@ -147,44 +147,32 @@ Public Class PlanowanieTests
         u.Show()
         u.Klawisz_Sprawdzanie_bazy.PerformClick()
         Dim Dni = 0
-        Wiersze("SELECT * FROM Fil2010 WHERE [Data] >= '" & Format(Date.Today, "yyyy-MM-dd") & "' AND [Data] NOT LIKE '%xx' ORDER BY Lp",
+        Wiersze("SELECT * FROM Fil2010 WHERE [Data] >= ? AND [Data] NOT LIKE '%xx' ORDER BY Lp",
                 Sub(rs)
                     Assert.Equal(If(InStr("pn wt sr cz pt", rs.Fields("Dz_tyg").Value) > 0, "8:00", ""), rs.Fields("Sz_Nomin").Value & "")
                     Dni += 1
-                End Sub)
+                End Sub, Wartosci:={Format(Date.Today, "yyyy-MM-dd")})
         Assert.Equal(CInt((New Date(Now.Year, 12, 31) - Date.Today).TotalDays) + 1, Dni)
         Assert.Contains("tworzenie kartoteki", IO.File.ReadAllText(FolderPlikow & "\Logi_sprawdzenie_baz.txt"))
         u.Close()
     End Sub
 
     <Fact>
-    Public Sub PrzeliczenieRokuDajeCzasPracyNadgodzinyISumeMiesiaca()
-        Baza("")
-        Dim Rok = CStr(Now.Year)
-        Dzien("1", Rok & "-02-03")
-        Autonumer = "1"
-        RokDoPoliczenia = Rok
-        Liczenie_roku_jednej_osobie()
-        Assert.Equal("10:05", Pole("1", Rok & "-02-03", "Bilans"))
-        Assert.Equal("10:00", Pole("1", Rok & "-02-03", "Faktyczny"))
-        Assert.Equal("2:00", Pole("1", Rok & "-02-03", "Nadliczbowe"))
-        For Each Suma In {Rok & "-02-xx", Rok & "-xx-xx"}
-            Assert.Equal("10:00 2:00 8:00 1", Pole("1", Suma, "Faktyczny") & " " & Pole("1", Suma, "Nadliczbowe") & " " & Pole("1", Suma, "Sz_Nomin") & " " & Pole("1", Suma, "Sz_NomDni"))
-        Next
-    End Sub
-
-    <Fact>
-    Public Sub PrzeliczanieBazyLiczyKazdegoPracownika()
+    Public Sub PrzeliczanieBazyDajeKazdemuCzasPracyNadgodzinyISumeMiesiaca()
         Baza("", "")
-        Dim Data = Now.Year & "-02-03"
+        Dim Rok = CStr(Now.Year), Data = Rok & "-02-03"
         Dzien("1", Data)
         Dzien("2", Data)
         Dim u As New Ustawienia
         u.Show()
         u.Klawisz_Przeliczanie_bazy.PerformClick()
-        Assert.Equal("10:00", Pole("1", Data, "Faktyczny"))
-        Assert.Equal("10:00", Pole("2", Data, "Faktyczny"))
         u.Close()
+        For Each Kod In {"1", "2"}
+            Assert.Equal("10:05 10:00 2:00", Pole(Kod, Data, "Bilans") & " " & Pole(Kod, Data, "Faktyczny") & " " & Pole(Kod, Data, "Nadliczbowe"))
+            For Each Suma In {Rok & "-02-xx", Rok & "-xx-xx"}
+                Assert.Equal("10:00 2:00 8:00 1", Pole(Kod, Suma, "Faktyczny") & " " & Pole(Kod, Suma, "Nadliczbowe") & " " & Pole(Kod, Suma, "Sz_Nomin") & " " & Pole(Kod, Suma, "Sz_NomDni"))
+            Next
+        Next
     End Sub
 
     <Fact>

@@ -8,9 +8,13 @@ Public Module Pomoc
     Public DoZamkniecia As New List(Of String)
     ' The answer given to the next message boxes.
     Public Odpowiedz As DialogResult = DialogResult.OK
+    ' The repository's folder (the stand-ins are built under stubs/).
+    Public ReadOnly Repo As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
     Private WithEvents Zamykacz As New Timer With {.Interval = 50}
     ' Called with a message box's text before it is answered (NowaBaza clears it).
     Public PrzedOdpowiedzia As Action(Of String)
+    ' The file chosen in the next file dialog (NowaBaza clears it).
+    Public Plik As String
 
     ' An empty folder as current directory and database folder (RCP_DATA), with this computer saved as the server.
     Public Function NowaBaza() As String
@@ -24,12 +28,13 @@ Public Module Pomoc
         DoZamkniecia.Clear()
         Odpowiedz = DialogResult.OK
         PrzedOdpowiedzia = Nothing
+        Plik = Nothing
         Zamykacz.Start()
         Return folder
     End Function
 
-    ' A row written straight into a table (field, value, field, value...).
-    Public Sub Wpisz(Tabela As String, ParamArray Pola() As String)
+    ' A row written straight into a table (field, value, field, value...); gives its Lp.
+    Public Function Wpisz(Tabela As String, ParamArray Pola() As String) As Integer
         Dim con As New ADODB.ConnectionClass
         con.Open(string_bazy)
         Dim rs As New ADODB.RecordsetClass
@@ -39,8 +44,46 @@ Public Module Pomoc
             rs.Fields(Pola(i)).Value = Pola(i + 1)
         Next
         rs.Update()
+        Wpisz = rs.Fields("Lp").Value
         rs.Close()
         con.Close()
+    End Function
+
+    ' A query on the connection whose "?" take the values as parameters.
+    Public Function Zapytanie(con As ADODB.Connection, Sql As String, ParamArray Wartosci() As String) As ADODB.Command
+        Zapytanie = New ADODB.Command With {.ActiveConnection = con, .CommandText = Sql}
+        For Each w In Wartosci
+            Zapytanie.Parameters.Append(Zapytanie.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, w))
+        Next
+    End Function
+
+    ' A control's Click event, as a click raises it (for the grids, which have no PerformClick).
+    Public Sub Klik(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ' Starts a stand-in and waits for its first console line (it listens from then on).
+    Public Function Program(Plik As String, Argumenty As String) As Process
+        Dim p = Process.Start(New ProcessStartInfo(Plik, Argumenty) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        p.StandardOutput.ReadLine()
+        Return p
+    End Function
+
+    ' Runs Akcja until a message box that starts with Tekst, and stops it there unanswered (before an End that
+    ' would end the tests too), from a timer of its own (a timer aborted in its Tick ticks no more).
+    Public Sub DoKomunikatu(Tekst As String, Akcja As Action)
+        Dim Stoper As New Timer With {.Interval = 1}
+        AddHandler Stoper.Tick, Sub() Threading.Thread.CurrentThread.Abort()
+        PrzedOdpowiedzia = Sub(t) If t.StartsWith(Tekst) Then Odpowiedz = DialogResult.None : Stoper.Start()
+        Try
+            Akcja()
+        Catch ex As Threading.ThreadAbortException
+            Threading.Thread.ResetAbort()
+        End Try
+        Stoper.Dispose()
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name = "MessageBoxForm").ToList()
+            f.Dispose()
+        Next
     End Sub
 
     ' Runs the message loop until the condition holds or the time runs out.
@@ -68,6 +111,14 @@ Public Module Pomoc
                 Komunikaty.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 If PrzedOdpowiedzia IsNot Nothing Then PrzedOdpowiedzia(Komunikaty.Last())
                 f.DialogResult = Odpowiedz
+                Exit For
+            ElseIf f.GetType().Name = "DialogForm" AndAlso Plik IsNot Nothing AndAlso f.Visible Then
+                ' Mono's file dialog: the name typed in and Open pressed.
+                Dim d = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                Dim Czesc = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
+                CType(Czesc("fileNameComboBox"), ComboBox).Text = Plik
+                CType(Czesc("openSaveButton"), Button).PerformClick()
+                Plik = Nothing
                 Exit For
             ElseIf DoZamkniecia.Contains(f.GetType().Name) AndAlso f.Visible Then
                 Komunikaty.Add("okno:" & f.GetType().Name)

@@ -3,19 +3,7 @@ Imports ADODB
 Public Class StartTests
     ' An employee with the given role and a PIN stored through the program's own SzyfrowaniePin.
     Friend Shared Sub DodajPracownika(Nazwisko As String, Pin As String, Status As String)
-        Dim con As New ConnectionClass
-        con.Open(string_bazy)
-        Dim rs As New RecordsetClass
-        rs.Open("zaloga", con, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-        rs.AddNew()
-        rs.Fields("Nazwisko").Value = Nazwisko
-        rs.Fields("Imie").Value = "Jan"
-        rs.Fields("Dzial").Value = "Biuro"
-        rs.Fields("PinKod").Value = SzyfrowaniePin(Pin)
-        rs.Fields("PinStatus").Value = Status
-        rs.Update()
-        rs.Close()
-        con.Close()
+        Wpisz("zaloga", "Nazwisko", Nazwisko, "Imie", "Jan", "Dzial", "Biuro", "PinKod", SzyfrowaniePin(Pin), "PinStatus", Status)
     End Sub
 
     <Fact>

@@ -3,12 +3,21 @@ Imports ADODB
 Public Class TerminalTests
     ' Starts the terminal stand-in at 127.0.0.2:1007 (the program binds port 1007 on all addresses).
     Private Shared Function Terminal(Model As String, Optional Zdarzenia As String = "") As Process
-        Dim exe = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/Terminal/bin/Debug/net48/Terminal.exe"))
         IO.File.WriteAllText("zdarzenia.txt", Zdarzenia)
-        Dim p = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 127.0.0.2 1007 " & Model & " zdarzenia.txt") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        p.StandardOutput.ReadLine()
-        Return p
+        Return Program("mono", Repo & "/stubs/Terminal/bin/Debug/net48/Terminal.exe 127.0.0.2 1007 " & Model & " zdarzenia.txt")
     End Function
+
+    ' Konfiguracja with a terminal stand-in added and its row clicked; the stand-in ends after Test.
+    Private Shared Sub ZTerminalem(Model As String, Zdarzenia As String, Test As Action(Of Konfiguracja))
+        Dim t = Terminal(Model, Zdarzenia)
+        Try
+            Dim k = Konfiguracja()
+            KliknijWiersz(k)
+            Test(k)
+        Finally
+            t.Kill()
+        End Try
+    End Sub
 
     ' Konfiguracja opened after the start, with one terminal added through Dodaj linie and Zapisz.
     Private Shared Function Konfiguracja(Optional Adres As String = "127.0.0.2") As Konfiguracja
@@ -29,7 +38,7 @@ Public Class TerminalTests
 
     Private Shared Sub KliknijWiersz(k As Konfiguracja)
         k.Parametr.CurrentCell = k.Parametr.Rows(0).Cells(0)
-        GetType(Konfiguracja).GetMethod("Parametr_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(k, {k.Parametr, EventArgs.Empty})
+        Klik(k.Parametr)
     End Sub
 
     <Fact>
@@ -54,10 +63,7 @@ Public Class TerminalTests
 
     <Fact>
     Public Sub WierszPokazujeModelIZapisaneParametry()
-        Dim t = Terminal("E1")
-        Try
-            Dim k = Konfiguracja()
-            KliknijWiersz(k)
+        ZTerminalem("E1", "", Sub(k)
             Assert.Equal("DS-2410", k.Parametr.Rows(0).Cells("Urzadzenie").Value)
             Assert.True(k.Frame2410.Visible)
             Assert.False(k.DS2410_nieuprawnione.Checked)
@@ -74,17 +80,12 @@ Public Class TerminalTests
             k.Klawisz_Zmien_IP.PerformClick()
             Assert.Contains("Polecenie zostało wykonane", Komunikaty)
             k.Close()
-        Finally
-            t.Kill()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub UstawiaWybranyCzasIZegarKomputera()
-        Dim t = Terminal("E3")
-        Try
-            Dim k = Konfiguracja()
-            KliknijWiersz(k)
+        ZTerminalem("E3", "", Sub(k)
             k.Taka_data.Value = New Date(2021, 5, 3)
             k.Klawisz_Ustaw_ten_czas.PerformClick()
             KliknijWiersz(k)
@@ -93,9 +94,7 @@ Public Class TerminalTests
             k.Klawisz_Ustaw_czas.PerformClick()
             Assert.Equal(Format(Now, "dd-MM-yyyy"), k.Parametr.Rows(0).Cells("Data").Value)
             k.Close()
-        Finally
-            t.Kill()
-        End Try
+        End Sub)
     End Sub
 
     ' Runs Sprawdź wszystkie in Zdarzenia and returns a cell of the first row.
@@ -109,19 +108,14 @@ Public Class TerminalTests
 
     <Fact>
     Public Sub KasujeKartyIZdarzenia()
-        Dim t = Terminal("E2F", "2024-03-15 07:45 0012AB34 00" & vbLf & "F 2024-03-14 16:00 0012AB34 01")
-        Try
-            Dim k = Konfiguracja()
-            KliknijWiersz(k)
+        ZTerminalem("E2F", "2024-03-15 07:45 0012AB34 00" & vbLf & "F 2024-03-14 16:00 0012AB34 01", Sub(k)
             Assert.Equal("2", Sprawdz("Zdarzen"))
             k.DS2420_kasowanie_kart.PerformClick()
             Assert.Contains("Polecenie wykonane", Komunikaty)
             k.DS2420_kasowanie_zdarzen.PerformClick()
             Assert.Equal("0", Sprawdz("Zdarzen"))
             k.Close()
-        Finally
-            t.Kill()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
@@ -130,10 +124,7 @@ Public Class TerminalTests
         For i = 0 To 15
             Plik &= "F 2024-03-14 16:" & Format(i, "00") & " 0012AB34 01" & vbLf
         Next
-        Dim t = Terminal("E3F", Plik & "2024-03-15 07:45 0012AB34 00 1" & vbLf & "2024-03-15 15:50 00C0FFEE 01")
-        Try
-            Dim k = Konfiguracja()
-            KliknijWiersz(k)
+        ZTerminalem("E3F", Plik & "2024-03-15 07:45 0012AB34 00 1" & vbLf & "2024-03-15 15:50 00C0FFEE 01", Sub(k)
             k.Close()
             Dim z As New Zdarzenia
             z.Show()
@@ -144,9 +135,7 @@ Public Class TerminalTests
             Assert.Equal("OK", z.Parametr.Rows(0).Cells("Status").Value)
             Assert.Equal("0", z.Parametr.Rows(0).Cells("Zdarzen").Value)
             z.Close()
-        Finally
-            t.Kill()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>

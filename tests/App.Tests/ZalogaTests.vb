@@ -1,20 +1,13 @@
 Imports ADODB
 
 Public Class ZalogaTests
-    Private Shared ReadOnly Repo As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
-
     ' Form Zaloga as the start's Załoga button shows it, after its opening timer has filled the lists.
-    Private Shared Function Otworz() As Zaloga
+    Friend Shared Function Otworz() As Zaloga
         Dim z As New Zaloga
         z.Show()
         Assert.True(Czekaj(Function() Not z.Timer_otwieranie_formy.Enabled))
         Return z
     End Function
-
-    ' A control's Click event, for the grids (DataGridView has no PerformClick).
-    Private Shared Sub Klik(c As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
 
     ' Nowy pracownik, surname and card, Zapisz.
     Private Shared Sub NowyPracownik(z As Zaloga, Nazwisko As String, Karta As String)
@@ -27,23 +20,13 @@ Public Class ZalogaTests
 
     ' A field of the first row the query gives (or its row count); the values go in as parameters.
     Private Shared Function Pole(Nazwa As String, Sql As String, ParamArray Wartosci() As String) As Object
-        Dim k As New Command With {.ActiveConnection = New ConnectionClass, .CommandText = Sql}
-        k.ActiveConnection.Open(string_bazy)
-        For Each w In Wartosci
-            k.Parameters.Append(k.CreateParameter("", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, w))
-        Next
+        Dim con As New ConnectionClass
+        con.Open(string_bazy)
         Dim rs As New RecordsetClass
-        rs.Open(k, Nothing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+        rs.Open(Zapytanie(con, Sql, Wartosci), Nothing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
         Pole = If(Nazwa = "RecordCount", rs.RecordCount, rs.Fields(Nazwa).Value)
         rs.Close()
-        k.ActiveConnection.Close()
-    End Function
-
-    ' Starts a stand-in and waits for its first console line (it listens from then on).
-    Private Shared Function Program(Plik As String, Argumenty As String) As Process
-        Dim p = Process.Start(New ProcessStartInfo(Plik, Argumenty) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        p.StandardOutput.ReadLine()
-        Return p
+        con.Close()
     End Function
 
     <Fact>
