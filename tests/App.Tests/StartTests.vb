@@ -23,6 +23,22 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ObcySerwerNieDajeBazy()
+        ' The start's answer to a server it cannot reach ends in End, which would end the tests too: it runs as a
+        ' process of its own, which must stop at that answer (still running) and make no database.
+        Dim Folder = NowaBaza()
+        SaveSetting("Zalvanix", "Properties", "zalvanixSerwer", "INNY-SERWER")
+        Dim p = Process.Start(New ProcessStartInfo(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RCP.exe")) With {.UseShellExecute = False, .WorkingDirectory = Folder})
+        Try
+            Assert.True(Czekaj(Function() IO.Directory.GetDirectories(Folder, "*Rptxt").Any()))
+            Assert.False(Czekaj(Function() IO.Directory.GetFiles(Folder, "*.sqlite").Any(), 3000))
+            Assert.False(p.HasExited)
+        Finally
+            p.Kill()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LogowaniePinemUstawiaKlawiszeRoli()
         NowaBaza()
         Uruchom().Close()
