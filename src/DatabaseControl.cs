@@ -525,6 +525,7 @@ namespace RCP {
 				reader = command.ExecuteReader();
 				reader.Read();
 				ID = Convert.ToInt32(reader[0]);
+				reader.Close();
 				return true;
 			}
 			catch (Exception e) {
@@ -823,15 +824,18 @@ namespace RCP {
 				reader.Read();
 				// exists() returns 0 or 1, so a card not in the table reports as not hidden.
 				if (!Convert.ToBoolean(reader[0])) {
+					reader.Close();
 					ishidden = false;
 					return true;
 				}
+				reader.Close();
 				SQLiteCommand commandselect = new SQLiteCommand(@"select is_hidden from tokens where rfid = @RFID", connection);
 				commandselect.Parameters.AddWithValue("RFID", tokenmethods.returnrfidint(token.RFID));
 				SQLiteDataReader readerselect = commandselect.ExecuteReader();
 				readerselect.Read();
 				// is_hidden is read as the text 'true' or 'false' and parsed.
 				ishidden = Convert.ToBoolean(readerselect[0].ToString());
+				readerselect.Close();
 				return true;
 			}
 			catch (Exception e) {
@@ -877,6 +881,7 @@ namespace RCP {
 				lastreadeventdate = Convert.ToDateTime(reader[1]);
 				lastreadeventaddress = Convert.ToUInt32(reader[0]);
 				isfirsttime = Convert.ToBoolean(reader[2]);
+				reader.Close();
 				return true;
 			}
 			catch (Exception e) {
@@ -949,6 +954,7 @@ namespace RCP {
 				if (reader.Read()) {
 					encryptedpassword = reader[0].ToString();
 					backupemail = reader[1].ToString();
+					reader.Close();
 				}
 				else {
 					return false;
@@ -976,6 +982,7 @@ namespace RCP {
 				reader = command.ExecuteReader();
 				reader.Read();
 				created = Convert.ToBoolean(reader[0]);
+				reader.Close();
 				return true;
 			}
 			catch (Exception e) {
@@ -1499,6 +1506,7 @@ namespace RCP {
 				name = reader[0].ToString();
 				address = reader[1].ToString();
 				NIP = reader[2].ToString();
+				reader.Close();
 				return true;
 			}
 			catch (Exception e) {
@@ -1554,6 +1562,7 @@ namespace RCP {
 				templateworkday.monfri = Convert.ToBoolean(reader[2]);
 				templateworkday.saturday = Convert.ToBoolean(reader[3]);
 				templateworkday.sunday = Convert.ToBoolean(reader[4]);
+				reader.Close();
 				return true;
 			}
 			catch (Exception e) {
@@ -1681,6 +1690,7 @@ namespace RCP {
 					commandUUID.Parameters.AddWithValue("UUID", UUID);
 					commandUUID.ExecuteNonQuery();
 				}
+				reader.Close();
 				return true;
 			}
 			catch (Exception) {
@@ -1802,6 +1812,7 @@ namespace RCP {
 					commandVersion.Parameters.AddWithValue("hardwareversion", version);
 					commandVersion.ExecuteNonQuery();
 				}
+				reader.Close();
 				return true;
 			}
 			catch (Exception) {

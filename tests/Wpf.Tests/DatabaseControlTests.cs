@@ -86,5 +86,37 @@ namespace Wpf.Tests
             Assert.Equal(2, active.Count);
             db.disconnect();
         }
+
+        // The update migrates the database through its own DatabaseControl while the window's connection, read as the
+        // start reads it, stays open (UpdateControl.migrateDatabase).
+        [Fact]
+        public void UpdateMigratesTheDatabaseTheStartHasRead()
+        {
+            var process = new WorkTimeProcess();
+            var model = new MainWindowViewModel(process);
+            var db = TestDatabase.Open(new DatabaseControl(model));
+            process.databasecontrol = db;
+            Assert.True(db.repairDatabaseIfNeeded());
+            TestDatabase.Worker(db);
+            Assert.True(db.importWorkers(model.workerslist) & db.importTokens(model.tokenslist) & db.importActions(model.eventslist)
+                & db.importDeletedActions(model.deletedeventslist) & db.importWorkdays(model.workdayslist));
+            Assert.True(db.ifNotExistCreateUUID() & db.createHardwareVersionIfNotExists());
+            model.prepareWorkDaysData();
+            Assert.True(db.addToken(new Token(card, null, 0, "")));
+            string name = "", address = "", nip = "", password = "", email = "";
+            DateTime date = new DateTime();
+            uint last = 0;
+            bool created = false, firsttime = false;
+            Assert.True(db.importCompanyInfo(ref name, ref address, ref nip) & db.getSettings(new Templateworkday())
+                & db.getLastReadEventInfo(ref date, ref last, ref firsttime) & db.createUser("hash", "a@b.pl")
+                & db.isUserCreated(ref created) & db.importUser(ref password, ref email));
+
+            var update = new DatabaseControl();
+            Assert.True(update.connect(false));
+            Assert.True(update.executeQuery("ALTER TABLE workers ADD COLUMN badge string"));
+            Assert.True(db.executeQuery("select badge from workers"));
+            update.disconnect();
+            db.disconnect();
+        }
     }
 }
