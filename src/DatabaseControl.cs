@@ -931,6 +931,7 @@ namespace RCP {
 					// name.
 					addToken(new Token(ULRFIDbyte, new Worker(), 0, ""));
 				}
+				reader.Close();
 				return true;
 			}
 			catch (Exception e) {

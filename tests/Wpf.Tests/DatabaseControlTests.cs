@@ -110,6 +110,7 @@ namespace Wpf.Tests
             Assert.True(db.importCompanyInfo(ref name, ref address, ref nip) & db.getSettings(new Templateworkday())
                 & db.getLastReadEventInfo(ref date, ref last, ref firsttime) & db.createUser("hash", "a@b.pl")
                 & db.isUserCreated(ref created) & db.importUser(ref password, ref email));
+            Assert.True(db.addActionRange(new List<Abstractevent> { new CardEvent(254, DateTime.Now, new byte[] { 1, 2, 3, 4, 5 }, 1, 0, 3) }));
 
             var update = new DatabaseControl();
             Assert.True(update.connect(false));
