@@ -140,10 +140,10 @@ namespace RCP
 
 
 
-            // One pass for each started 24-hour span. For example, Monday 08:00 to Wednesday 16:00
-            // gives TotalDays 2.33 and passes i = 0, 1, 2. Equal start and end give no passes and
-            // an empty list.
-            for (int i = 0; i < (endtimepicker.Value.Value - starttimepicker.Value.Value).TotalDays; i++)
+            // One pass for each calendar day from the start date to the end date. For example,
+            // Monday 08:00 to Wednesday 16:00 passes i = 0, 1, 2. Equal start and end give no
+            // passes and an empty list.
+            for (int i = 0; endtimepicker.Value.Value > starttimepicker.Value.Value && i <= (endtimepicker.Value.Value.Date - starttimepicker.Value.Value.Date).Days; i++)
             {
                 // A Workday dropped by continue is never added to the list.
                 Workday tempworkday = new Workday(eventID, token);
@@ -158,7 +158,7 @@ namespace RCP
                         MessageBoxControl.ShowMessage(RCP.Properties.Resources.textvacationstarttoolate, "", MessageBoxButton.OK, MessageStyle.error);
                         continue;
                     }
-                    else if   ( ((int)(starttimepicker.Value.Value.DayOfWeek) < 6) && !templateworkday.monfri
+                    else if   ( ((int)(starttimepicker.Value.Value.DayOfWeek) > 0 && (int)(starttimepicker.Value.Value.DayOfWeek) < 6) && !templateworkday.monfri
                                 ||starttimepicker.Value.Value.DayOfWeek == DayOfWeek.Saturday && !templateworkday.saturday
                                 ||(int)(starttimepicker.Value.Value.DayOfWeek) == 0 && !templateworkday.sunday)
                     {
@@ -181,7 +181,7 @@ namespace RCP
                     templateworkday.starttime = templateworkday.starttime.AddDays(starttimepicker.Value.Value.Day - templateworkday.starttime.Day);
                     templateworkday.starttime = templateworkday.starttime.AddDays(i);
 
-                    if (((int)templateworkday.starttime.DayOfWeek < 6) && !templateworkday.monfri
+                    if (((int)templateworkday.starttime.DayOfWeek > 0 && (int)templateworkday.starttime.DayOfWeek < 6) && !templateworkday.monfri
                                 || templateworkday.starttime.DayOfWeek == DayOfWeek.Saturday && !templateworkday.saturday
                                 || (int)templateworkday.starttime.DayOfWeek == 0 && !templateworkday.sunday)
                     {
