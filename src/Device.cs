@@ -119,6 +119,7 @@ namespace RCP
                     actionslist.AddRange(partoflist);
                     if (cancellationrequested)
                     {
+                        startTimerRFID(1); //start the timer back again
                         return new List<Abstractevent>(); //this return empty list if user pressed esc so the list won't be added in next steps
                     }
 
@@ -131,6 +132,7 @@ namespace RCP
                         tempactionslist.AddRange(parser.ParseEventFrames(usb.readUntilNotEmpty(ref cancellationrequested), reportsperread, ref memoryRanOut, ref read1more, deviceaddress, ref readAndCorrectedEvents));
                         if (cancellationrequested)
                         {
+                            startTimerRFID(1); //start the timer back again
                             return new List<Abstractevent>(); //this return empty list if user pressed esc so the list won't be added in next steps
                         }
 
@@ -142,6 +144,7 @@ namespace RCP
                         }
                         else
                         {
+                            repairIncorrectDatesInActions(tempactionslist, ref datetoglue); //repairing date
                             actionslist.AddRange(tempactionslist); //else save this action and restart the uncertainty bit
                             read1more = false;
                         }
@@ -193,6 +196,7 @@ namespace RCP
             catch (Exception ex)
             {
                 new ExceptionControl(ex, Properties.Resources.texterrorreadingactions, false);
+                startTimerRFID(1); //start the timer back again
                 return new List<Abstractevent>();
             }
         }
