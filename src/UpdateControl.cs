@@ -120,6 +120,7 @@ namespace RCP {
                 if (updateManager.UpdatesAvailable == 0) {
 
                     MessageBoxControl.ShowMessage(Properties.Resources.texterrorupdateimpossible, "", MessageBoxButton.OK, MessageStyle.error);
+                    return;
                 }
                 progressWindow.Show();
                 startUpdateTimer(5);
