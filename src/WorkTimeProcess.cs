@@ -115,9 +115,9 @@ namespace RCP
                         else
                         {
                             // A second type-0 stamp on another calendar day means the first day
-                            // never ended. Only Day is compared, so the same day number in a
-                            // different month counts as the same day.
-                            if (dayobject.starttime.Day - carde2.eventdate.Day != 0)
+                            // never ended. The full date is compared, so the same day number in a
+                            // different month counts as another day.
+                            if (dayobject.starttime.Date != carde2.eventdate.Date)
                             {
                                 dayobject.comment += Resources.worktimeprocessrcpnoend;
                                 // A day started before the template end time is closed at that
@@ -297,9 +297,9 @@ namespace RCP
                             startexists = false;
                             dayobject.endtime = carde2.eventdate;
                             dayobject.worktime = dayobject.endtime - dayobject.starttime;
-                            // Assigned, not added: any earlier closed remote spans of the day are
-                            // replaced by the span from the last remote start to the end.
-                            dayobject.remotetime = dayobject.endtime - remotestart;
+                            // Added, not assigned: the span from the last remote start to the end
+                            // joins any earlier closed remote spans of the day.
+                            dayobject.remotetime += dayobject.endtime - remotestart;
                             dayobject.actionlist.Add(carde2);
                             workdayslist.Add(dayobject);
                             dayobject = new Workday(0, token);
@@ -312,7 +312,7 @@ namespace RCP
                             startexists = false;
                             dayobject.endtime = carde2.eventdate;
                             dayobject.worktime = dayobject.endtime - dayobject.starttime;
-                            dayobject.remotetime = dayobject.endtime - remotestart;
+                            dayobject.remotetime += dayobject.endtime - remotestart;
                             dayobject.comment += Resources.worktimeprocessrcppausenotended;
                             dayobject.actionlist.Add(carde2);
                             workdayslist.Add(dayobject);
