@@ -119,7 +119,6 @@ namespace RCP
                     actionslist.AddRange(partoflist);
                     if (cancellationrequested)
                     {
-                        startTimerRFID(1); //start the timer back again
                         return new List<Abstractevent>(); //this return empty list if user pressed esc so the list won't be added in next steps
                     }
 
@@ -132,7 +131,6 @@ namespace RCP
                         tempactionslist.AddRange(parser.ParseEventFrames(usb.readUntilNotEmpty(ref cancellationrequested), reportsperread, ref memoryRanOut, ref read1more, deviceaddress, ref readAndCorrectedEvents));
                         if (cancellationrequested)
                         {
-                            startTimerRFID(1); //start the timer back again
                             return new List<Abstractevent>(); //this return empty list if user pressed esc so the list won't be added in next steps
                         }
 
@@ -189,15 +187,16 @@ namespace RCP
                 }
                 #endregion
 
-                startTimerRFID(1); //start the timer back again
-
                 return actionslist;
             }
             catch (Exception ex)
             {
                 new ExceptionControl(ex, Properties.Resources.texterrorreadingactions, false);
-                startTimerRFID(1); //start the timer back again
                 return new List<Abstractevent>();
+            }
+            finally
+            {
+                startTimerRFID(1); //start the timer back again, also after a cancelled or failed read
             }
         }
 
