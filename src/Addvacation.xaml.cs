@@ -143,7 +143,8 @@ namespace RCP
             // One pass for each calendar day from the start date to the end date. For example,
             // Monday 08:00 to Wednesday 16:00 passes i = 0, 1, 2. Equal start and end give no
             // passes and an empty list.
-            for (int i = 0; endtimepicker.Value.Value > starttimepicker.Value.Value && i <= (endtimepicker.Value.Value.Date - starttimepicker.Value.Value.Date).Days; i++)
+            int lastday = (endtimepicker.Value.Value.Date - starttimepicker.Value.Value.Date).Days;
+            for (int i = 0; endtimepicker.Value.Value > starttimepicker.Value.Value && i <= lastday; i++)
             {
                 // A Workday dropped by continue is never added to the list.
                 Workday tempworkday = new Workday(eventID, token);
@@ -193,7 +194,7 @@ namespace RCP
 
                 // The last day is found by calendar-date difference, not by TotalDays, so an end
                 // time earlier in the day than the start still marks it.
-                if (i == (endtimepicker.Value.Value.Date - starttimepicker.Value.Value.Date).Days)
+                if (i == lastday)
                 {
                     // Only the hours are compared with the template start. An end at 07:45 against
                     // 08:00 gives 7 < 8, so the day is skipped; an end at 08:30 is kept.
