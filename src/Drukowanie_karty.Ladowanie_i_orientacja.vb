@@ -12,7 +12,9 @@ Partial Public Class Drukowanie_karty
         Karta_foto.Image = Nothing
         ' This clears the background that Drukowanie_poziome just loaded. It is set again from
         ' KolorTla further down.
+        Dim staryTlo As Drawing.Image = Karta_tlo.Image
         Karta_tlo.Image = Nothing
+        If staryTlo IsNot Nothing Then staryTlo.Dispose()
 
         T1_tekst_staly.Text = ""
         T2_tekst_staly.Text = ""
@@ -79,7 +81,11 @@ Partial Public Class Drukowanie_karty
         ' image cleared.
         If Karta_Wszystko.Checked = True Then
             Karta_foto.Visible = True
-            If My.Computer.FileSystem.FileExists(FolderPlikow & "\Foto\" & NazwaZdjecia) Then Karta_foto.Image = CType(System.Drawing.Image.FromFile(FolderPlikow & "\Foto\" & NazwaZdjecia), Bitmap)
+            If My.Computer.FileSystem.FileExists(FolderPlikow & "\Foto\" & NazwaZdjecia) Then
+                Dim staraFoto As Drawing.Image = Karta_foto.Image
+                Karta_foto.Image = CType(System.Drawing.Image.FromFile(FolderPlikow & "\Foto\" & NazwaZdjecia), Bitmap)
+                If staraFoto IsNot Nothing AndAlso staraFoto IsNot Karta_foto.Image Then staraFoto.Dispose()
+            End If
         Else
             Karta_foto.Visible = False
             Karta_foto.Image = Nothing
