@@ -14,9 +14,9 @@ Partial Public Class Drukowanie_karty
         ' field or a read past the last row never stops the load. Whatever that statement would
         ' have set simply keeps its earlier value.
         On Error Resume Next
-        ' Rows are taken by position, not looked up by Num, so the table must return them with Num
-        ' 0 to 16 in exactly that order.
-        Dim kwerenda As String = "SELECT * FROM foto"
+        ' Rows are taken by position, not looked up by Num, so the query sorts them by Num and the
+        ' table must hold Num 0 to 16. Num is text; adding 0 sorts it as a number, 2 before 10.
+        Dim kwerenda As String = "SELECT * FROM foto ORDER BY Num + 0"
         Dim cnn As New ADODB.Connection
         cnn.Open(string_bazy)
         Dim rs As New Recordset
