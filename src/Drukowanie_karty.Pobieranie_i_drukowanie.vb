@@ -14,11 +14,14 @@ Partial Public Class Drukowanie_karty
         Dim PlikWybrany As String = "brak"
         Refresh()
         Refresh()
-        Otworz_zdjecia.ShowDialog()
-        PlikWybrany = Otworz_zdjecia.FileName
+        If Otworz_zdjecia.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            PlikWybrany = Otworz_zdjecia.FileName
+        End If
         ChDir(FolderStartowy) ' przywracam folder startowy
         If PlikWybrany <> "brak" Then
-            Dim obraz As Bitmap = Image.FromFile(PlikWybrany)
+            Dim plik As Image = Image.FromFile(PlikWybrany)
+            Dim obraz As New Bitmap(plik)
+            plik.Dispose()
             Zdjecie.Image = obraz
             Refresh()
             ' The temporary file holds bitmap data despite its .jpg name. Rotation and saving both
@@ -70,8 +73,10 @@ skopiuj:
         ' CopyFile without the overwrite flag fails when the target exists. That is why the loop
         ' above must see the old photo gone before jumping here.
         My.Computer.FileSystem.CopyFile(FolderPlikow & "\tmp.jpg", FolderPlikow & "\Foto\" & NazwaZdjecia)
-        ' The preview keeps this photo file open for as long as the image is held.
-        Me.Karta_foto.Image = Bitmap.FromFile(FolderPlikow & "\Foto\" & NazwaZdjecia)
+        ' The preview holds a copy of this photo, so the file is not kept open.
+        Dim plikFoto As Image = Bitmap.FromFile(FolderPlikow & "\Foto\" & NazwaZdjecia)
+        Me.Karta_foto.Image = New Bitmap(plikFoto)
+        plikFoto.Dispose()
         Karta_foto.Refresh()
         ' After this the rotate button has no temporary file to read until another photo is
         ' loaded.
@@ -105,6 +110,7 @@ skopiuj:
         Me.PrintDocumentKarta.DefaultPageSettings.Landscape = True
 
         Try
+            RemoveHandler Me.PrintDocumentKarta.PrintPage, AddressOf Me.DrukujKarte
             AddHandler Me.PrintDocumentKarta.PrintPage, New Printing.PrintPageEventHandler(AddressOf Me.DrukujKarte)
             ' Printing starts only when the dialog returns OK, and cancelling leaves without
             ' printing.
@@ -146,7 +152,9 @@ skopiuj:
             P2.X = 1
             P2.Y = 53
             Plg = New Point() {P0, P1, P2}
-            ev.Graphics.DrawImage(Bitmap.FromFile(FolderPlikow & "\TLO\" & KolorTla), Plg)
+            Dim tlo As Image = Bitmap.FromFile(FolderPlikow & "\TLO\" & KolorTla)
+            ev.Graphics.DrawImage(tlo, Plg)
+            tlo.Dispose()
         Else
             'pionowa
             'punkt"0"
@@ -159,7 +167,9 @@ skopiuj:
             P2.X = 2
             P2.Y = 84
             Plg = New Point() {P0, P1, P2}
-            ev.Graphics.DrawImage(Bitmap.FromFile(FolderPlikow & "\TLO\" & KolorTla), Plg)
+            Dim tlo As Image = Bitmap.FromFile(FolderPlikow & "\TLO\" & KolorTla)
+            ev.Graphics.DrawImage(tlo, Plg)
+            tlo.Dispose()
         End If
 
 
@@ -179,7 +189,9 @@ skopiuj:
                 P2.X = X0
                 P2.Y = Y0 + 28
                 Plg = New Point() {P0, P1, P2}
-                ev.Graphics.DrawImage(Bitmap.FromFile(FolderPlikow & "\Foto\" & NazwaZdjecia), Plg)
+                Dim foto As Image = Bitmap.FromFile(FolderPlikow & "\Foto\" & NazwaZdjecia)
+                ev.Graphics.DrawImage(foto, Plg)
+                foto.Dispose()
             End If
 
             ' ----------------stałe
@@ -187,116 +199,116 @@ skopiuj:
                 ' Only the exact text "Bold" gives a bold face, and any other style value prints
                 ' as regular. The same rule holds for every field below.
                 If Styl1 = "Bold" Then
-                    ev.Graphics.DrawString(T1.Text, New Font(Font1, Size1, FontStyle.Bold), Brushes.Black, X1, Y1)
+                    RysujTekst(ev.Graphics, T1.Text, New Font(Font1, Size1, FontStyle.Bold), X1, Y1)
                 Else
-                    ev.Graphics.DrawString(T1.Text, New Font(Font1, Size1, FontStyle.Regular), Brushes.Black, X1, Y1)
+                    RysujTekst(ev.Graphics, T1.Text, New Font(Font1, Size1, FontStyle.Regular), X1, Y1)
                 End If
             End If
             If ch_T2_staly.Checked = True Then
                 If Styl2 = "Bold" Then
-                    ev.Graphics.DrawString(T2.Text, New Font(Font2, Size2, FontStyle.Bold), Brushes.Black, X2, Y2)
+                    RysujTekst(ev.Graphics, T2.Text, New Font(Font2, Size2, FontStyle.Bold), X2, Y2)
                 Else
-                    ev.Graphics.DrawString(T2.Text, New Font(Font2, Size2, FontStyle.Regular), Brushes.Black, X2, Y2)
+                    RysujTekst(ev.Graphics, T2.Text, New Font(Font2, Size2, FontStyle.Regular), X2, Y2)
                 End If
             End If
             If ch_T3_staly.Checked = True Then
                 If Styl3 = "Bold" Then
-                    ev.Graphics.DrawString(T3.Text, New Font(Font3, Size3, FontStyle.Bold), Brushes.Black, X3, Y3)
+                    RysujTekst(ev.Graphics, T3.Text, New Font(Font3, Size3, FontStyle.Bold), X3, Y3)
                 Else
-                    ev.Graphics.DrawString(T3.Text, New Font(Font3, Size3, FontStyle.Regular), Brushes.Black, X3, Y3)
+                    RysujTekst(ev.Graphics, T3.Text, New Font(Font3, Size3, FontStyle.Regular), X3, Y3)
                 End If
             End If
             If ch_T4_staly.Checked = True Then
                 If Styl4 = "Bold" Then
-                    ev.Graphics.DrawString(T4.Text, New Font(Font4, Size4, FontStyle.Bold), Brushes.Black, X4, Y4)
+                    RysujTekst(ev.Graphics, T4.Text, New Font(Font4, Size4, FontStyle.Bold), X4, Y4)
                 Else
-                    ev.Graphics.DrawString(T4.Text, New Font(Font4, Size4, FontStyle.Regular), Brushes.Black, X4, Y4)
+                    RysujTekst(ev.Graphics, T4.Text, New Font(Font4, Size4, FontStyle.Regular), X4, Y4)
                 End If
             End If
             If ch_T5_staly.Checked = True Then
                 If Styl5 = "Bold" Then
-                    ev.Graphics.DrawString(T5.Text, New Font(Font5, Size5, FontStyle.Bold), Brushes.Black, X5, Y5)
+                    RysujTekst(ev.Graphics, T5.Text, New Font(Font5, Size5, FontStyle.Bold), X5, Y5)
                 Else
-                    ev.Graphics.DrawString(T5.Text, New Font(Font5, Size5, FontStyle.Regular), Brushes.Black, X5, Y5)
+                    RysujTekst(ev.Graphics, T5.Text, New Font(Font5, Size5, FontStyle.Regular), X5, Y5)
                 End If
             End If
             If ch_T6_staly.Checked = True Then
                 If Styl6 = "Bold" Then
-                    ev.Graphics.DrawString(T6.Text, New Font(Font6, Size6, FontStyle.Bold), Brushes.Black, X6, Y6)
+                    RysujTekst(ev.Graphics, T6.Text, New Font(Font6, Size6, FontStyle.Bold), X6, Y6)
                 Else
-                    ev.Graphics.DrawString(T6.Text, New Font(Font6, Size6, FontStyle.Regular), Brushes.Black, X6, Y6)
+                    RysujTekst(ev.Graphics, T6.Text, New Font(Font6, Size6, FontStyle.Regular), X6, Y6)
                 End If
             End If
             If ch_T7_staly.Checked = True Then
                 If Styl7 = "Bold" Then
-                    ev.Graphics.DrawString(T7.Text, New Font(Font7, Size7, FontStyle.Bold), Brushes.Black, X7, Y7)
+                    RysujTekst(ev.Graphics, T7.Text, New Font(Font7, Size7, FontStyle.Bold), X7, Y7)
                 Else
-                    ev.Graphics.DrawString(T7.Text, New Font(Font7, Size7, FontStyle.Regular), Brushes.Black, X7, Y7)
+                    RysujTekst(ev.Graphics, T7.Text, New Font(Font7, Size7, FontStyle.Regular), X7, Y7)
                 End If
             End If
             If ch_T8_staly.Checked = True Then
                 If Styl8 = "Bold" Then
-                    ev.Graphics.DrawString(T8.Text, New Font(Font8, Size8, FontStyle.Bold), Brushes.Black, X8, Y8)
+                    RysujTekst(ev.Graphics, T8.Text, New Font(Font8, Size8, FontStyle.Bold), X8, Y8)
                 Else
-                    ev.Graphics.DrawString(T8.Text, New Font(Font8, Size8, FontStyle.Regular), Brushes.Black, X8, Y8)
+                    RysujTekst(ev.Graphics, T8.Text, New Font(Font8, Size8, FontStyle.Regular), X8, Y8)
                 End If
             End If
 
             '-----------------------zmienne nazwa, numer itp....
             If ch_T9_baza.Checked = True Then
                 If Styl9 = "Bold" Then
-                    ev.Graphics.DrawString(T9.Text, New Font(Font9, Size9, FontStyle.Bold), Brushes.Black, X9, Y9)
+                    RysujTekst(ev.Graphics, T9.Text, New Font(Font9, Size9, FontStyle.Bold), X9, Y9)
                 Else
-                    ev.Graphics.DrawString(T9.Text, New Font(Font9, Size9, FontStyle.Regular), Brushes.Black, X9, Y9)
+                    RysujTekst(ev.Graphics, T9.Text, New Font(Font9, Size9, FontStyle.Regular), X9, Y9)
                 End If
             End If
             If ch_T10_baza.Checked = True Then
                 If Styl10 = "Bold" Then
-                    ev.Graphics.DrawString(T10.Text, New Font(Font10, Size10, FontStyle.Bold), Brushes.Black, X10, Y10)
+                    RysujTekst(ev.Graphics, T10.Text, New Font(Font10, Size10, FontStyle.Bold), X10, Y10)
                 Else
-                    ev.Graphics.DrawString(T10.Text, New Font(Font10, Size10, FontStyle.Regular), Brushes.Black, X10, Y10)
+                    RysujTekst(ev.Graphics, T10.Text, New Font(Font10, Size10, FontStyle.Regular), X10, Y10)
                 End If
             End If
             If ch_T11_baza.Checked = True Then
                 If Styl11 = "Bold" Then
-                    ev.Graphics.DrawString(T11.Text, New Font(Font11, Size11, FontStyle.Bold), Brushes.Black, X11, Y11)
+                    RysujTekst(ev.Graphics, T11.Text, New Font(Font11, Size11, FontStyle.Bold), X11, Y11)
                 Else
-                    ev.Graphics.DrawString(T11.Text, New Font(Font11, Size11, FontStyle.Regular), Brushes.Black, X11, Y11)
+                    RysujTekst(ev.Graphics, T11.Text, New Font(Font11, Size11, FontStyle.Regular), X11, Y11)
                 End If
             End If
             If ch_T12_baza.Checked = True Then
                 If Styl12 = "Bold" Then
-                    ev.Graphics.DrawString(T12.Text, New Font(Font12, Size12, FontStyle.Bold), Brushes.Black, X12, Y12)
+                    RysujTekst(ev.Graphics, T12.Text, New Font(Font12, Size12, FontStyle.Bold), X12, Y12)
                 Else
-                    ev.Graphics.DrawString(T12.Text, New Font(Font12, Size12, FontStyle.Regular), Brushes.Black, X12, Y12)
+                    RysujTekst(ev.Graphics, T12.Text, New Font(Font12, Size12, FontStyle.Regular), X12, Y12)
                 End If
             End If
             If ch_T13_baza.Checked = True Then
                 If Styl13 = "Bold" Then
-                    ev.Graphics.DrawString(T13.Text, New Font(Font13, Size13, FontStyle.Bold), Brushes.Black, X13, Y13)
+                    RysujTekst(ev.Graphics, T13.Text, New Font(Font13, Size13, FontStyle.Bold), X13, Y13)
                 Else
-                    ev.Graphics.DrawString(T13.Text, New Font(Font13, Size13, FontStyle.Regular), Brushes.Black, X13, Y13)
+                    RysujTekst(ev.Graphics, T13.Text, New Font(Font13, Size13, FontStyle.Regular), X13, Y13)
                 End If
             End If
             If ch_T14_baza.Checked = True Then
                 If Styl14 = "Bold" Then
-                    ev.Graphics.DrawString(T14.Text, New Font(Font14, Size14, FontStyle.Bold), Brushes.Black, X14, Y14)
+                    RysujTekst(ev.Graphics, T14.Text, New Font(Font14, Size14, FontStyle.Bold), X14, Y14)
                 Else
-                    ev.Graphics.DrawString(T14.Text, New Font(Font14, Size14, FontStyle.Regular), Brushes.Black, X14, Y14)
+                    RysujTekst(ev.Graphics, T14.Text, New Font(Font14, Size14, FontStyle.Regular), X14, Y14)
                 End If
             End If
             If ch_T15_baza.Checked = True Then
                 If Styl15 = "Bold" Then
-                    ev.Graphics.DrawString(T15.Text, New Font(Font15, Size15, FontStyle.Bold), Brushes.Black, X15, Y15)
+                    RysujTekst(ev.Graphics, T15.Text, New Font(Font15, Size15, FontStyle.Bold), X15, Y15)
                 Else
-                    ev.Graphics.DrawString(T15.Text, New Font(Font15, Size15, FontStyle.Regular), Brushes.Black, X15, Y15)
+                    RysujTekst(ev.Graphics, T15.Text, New Font(Font15, Size15, FontStyle.Regular), X15, Y15)
                 End If
             End If
             If ch_T16_baza.Checked = True Then
                 If Styl16 = "Bold" Then
-                    ev.Graphics.DrawString(T16.Text, New Font(Font16, Size16, FontStyle.Bold), Brushes.Black, X16, Y16)
+                    RysujTekst(ev.Graphics, T16.Text, New Font(Font16, Size16, FontStyle.Bold), X16, Y16)
                 Else
-                    ev.Graphics.DrawString(T16.Text, New Font(Font16, Size16, FontStyle.Regular), Brushes.Black, X16, Y16)
+                    RysujTekst(ev.Graphics, T16.Text, New Font(Font16, Size16, FontStyle.Regular), X16, Y16)
                 End If
             End If
 
@@ -304,6 +316,14 @@ skopiuj:
         End If
         ' The whole card is printed on a single page.
         ev.HasMorePages = False
+    End Sub
+
+    Private Sub RysujTekst(ByVal g As Graphics, ByVal tekst As String, ByVal czcionka As Font, ByVal x As Single, ByVal y As Single)
+        Try
+            g.DrawString(tekst, czcionka, Brushes.Black, x, y)
+        Finally
+            czcionka.Dispose()
+        End Try
     End Sub
 
     Private Sub Klawisz_Drukuj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Drukuj.Click
