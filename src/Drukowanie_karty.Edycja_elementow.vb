@@ -40,9 +40,9 @@ ByVal e As System.EventArgs) Handles K8.Click
     'Klawisz zapisz dla tekstów
     Private Sub Klawisz_Te_Koniec_Click(ByVal sender As Object, _
 ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
-        ' Any failing statement is skipped and the next one runs, so a failed Open or field write
-        ' does not stop the reset and reload below.
-        On Error Resume Next
+        ' A failing statement jumps to Blad_zapisu_tekstu, so a failed Open or field write is
+        ' reported and the reset and reload below do not run.
+        On Error GoTo Blad_zapisu_tekstu
         Dim cnn As New ADODB.Connection
         cnn.Open(string_bazy)
         Dim rs_baza1 As New ADODB.Recordset
@@ -181,11 +181,12 @@ ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
                 End If
             End If
         End If
-        ' If no box was enabled, no recordset was opened, so Update and Close fail and are skipped
-        ' under On Error Resume Next. The form is still reset and the preview reloaded, and
-        ' nothing is written.
-        rs_baza1.Update()
-        rs_baza1.Close()
+        ' If no box was enabled, no recordset was opened, so Update and Close are skipped. The
+        ' form is still reset and the preview reloaded, and nothing is written.
+        If rs_baza1.State = 1 Then
+            rs_baza1.Update()
+            rs_baza1.Close()
+        End If
         cnn.Close()
         ' The reset after saving is what makes the next save work: the Save chain picks its row by
         ' Enabled state, so every box must go back to disabled and read-only here.
@@ -218,6 +219,9 @@ ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
         frmTekst.Visible = False
         ' Reloads the print parameters so the preview shows the values just saved.
         Wczytywanie_parametrow_drukowania()
+        Exit Sub
+Blad_zapisu_tekstu:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
 
@@ -226,6 +230,7 @@ ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
 ByVal e As System.EventArgs) Handles K9.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         ' Enabling the box is what marks element 9 as selected for Klawisz_Da_Zapisz. Unlike the
         ' text elements, ReadOnly is left unchanged, so the box is not made editable.
         T9.Enabled = True
@@ -242,6 +247,7 @@ ByVal e As System.EventArgs) Handles K9.Click
 ByVal e As System.EventArgs) Handles K10.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T10.Enabled = True
         T10.BackColor = Color.Yellow
         DaneX.Text = X10
@@ -255,6 +261,7 @@ ByVal e As System.EventArgs) Handles K10.Click
 ByVal e As System.EventArgs) Handles K11.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T11.Enabled = True
         T11.BackColor = Color.Yellow
         DaneX.Text = X11
@@ -268,6 +275,7 @@ ByVal e As System.EventArgs) Handles K11.Click
 ByVal e As System.EventArgs) Handles K12.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T12.Enabled = True
         T12.BackColor = Color.Yellow
         DaneX.Text = X12
@@ -281,6 +289,7 @@ ByVal e As System.EventArgs) Handles K12.Click
 ByVal e As System.EventArgs) Handles K13.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T13.Enabled = True
         T13.BackColor = Color.Yellow
         DaneX.Text = X13
@@ -294,6 +303,7 @@ ByVal e As System.EventArgs) Handles K13.Click
 ByVal e As System.EventArgs) Handles K14.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T14.Enabled = True
         T14.BackColor = Color.Yellow
         DaneX.Text = X14
@@ -307,6 +317,7 @@ ByVal e As System.EventArgs) Handles K14.Click
 ByVal e As System.EventArgs) Handles K15.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T15.Enabled = True
         T15.BackColor = Color.Yellow
         DaneX.Text = X15
@@ -320,6 +331,7 @@ ByVal e As System.EventArgs) Handles K15.Click
 ByVal e As System.EventArgs) Handles K16.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T16.Enabled = True
         T16.BackColor = Color.Yellow
         DaneX.Text = X16
@@ -328,20 +340,26 @@ ByVal e As System.EventArgs) Handles K16.Click
         DaneSize.Text = Size16
         DaneStyl.Text = Styl16
     End Sub
+    'Odznacza wszystkie pola danych T9 do T16
+    Private Sub Odznacz_dane()
+        For Each t As Control In New Control() {T9, T10, T11, T12, T13, T14, T15, T16}
+            t.Enabled = False
+            t.BackColor = SystemColors.Control
+        Next
+    End Sub
     ''' <summary>
     ''' Saves the selected data element, 9 to 16, to table foto, then resets the data boxes and
     ''' reloads the print parameters.
     ''' </summary>
     Private Sub Klawisz_Da_Zapisz_Click(ByVal sender As Object, _
 ByVal e As System.EventArgs) Handles Klawisz_Dane_Zapisz.Click
-        On Error Resume Next
+        On Error GoTo Blad_zapisu_danych
         Dim cnn As New ADODB.Connection
         cnn.Open(string_bazy)
         Dim rs_baza9 As New ADODB.Recordset
         rs_baza9.ActiveConnection = cnn
         Dim sel_temp As String
-        ' As with the text save, the first enabled box from T9 to T16 decides the row, so lower
-        ' numbers win when several are enabled.
+        ' The enabled box from T9 to T16, the element chosen last, decides the row.
         If T9.Enabled = True Then
             sel_temp = "SELECT * FROM foto WHERE [Num] LIKE '" & 9 & "'"
             rs_baza9.Open(sel_temp, cnn, 3, 3)
@@ -458,8 +476,10 @@ ByVal e As System.EventArgs) Handles Klawisz_Dane_Zapisz.Click
                 End If
             End If
         End If
-        rs_baza9.Update()
-        rs_baza9.Close()
+        If rs_baza9.State = 1 Then
+            rs_baza9.Update()
+            rs_baza9.Close()
+        End If
         cnn.Close()
         T9.BackColor = SystemColors.Control
         T10.BackColor = SystemColors.Control
@@ -490,6 +510,9 @@ ByVal e As System.EventArgs) Handles Klawisz_Dane_Zapisz.Click
         T16.ReadOnly = True
         ' Reloads the print parameters so the preview shows the saved data element.
         Wczytywanie_parametrow_drukowania()
+        Exit Sub
+Blad_zapisu_danych:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
     'Edycja obrazka przez klikniecie w lewy gorny rog
     Private Sub K0_Click(ByVal sender As Object, _
