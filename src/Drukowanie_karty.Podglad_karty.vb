@@ -3,9 +3,9 @@ Partial Public Class Drukowanie_karty
     Inherits System.Windows.Forms.Form
 
     Private Sub Klawisz_Zd_Koniec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Zdjecie_Zapisz.Click
-        ' With On Error Resume Next, a failed open, a missing row 0 or a rejected value does not
-        ' stop the sub. Each later statement still runs, including the reload at the end.
-        On Error Resume Next
+        ' With On Error GoTo, a failed open, a missing row 0 or a rejected value stops the sub,
+        ' shows the error and skips the reload at the end.
+        On Error GoTo Blad_zapisu
         ' The panel is hidden before any database work, so it closes even when the save does not
         ' happen.
         frmZdjecie.Visible = False
@@ -33,6 +33,16 @@ Partial Public Class Drukowanie_karty
         ' This runs after the row is updated and the connection closed, so the reload comes after
         ' the save.
         Wczytywanie_parametrow_drukowania()
+        Exit Sub
+Blad_zapisu:
+        If CN_TEMP.State <> 0 Then CN_TEMP.Close()
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
+    End Sub
+
+    Private Sub Ustaw_czcionke(ByVal element As System.Windows.Forms.Control, ByVal nazwa As String, ByVal rozmiar As Single, ByVal styl As System.Drawing.FontStyle)
+        ' A new Font is made only when the wanted one differs from the current one.
+        If String.Equals(element.Font.Name, nazwa, System.StringComparison.OrdinalIgnoreCase) AndAlso element.Font.Size = rozmiar AndAlso element.Font.Style = styl Then Exit Sub
+        element.Font = New System.Drawing.Font(nazwa, rozmiar, styl)
     End Sub
 
     Private Sub Klawisz_Tekst_Czcionka_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Tekst_Czcionka.Click
@@ -86,7 +96,7 @@ Partial Public Class Drukowanie_karty
                 ' Regular. Font throws on a size of 0 or less, such as a Size field never loaded.
                 ' The error handler then skips this assignment, and the label keeps its previous
                 ' font.
-                If Styl1 = "Bold" Then T1_tekst_staly.Font = New System.Drawing.Font(Font1, Size1, System.Drawing.FontStyle.Bold) Else T1_tekst_staly.Font = New System.Drawing.Font(Font1, Size1, System.Drawing.FontStyle.Regular)
+                If Styl1 = "Bold" Then Ustaw_czcionke(T1_tekst_staly, Font1, Size1, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T1_tekst_staly, Font1, Size1, System.Drawing.FontStyle.Regular)
                 T1_tekst_staly.Text = T1.Text
             Else
                 T1_tekst_staly.Visible = False
@@ -94,7 +104,7 @@ Partial Public Class Drukowanie_karty
             If ch_T2_staly.Checked = True Then
                 T2_tekst_staly.Visible = True
                 T2_tekst_staly.Location = New System.Drawing.Point(X2 * 5, Y2 * 5)
-                If Styl2 = "Bold" Then T2_tekst_staly.Font = New System.Drawing.Font(Font2, Size2, System.Drawing.FontStyle.Bold) Else T2_tekst_staly.Font = New System.Drawing.Font(Font2, Size2, System.Drawing.FontStyle.Regular)
+                If Styl2 = "Bold" Then Ustaw_czcionke(T2_tekst_staly, Font2, Size2, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T2_tekst_staly, Font2, Size2, System.Drawing.FontStyle.Regular)
                 T2_tekst_staly.Text = T2.Text
             Else
                 T2_tekst_staly.Visible = False
@@ -102,7 +112,7 @@ Partial Public Class Drukowanie_karty
             If ch_T3_staly.Checked = True Then
                 T3_tekst_staly.Visible = True
                 T3_tekst_staly.Location = New System.Drawing.Point(X3 * 5, Y3 * 5)
-                If Styl3 = "Bold" Then T3_tekst_staly.Font = New System.Drawing.Font(Font3, Size3, System.Drawing.FontStyle.Bold) Else T3_tekst_staly.Font = New System.Drawing.Font(Font3, Size3, System.Drawing.FontStyle.Regular)
+                If Styl3 = "Bold" Then Ustaw_czcionke(T3_tekst_staly, Font3, Size3, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T3_tekst_staly, Font3, Size3, System.Drawing.FontStyle.Regular)
                 T3_tekst_staly.Text = T3.Text
             Else
                 T3_tekst_staly.Visible = False
@@ -110,7 +120,7 @@ Partial Public Class Drukowanie_karty
             If ch_T4_staly.Checked = True Then
                 T4_tekst_staly.Visible = True
                 T4_tekst_staly.Location = New System.Drawing.Point(X4 * 5, Y4 * 5)
-                If Styl4 = "Bold" Then T4_tekst_staly.Font = New System.Drawing.Font(Font4, Size4, System.Drawing.FontStyle.Bold) Else T4_tekst_staly.Font = New System.Drawing.Font(Font4, Size4, System.Drawing.FontStyle.Regular)
+                If Styl4 = "Bold" Then Ustaw_czcionke(T4_tekst_staly, Font4, Size4, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T4_tekst_staly, Font4, Size4, System.Drawing.FontStyle.Regular)
                 T4_tekst_staly.Text = T4.Text
             Else
                 T4_tekst_staly.Visible = False
@@ -118,7 +128,7 @@ Partial Public Class Drukowanie_karty
             If ch_T5_staly.Checked = True Then
                 T5_tekst_staly.Visible = True
                 T5_tekst_staly.Location = New System.Drawing.Point(X5 * 5, Y5 * 5)
-                If Styl5 = "Bold" Then T5_tekst_staly.Font = New System.Drawing.Font(Font5, Size5, System.Drawing.FontStyle.Bold) Else T5_tekst_staly.Font = New System.Drawing.Font(Font5, Size5, System.Drawing.FontStyle.Regular)
+                If Styl5 = "Bold" Then Ustaw_czcionke(T5_tekst_staly, Font5, Size5, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T5_tekst_staly, Font5, Size5, System.Drawing.FontStyle.Regular)
                 T5_tekst_staly.Text = T5.Text
             Else
                 T5_tekst_staly.Visible = False
@@ -126,7 +136,7 @@ Partial Public Class Drukowanie_karty
             If ch_T6_staly.Checked = True Then
                 T6_tekst_staly.Visible = True
                 T6_tekst_staly.Location = New System.Drawing.Point(X6 * 5, Y6 * 5)
-                If Styl6 = "Bold" Then T6_tekst_staly.Font = New System.Drawing.Font(Font6, Size6, System.Drawing.FontStyle.Bold) Else T6_tekst_staly.Font = New System.Drawing.Font(Font6, Size6, System.Drawing.FontStyle.Regular)
+                If Styl6 = "Bold" Then Ustaw_czcionke(T6_tekst_staly, Font6, Size6, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T6_tekst_staly, Font6, Size6, System.Drawing.FontStyle.Regular)
                 T6_tekst_staly.Text = T6.Text
             Else
                 T6_tekst_staly.Visible = False
@@ -134,7 +144,7 @@ Partial Public Class Drukowanie_karty
             If ch_T7_staly.Checked = True Then
                 T7_tekst_staly.Visible = True
                 T7_tekst_staly.Location = New System.Drawing.Point(X7 * 5, Y7 * 5)
-                If Styl7 = "Bold" Then T7_tekst_staly.Font = New System.Drawing.Font(Font7, Size7, System.Drawing.FontStyle.Bold) Else T7_tekst_staly.Font = New System.Drawing.Font(Font7, Size7, System.Drawing.FontStyle.Regular)
+                If Styl7 = "Bold" Then Ustaw_czcionke(T7_tekst_staly, Font7, Size7, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T7_tekst_staly, Font7, Size7, System.Drawing.FontStyle.Regular)
                 T7_tekst_staly.Text = T7.Text
             Else
                 T7_tekst_staly.Visible = False
@@ -142,7 +152,7 @@ Partial Public Class Drukowanie_karty
             If ch_T8_staly.Checked = True Then
                 T8_tekst_staly.Visible = True
                 T8_tekst_staly.Location = New System.Drawing.Point(X8 * 5, Y8 * 5)
-                If Styl8 = "Bold" Then T8_tekst_staly.Font = New System.Drawing.Font(Font8, Size8, System.Drawing.FontStyle.Bold) Else T8_tekst_staly.Font = New System.Drawing.Font(Font8, Size8, System.Drawing.FontStyle.Regular)
+                If Styl8 = "Bold" Then Ustaw_czcionke(T8_tekst_staly, Font8, Size8, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T8_tekst_staly, Font8, Size8, System.Drawing.FontStyle.Regular)
                 T8_tekst_staly.Text = T8.Text
             Else
                 T8_tekst_staly.Visible = False
@@ -153,7 +163,7 @@ Partial Public Class Drukowanie_karty
             If ch_T9_baza.Checked = True Then
                 T9_tekst_z_bazy.Visible = True
                 T9_tekst_z_bazy.Location = New System.Drawing.Point(X9 * 5, Y9 * 5)
-                If Styl9 = "Bold" Then T9_tekst_z_bazy.Font = New System.Drawing.Font(Font9, Size9, System.Drawing.FontStyle.Bold) Else T9_tekst_z_bazy.Font = New System.Drawing.Font(Font9, Size9, System.Drawing.FontStyle.Regular)
+                If Styl9 = "Bold" Then Ustaw_czcionke(T9_tekst_z_bazy, Font9, Size9, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T9_tekst_z_bazy, Font9, Size9, System.Drawing.FontStyle.Regular)
                 T9_tekst_z_bazy.Text = T9.Text
             Else
                 T9_tekst_z_bazy.Visible = False
@@ -161,7 +171,7 @@ Partial Public Class Drukowanie_karty
             If ch_T10_baza.Checked = True Then
                 T10_tekst_z_bazy.Visible = True
                 T10_tekst_z_bazy.Location = New System.Drawing.Point(X10 * 5, Y10 * 5)
-                If Styl10 = "Bold" Then T10_tekst_z_bazy.Font = New System.Drawing.Font(Font10, Size10, System.Drawing.FontStyle.Bold) Else T10_tekst_z_bazy.Font = New System.Drawing.Font(Font10, Size10, System.Drawing.FontStyle.Regular)
+                If Styl10 = "Bold" Then Ustaw_czcionke(T10_tekst_z_bazy, Font10, Size10, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T10_tekst_z_bazy, Font10, Size10, System.Drawing.FontStyle.Regular)
                 T10_tekst_z_bazy.Text = T10.Text
             Else
                 T10_tekst_z_bazy.Visible = False
@@ -169,7 +179,7 @@ Partial Public Class Drukowanie_karty
             If ch_T11_baza.Checked = True Then
                 T11_tekst_z_bazy.Visible = True
                 T11_tekst_z_bazy.Location = New System.Drawing.Point(X11 * 5, Y11 * 5)
-                If Styl11 = "Bold" Then T11_tekst_z_bazy.Font = New System.Drawing.Font(Font11, Size11, System.Drawing.FontStyle.Bold) Else T11_tekst_z_bazy.Font = New System.Drawing.Font(Font11, Size11, System.Drawing.FontStyle.Regular)
+                If Styl11 = "Bold" Then Ustaw_czcionke(T11_tekst_z_bazy, Font11, Size11, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T11_tekst_z_bazy, Font11, Size11, System.Drawing.FontStyle.Regular)
                 T11_tekst_z_bazy.Text = T11.Text
             Else
                 T11_tekst_z_bazy.Visible = False
@@ -177,7 +187,7 @@ Partial Public Class Drukowanie_karty
             If ch_T12_baza.Checked = True Then
                 T12_tekst_z_bazy.Visible = True
                 T12_tekst_z_bazy.Location = New System.Drawing.Point(X12 * 5, Y12 * 5)
-                If Styl12 = "Bold" Then T12_tekst_z_bazy.Font = New System.Drawing.Font(Font12, Size12, System.Drawing.FontStyle.Bold) Else T12_tekst_z_bazy.Font = New System.Drawing.Font(Font12, Size12, System.Drawing.FontStyle.Regular)
+                If Styl12 = "Bold" Then Ustaw_czcionke(T12_tekst_z_bazy, Font12, Size12, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T12_tekst_z_bazy, Font12, Size12, System.Drawing.FontStyle.Regular)
                 T12_tekst_z_bazy.Text = T12.Text
             Else
                 T12_tekst_z_bazy.Visible = False
@@ -185,7 +195,7 @@ Partial Public Class Drukowanie_karty
             If ch_T13_baza.Checked = True Then
                 T13_tekst_z_bazy.Visible = True
                 T13_tekst_z_bazy.Location = New System.Drawing.Point(X13 * 5, Y13 * 5)
-                If Styl13 = "Bold" Then T13_tekst_z_bazy.Font = New System.Drawing.Font(Font13, Size13, System.Drawing.FontStyle.Bold) Else T13_tekst_z_bazy.Font = New System.Drawing.Font(Font13, Size13, System.Drawing.FontStyle.Regular)
+                If Styl13 = "Bold" Then Ustaw_czcionke(T13_tekst_z_bazy, Font13, Size13, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T13_tekst_z_bazy, Font13, Size13, System.Drawing.FontStyle.Regular)
                 T13_tekst_z_bazy.Text = T13.Text
             Else
                 T13_tekst_z_bazy.Visible = False
@@ -193,7 +203,7 @@ Partial Public Class Drukowanie_karty
             If ch_T14_baza.Checked = True Then
                 T14_tekst_z_bazy.Visible = True
                 T14_tekst_z_bazy.Location = New System.Drawing.Point(X14 * 5, Y14 * 5)
-                If Styl14 = "Bold" Then T14_tekst_z_bazy.Font = New System.Drawing.Font(Font14, Size14, System.Drawing.FontStyle.Bold) Else T14_tekst_z_bazy.Font = New System.Drawing.Font(Font14, Size14, System.Drawing.FontStyle.Regular)
+                If Styl14 = "Bold" Then Ustaw_czcionke(T14_tekst_z_bazy, Font14, Size14, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T14_tekst_z_bazy, Font14, Size14, System.Drawing.FontStyle.Regular)
                 T14_tekst_z_bazy.Text = T14.Text
             Else
                 T14_tekst_z_bazy.Visible = False
@@ -201,7 +211,7 @@ Partial Public Class Drukowanie_karty
             If ch_T15_baza.Checked = True Then
                 T15_tekst_z_bazy.Visible = True
                 T15_tekst_z_bazy.Location = New System.Drawing.Point(X15 * 5, Y15 * 5)
-                If Styl15 = "Bold" Then T15_tekst_z_bazy.Font = New System.Drawing.Font(Font15, Size15, System.Drawing.FontStyle.Bold) Else T15_tekst_z_bazy.Font = New System.Drawing.Font(Font15, Size15, System.Drawing.FontStyle.Regular)
+                If Styl15 = "Bold" Then Ustaw_czcionke(T15_tekst_z_bazy, Font15, Size15, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T15_tekst_z_bazy, Font15, Size15, System.Drawing.FontStyle.Regular)
                 T15_tekst_z_bazy.Text = T15.Text
             Else
                 T15_tekst_z_bazy.Visible = False
@@ -209,7 +219,7 @@ Partial Public Class Drukowanie_karty
             If ch_T16_baza.Checked = True Then
                 T16_tekst_z_bazy.Visible = True
                 T16_tekst_z_bazy.Location = New System.Drawing.Point(X16 * 5, Y16 * 5)
-                If Styl16 = "Bold" Then T16_tekst_z_bazy.Font = New System.Drawing.Font(Font16, Size16, System.Drawing.FontStyle.Bold) Else T16_tekst_z_bazy.Font = New System.Drawing.Font(Font16, Size16, System.Drawing.FontStyle.Regular)
+                If Styl16 = "Bold" Then Ustaw_czcionke(T16_tekst_z_bazy, Font16, Size16, System.Drawing.FontStyle.Bold) Else Ustaw_czcionke(T16_tekst_z_bazy, Font16, Size16, System.Drawing.FontStyle.Regular)
                 T16_tekst_z_bazy.Text = T16.Text
             Else
                 T16_tekst_z_bazy.Visible = False
