@@ -96,12 +96,12 @@ PONOWNIE:
         ' Chr and Encoding.Default both use the ANSI code page, so each character becomes one byte
         ' on single-byte code pages.
         dane = System.Text.Encoding.Default.GetBytes(SendBytes)
-        Client.Send(dane, dane.Length, IPEndPoint)
         Przyszlo_LAN = ""
+        Client.Send(dane, dane.Length, IPEndPoint)
         ' Timer is seconds since midnight as a Single. Storing it in an Integer rounds it, so
         ' Timer = 100.4 gives CzasStart = 100 and a wait of about 1.6 s.
         CzasStart = Microsoft.VisualBasic.DateAndTime.Timer
-        While CzasStart + 2 > Microsoft.VisualBasic.DateAndTime.Timer
+        While ((Microsoft.VisualBasic.DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
             ' Keeps the form responding and repainting while it waits.
             System.Windows.Forms.Application.DoEvents()
             ' Parsing starts only once at least 25 characters have arrived.
