@@ -140,6 +140,7 @@ Partial Public Class Konfiguracja
         ' rows need no value. If the column already exists the statement fails and On Error Resume
         ' Next skips it.
         adoConnection.Execute("ALTER TABLE zaloga ADD [" & Replace(Test, "]", "]]") & "] NVarChar(8) NULL")
+        adoConnection.Close()
     End Sub
 
     Private Sub Klawisz_usun_nazwe_serwera_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_usun_nazwe_serwera.Click
