@@ -10,9 +10,11 @@ Partial Public Class Konfiguracja
 
     Private Sub Klawisz_Ustaw_ten_czas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Ustaw_ten_czas.Click
         ' With On Error Resume Next every failing line is skipped, including Close on a client
-        ' never opened and a bad AdresBR, so the click never raises an error.
+        ' never opened, so the click never raises an error. A bad AdresBR or a failed send is
+        ' reported before the wait.
         On Error Resume Next
         Client.Close()
+        Err.Clear()
         ' The client is recreated on each click, bound to local port PortBR, the same number used
         ' for the terminal's port.
         Client = New UdpClient(PortBR)
@@ -138,12 +140,16 @@ Partial Public Class Konfiguracja
 
         DataToSend = System.Text.Encoding.Default.GetBytes(Polecenie)
         Client.Send(DataToSend, DataToSend.Length, IPEndPoint)
+        If Err.Number <> 0 Then
+            MsgBox("Nie udało się wysłać polecenia do terminala", MsgBoxStyle.Critical, "Zalvanix")
+            Exit Sub
+        End If
 
         ' Timer is seconds since midnight. Rounding the start to whole seconds makes the wait last
         ' between about 1.5 and 2.5 seconds.
         CzasStart = CInt(Microsoft.VisualBasic.DateAndTime.Timer)
 
-        Do While (CzasStart + 2) > Microsoft.VisualBasic.DateAndTime.Timer
+        Do While ((Microsoft.VisualBasic.DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
             ' DoEvents keeps the form responsive while polling for the reply.
             Application.DoEvents()
 
@@ -209,6 +215,9 @@ Partial Public Class Konfiguracja
                     ' checksum slots zeroed, the same way the request was built.
                     LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000"
                     LICZENIE_CCITT_ZALVANIX()
+                    If Od24 <> CRC_H Or Od25 <> CRC_L Then
+                        Blad_Odczytu_Danych = "tak"
+                    End If
                     Exit Do
                 End If
             End If
