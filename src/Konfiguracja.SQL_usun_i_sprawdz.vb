@@ -6,9 +6,9 @@ Partial Public Class Konfiguracja
     Inherits System.Windows.Forms.Form
 
     Private Sub Klawisz_SQL_usun_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Klawisz_SQL_usun.Click
-        ' Any failing statement is skipped and the next one runs, so the closing message appears
-        ' whether or not the drops succeeded.
-        On Error Resume Next
+        ' A failing statement stops the action and its error is shown instead of the closing
+        ' message.
+        On Error GoTo Blad_usun
         ' The action runs only when FolderPlikow starts with "C"; any other path gets the
         ' server-only message.
         If Mid(FolderPlikow, 1, 1) = "C" Then
@@ -44,8 +44,11 @@ Partial Public Class Konfiguracja
             Baza_SQL = New ADODB.Connection
             Baza_SQL.Open(string_bazy)
             ' The database user goes first, through string_bazy; the server login follows on a
-            ' separate Windows-authenticated connection.
+            ' separate Windows-authenticated connection. A database user already gone does not
+            ' stop the login from being dropped.
+            On Error Resume Next
             Baza_SQL.Execute("DROP USER [" + Nazwa_konta + "]")
+            On Error GoTo Blad_usun
             Baza_SQL.Close()
 
             Dim Polecenie As String = "DROP LOGIN [" + Nazwa_konta + "]"
@@ -60,10 +63,13 @@ Partial Public Class Konfiguracja
         Else
             MsgBox("Ta funkcja działa tylko na serwerze", MsgBoxStyle.Critical, "Zalvanix")
         End If
+        Exit Sub
+Blad_usun:
+        MsgBox(Err.Description, MsgBoxStyle.Critical, "Zalvanix")
     End Sub
 
     Private Sub Klawisz_SQL_sprawdz_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Klawisz_SQL_sprawdz.Click
-        On Error Resume Next
+        On Error GoTo Blad_sprawdz
         If Mid(FolderPlikow, 1, 1) = "C" Then
 
             If SQL_nazwa_komputera.TextLength < 1 Then
@@ -97,6 +103,9 @@ Partial Public Class Konfiguracja
         Else
             MsgBox("Ta funkcja działa tylko na serwerze", MsgBoxStyle.Critical, "Zalvanix")
         End If
+        Exit Sub
+Blad_sprawdz:
+        MsgBox(Err.Description, MsgBoxStyle.Critical, "Zalvanix")
     End Sub
 
 End Class
