@@ -45,13 +45,14 @@ Partial Public Class Konfiguracja
                 RsInfo.Open(SQL1, Tabela_zdarzen, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic, -1)
                 ' Prefixing "A" means an empty field gives plain "A", which matches none of the
                 ' three codes, so an unset value falls through to the last branch.
-                If "A" & RsInfo.Fields("CzytaProgram").Value = "ATRX" Then
+                Dim Kod_czytnika As String = "A" & RsInfo.Fields("CzytaProgram").Value
+                If Kod_czytnika = "ATRX" Then
                     zdarzenia_RCP_TRX.Checked = True
                 Else
-                    If "A" & RsInfo.Fields("CzytaProgram").Value = "ADS" Then
+                    If Kod_czytnika = "ADS" Then
                         zdarzenia_DS3000.Checked = True
                     Else
-                        If "A" & RsInfo.Fields("CzytaProgram").Value = "ARCP" Then
+                        If Kod_czytnika = "ARCP" Then
                             zdarzenia_RCP.Checked = True
                         Else
                             ' An unknown code unchecks only the TRX option; the other options keep
