@@ -6,8 +6,9 @@ Partial Public Class Konfiguracja
 
     Private Sub Parametr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Parametr.Click
         ' With On Error Resume Next, any failing statement is skipped and the next one runs. If no
-        ' gate record matches, the field reads fail and the values reset below remain. Tasma and
-        ' the grid are still restored at the end because those lines are always reached.
+        ' gate record matches, or the database or the UDP port cannot be opened, the error is shown
+        ' and the method ends with the grid re-enabled. Otherwise Tasma and the grid are restored
+        ' at the end.
         On Error Resume Next
         ' wyczyszczenie zmiennych 
         ' Automatyczne odswiezenie danych dla zaznaczonego wiersza
@@ -76,7 +77,7 @@ Partial Public Class Konfiguracja
         Ktora = "999"      ' ustawia zmienna jaka sytuacja SYNC USB
         ' ustawienie pocztakowe zmiennych dla BR2
         AdresBR = "XX"
-        ' These defaults remain in place if the gate record cannot be read.
+        ' These defaults remain in place for fields the gate record leaves empty.
         PortBR = 1007
         NazwaBR = "XX"
         StatusBR = "XX"
@@ -120,17 +121,25 @@ Partial Public Class Konfiguracja
             Dim Connection As New ADODB.Connection
             Connection.Open(string_bazy)
             Dim sql As String
-            ' The LIKE pattern matches by prefix. With Ktora = 1, '1%' also matches Num 10–19 and
-            ' 100–199, and the fields below come from whichever matching record the recordset is
-            ' positioned on first.
-            sql = "SELECT * FROM gate WHERE [Num] LIKE '" & CStr(Ktora) & "%' "
+            ' The LIKE pattern has no wildcard, so only the record whose Num equals Ktora matches.
+            sql = "SELECT * FROM gate WHERE [Num] LIKE '" & CStr(Ktora) & "' "
             Dim BazaBR As New ADODB.Recordset
 
             BazaBR.ActiveConnection = Connection
             ' Cursor type 3 is adOpenStatic and lock type 3 is adLockOptimistic.
             BazaBR.Open(sql, Connection, 3, 3)
             PortBR = BazaBR.Fields("Port").Value                          ' czytanie portu adresu i nazwy z bazy dla zaznaczonej linii
+            ' Port and the fields below may be empty in a new line's record; the address read
+            ' fails only when the database, the query or the record is missing.
+            Err.Clear()
             AdresBR = BazaBR.Fields("Adres").Value
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description)
+                BazaBR.Close()
+                Connection.Close()
+                Parametr.Enabled = True
+                Exit Sub
+            End If
             NazwaBR = BazaBR.Fields("Nazwa").Value
             TypBR = BazaBR.Fields("Typ").Value
 
@@ -159,7 +168,14 @@ Partial Public Class Konfiguracja
             ' The old socket must be closed before a new UdpClient binds local port PortBR.
             ' Binding a port that is still held by an open socket fails.
             Client.Close()
+            Err.Clear()
             Client = New System.Net.Sockets.UdpClient(PortBR)
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description)
+                Connection.Close()
+                Parametr.Enabled = True
+                Exit Sub
+            End If
 
             Call X_Test_linii() ' sprawdzenie czy jest odpowiedz Od1A = EB
 
@@ -173,7 +189,7 @@ Partial Public Class Konfiguracja
 
                 Dim Baza As New ADODB.Recordset
                 Dim sql2 As String
-                sql2 = "SELECT * FROM gate WHERE [Num] LIKE '" & CStr(Ktora) & "%' "
+                sql2 = "SELECT * FROM gate WHERE [Num] LIKE '" & CStr(Ktora) & "' "
 
                 Baza.ActiveConnection = Connection
                 Baza.Open(sql, Connection, 3, 3)
