@@ -7,7 +7,7 @@ Partial Public Class Konfiguracja
 	Inherits System.Windows.Forms.Form
 	
 	Private Sub Klawisz_Zapisz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Zapisz.Click
-        On Error Resume Next
+        On Error GoTo Blad_zapisu
 
 
         ' Hide the change-IP button and clear the field highlighting and info label so nothing
@@ -88,9 +88,9 @@ Partial Public Class Konfiguracja
 
 
                 Dim Rekord_urzadzenia As ADODB.Recordset
-                ' The row to edit is found by Num starting with Ktora; the assignments below go to
-                ' the first row of the result.
-                SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
+                ' The row to edit is the one whose Num equals Ktora; LIKE with no wildcard matches
+                ' only the exact value.
+                SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "' "
                 Baza_urzadzen = New ADODB.Connection()
                 Baza_urzadzen.Open(string_bazy)
 
@@ -214,7 +214,7 @@ Partial Public Class Konfiguracja
 
 
                 Dim Rekord_urzadzenia As ADODB.Recordset
-                SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
+                SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "' "
                 Baza_urzadzen = New ADODB.Connection()
                 Baza_urzadzen.Open(string_bazy)
 
@@ -322,7 +322,7 @@ Partial Public Class Konfiguracja
 
 
                     Dim Rekord_urzadzenia As ADODB.Recordset
-                    SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
+                    SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "' "
                     Baza_urzadzen = New ADODB.Connection()
                     Baza_urzadzen.Open(string_bazy)
 
@@ -402,7 +402,7 @@ Partial Public Class Konfiguracja
                     Dim PortHex As String
 
                     Dim Rekord_urzadzenia As ADODB.Recordset
-                    SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
+                    SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "' "
                     Baza_urzadzen = New ADODB.Connection()
                     Baza_urzadzen.Open(string_bazy)
 
@@ -566,7 +566,7 @@ Partial Public Class Konfiguracja
                 Dim SQL_baza_urzadzen As String
 
                 Dim Rekord_urzadzenia As ADODB.Recordset
-                SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
+                SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "' "
                 Baza_urzadzen = New ADODB.Connection()
                 Baza_urzadzen.Open(string_bazy)
 
@@ -651,10 +651,12 @@ Partial Public Class Konfiguracja
                             ' The later PINs, the list refresh and the frame hiding are then
                             ' skipped.
                             MsgBox("L0 PIN - error", MsgBoxStyle.Critical, "Zalvanix")
+                            Baza_urzadzen.Close()
                             Exit Sub
                         End If
                     Else
                         MsgBox("L0 PIN - error", MsgBoxStyle.Critical, "Zalvanix")
+                        Baza_urzadzen.Close()
                         Exit Sub
                     End If
 
@@ -672,10 +674,12 @@ Partial Public Class Konfiguracja
                             Par11 = VB.Mid(DS2440Ln1pin.Text, 3, 2)
                         Else
                             MsgBox("L1 PIN - error", MsgBoxStyle.Critical, "Zalvanix")
+                            Baza_urzadzen.Close()
                             Exit Sub
                         End If
                     Else
                         MsgBox("L1 PIN - error", MsgBoxStyle.Critical, "Zalvanix")
+                        Baza_urzadzen.Close()
                         Exit Sub
                     End If
 
@@ -691,10 +695,12 @@ Partial Public Class Konfiguracja
                             Par13 = VB.Mid(DS2440Ln2pin.Text, 3, 2)
                         Else
                             MsgBox("L2 PIN - error", MsgBoxStyle.Critical, "Zalvanix")
+                            Baza_urzadzen.Close()
                             Exit Sub
                         End If
                     Else
                         MsgBox("L2 PIN - error", MsgBoxStyle.Critical, "Zalvanix")
+                        Baza_urzadzen.Close()
                         Exit Sub
                     End If
 
@@ -710,10 +716,12 @@ Partial Public Class Konfiguracja
                             Par15 = VB.Mid(DS2440Ln3pin.Text, 3, 2)
                         Else
                             MsgBox("L3 PIN - error", MsgBoxStyle.Critical, "Zalvanix")
+                            Baza_urzadzen.Close()
                             Exit Sub
                         End If
                     Else
                         MsgBox("L3 PIN - error", MsgBoxStyle.Critical, "Zalvanix")
+                        Baza_urzadzen.Close()
                         Exit Sub
                     End If
 
@@ -750,7 +758,7 @@ Partial Public Class Konfiguracja
                 Dim Rekord_urzadzenia As ADODB.Recordset
                 ' A row of any other type gets only name, address, port and Status; its parameters
                 ' are left as stored.
-                SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
+                SQL_baza_urzadzen = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "' "
                 Baza_urzadzen = New ADODB.Connection()
                 Baza_urzadzen.Open(string_bazy)
 
@@ -791,6 +799,9 @@ Partial Public Class Konfiguracja
 			
 		' Parametr selections get a white background after the save.
 		Parametr.RowsDefaultCellStyle.SelectionBackColor = System.Drawing.Color.White
+		Exit Sub
+Blad_zapisu:
+		MsgBox(Err.Description, MsgBoxStyle.Critical, "Zalvanix")
 
 	End Sub
 End Class

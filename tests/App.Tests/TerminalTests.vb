@@ -84,6 +84,36 @@ Public Class TerminalTests
     End Sub
 
     <Fact>
+    Public Sub Linia1NieJestMylonaZLinia10()
+        Dim t = Terminal("E1")
+        Try
+            NowaBaza()
+            Uruchom().Close()
+            Wpisz("gate", "Num", "10", "Nazwa", "Dziesiata", "Adres", "127.0.0.3", "Port", "1007")
+            Wpisz("gate", "Num", "1", "Nazwa", "Pierwsza", "Adres", "127.0.0.2", "Port", "1007")
+            Dim k As New Konfiguracja
+            k.Show()
+            k.Parametr.CurrentCell = k.Parametr.Rows(1).Cells(0)
+            Klik(k.Parametr)
+            Assert.Equal("DS-2410", k.Parametr.Rows(1).Cells("Urzadzenie").Value)
+            k.Nazwa_urzadzenia.Text = "Brama"
+            k.Klawisz_Zapisz.PerformClick()
+            k.Close()
+            Dim con As New ConnectionClass
+            con.Open(string_bazy)
+            Dim rs As New RecordsetClass
+            rs.Open("SELECT * FROM gate ORDER BY Lp", con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+            Assert.Equal("Dziesiata", rs.Fields("Nazwa").Value)
+            rs.MoveNext()
+            Assert.Equal("Brama", rs.Fields("Nazwa").Value)
+            rs.Close()
+            con.Close()
+        Finally
+            t.Kill()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UstawiaWybranyCzasIZegarKomputera()
         ZTerminalem("E3", "", Sub(k)
             k.Taka_data.Value = New Date(2021, 5, 3)
