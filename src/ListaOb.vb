@@ -178,6 +178,9 @@ Public Class ListaOb
                 Rec1RCP_dodatki.Index = "Fil2010AutonumerData"
                 Rec1RCP_dodatki.Open(SQL_RCP, cnn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)
                 NieOb = ""
+                If Rec1RCP_dodatki.EOF Then
+                    TabelaLO.Rows.Add(rs.Fields.Item("Nazwisko").Value & " " & rs.Fields.Item("Imie").Value, NieOb)
+                Else
                 ' "A" & value = "A1" is true only when the flag is "1", and it never fails on
                 ' Null. The first flag set wins, so the order of the checks is the precedence.
                 ' When no flag is set, NieOb stays empty.
@@ -231,6 +234,7 @@ Public Class ListaOb
               Zdarzenie(Rec1RCP_dodatki.Fields.Item("Zdarz4").Value), Zdarzenie(Rec1RCP_dodatki.Fields.Item("Zdarz5").Value), _
              Zdarzenie(Rec1RCP_dodatki.Fields.Item("Zdarz6").Value), Zdarzenie(Rec1RCP_dodatki.Fields.Item("Zdarz7").Value), _
             Zdarzenie(Rec1RCP_dodatki.Fields.Item("Zdarz8").Value))
+                End If
                 Rec1RCP_dodatki.Close() : Rec1RCP_dodatki = Nothing
             End If
             rs.MoveNext()
@@ -313,6 +317,7 @@ Public Class ListaOb
     Private Sub DrukujListeObecnosci(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
         On Error Resume Next
         ev.Graphics.PageUnit = GraphicsUnit.Millimeter
+        Dim CzcionkaWiersza As New Font("Arial", 8, FontStyle.Regular)
         Dim Polozenie As Integer = 0
         ' Stays True until the last row has been drawn, so a page that fills up asks for another
         ' page.
@@ -353,25 +358,25 @@ Public Class ListaOb
                 ' With an empty list, Rows(0) fails and those draws are skipped. The counter then
                 ' reaches 1 >= 0, so a single page with only the headings is printed.
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(0).Value, _
-                                        New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 20, Polozenie)
+                                        CzcionkaWiersza, Brushes.Black, 20, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(1).Value, _
-                                       New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 70, Polozenie)
+                                       CzcionkaWiersza, Brushes.Black, 70, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(2).Value, _
-                                      New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 90, Polozenie)
+                                      CzcionkaWiersza, Brushes.Black, 90, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(3).Value, _
-                                     New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 103, Polozenie)
+                                     CzcionkaWiersza, Brushes.Black, 103, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(4).Value, _
-                                  New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 116, Polozenie)
+                                  CzcionkaWiersza, Brushes.Black, 116, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(5).Value, _
-                                  New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 129, Polozenie)
+                                  CzcionkaWiersza, Brushes.Black, 129, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(6).Value, _
-                                  New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 142, Polozenie)
+                                  CzcionkaWiersza, Brushes.Black, 142, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(7).Value, _
-                                  New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 155, Polozenie)
+                                  CzcionkaWiersza, Brushes.Black, 155, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(8).Value, _
-                                New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 168, Polozenie)
+                                CzcionkaWiersza, Brushes.Black, 168, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(9).Value, _
-                                 New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 181, Polozenie)
+                                 CzcionkaWiersza, Brushes.Black, 181, Polozenie)
 
                 NrRecDruk += 1
                 Polozenie = Polozenie + 4
@@ -388,34 +393,35 @@ Public Class ListaOb
             Polozenie = 10
             Do
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(0).Value, _
-                                        New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 20, Polozenie)
+                                        CzcionkaWiersza, Brushes.Black, 20, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(1).Value, _
-                                       New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 70, Polozenie)
+                                       CzcionkaWiersza, Brushes.Black, 70, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(2).Value, _
-                                      New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 90, Polozenie)
+                                      CzcionkaWiersza, Brushes.Black, 90, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(3).Value, _
-                                     New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 103, Polozenie)
+                                     CzcionkaWiersza, Brushes.Black, 103, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(4).Value, _
-                                  New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 116, Polozenie)
+                                  CzcionkaWiersza, Brushes.Black, 116, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(5).Value, _
-                                  New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 129, Polozenie)
+                                  CzcionkaWiersza, Brushes.Black, 129, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(6).Value, _
-                                  New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 142, Polozenie)
+                                  CzcionkaWiersza, Brushes.Black, 142, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(7).Value, _
-                                  New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 155, Polozenie)
+                                  CzcionkaWiersza, Brushes.Black, 155, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(8).Value, _
-                                New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 168, Polozenie)
+                                CzcionkaWiersza, Brushes.Black, 168, Polozenie)
                 ev.Graphics.DrawString(TabelaLO.Rows(NrRecDruk).Cells(9).Value, _
-                                 New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 181, Polozenie)
+                                 CzcionkaWiersza, Brushes.Black, 181, Polozenie)
 
                 NrRecDruk += 1
                 Polozenie = Polozenie + 4
                 If NrRecDruk >= Ilosc_rekordow_do_wydrukowania Then ev.HasMorePages = False : Exit Do
                 If Polozenie > 270 Then
-                    Exit Sub
+                    Exit Do
                 End If
             Loop
         End If
+        CzcionkaWiersza.Dispose()
     End Sub
 
     ''' <summary>
@@ -480,8 +486,12 @@ Public Class ListaOb
             recARKUSZ.Fields(9).Value = TabelaLO.Rows(Nr_Lp).Cells(9).Value
             recARKUSZ.Update()
         Next
-        ' Shown whenever the loop ends. Errors above are skipped, not reported.
-        MsgBox("Dane zostały zapisane", MsgBoxStyle.Information, "Zalvanix")
+        ' Shown once the loop ends. Any error skipped above is reported instead of success.
+        If Err.Number <> 0 Then
+            MsgBox("Błąd zapisu danych", MsgBoxStyle.Critical, "Zalvanix")
+        Else
+            MsgBox("Dane zostały zapisane", MsgBoxStyle.Information, "Zalvanix")
+        End If
         recARKUSZ.Close()
         cnn.Close()
         Me.Refresh()

@@ -104,12 +104,14 @@ Public Class PinListaKartaTests
         l.TabelaDZ.CurrentCell = l.TabelaDZ.Rows(1).Cells(0)
         Klik(l.TabelaDZ)
         l.Klawisz_Szukaj.PerformClick()
-        Assert.Equal(2, l.TabelaLO.Rows.Count)
+        Assert.Equal(3, l.TabelaLO.Rows.Count)
         Assert.Equal({"Wiśniewska Jan", "urlop"}, {l.TabelaLO.Rows(0).Cells(0).Value, l.TabelaLO.Rows(0).Cells(1).Value})
         Assert.Equal({"Zieliński Jan", "06:05weS"}, {l.TabelaLO.Rows(1).Cells(0).Value, l.TabelaLO.Rows(1).Cells(2).Value})
+        ' A person with no record for the day is listed with nothing beside the name.
+        Assert.Equal({"Dudek Jan", ""}, {l.TabelaLO.Rows(2).Cells(0).Value, l.TabelaLO.Rows(2).Cells(1).Value})
         l.ch_wszyscy_pracownicy.Checked = True
         l.Klawisz_Szukaj.PerformClick()
-        Assert.Equal(3, l.TabelaLO.Rows.Count)
+        Assert.Equal(4, l.TabelaLO.Rows.Count)
         Assert.Equal("07:30we", l.TabelaLO.Rows(0).Cells(2).Value)
         l.DataListy.Value = New Date(2026, 3, 3)
         Assert.Equal(0, l.TabelaLO.Rows.Count)
