@@ -150,6 +150,11 @@ Public Class PinKod
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
 
+        ' While a level is being edited the grid is locked, so the list keys are ignored.
+        If Not TabelaZA.Enabled And (KeyCode = 112 Or KeyCode = 113 Or KeyCode = 116) Then
+            Exit Sub
+        End If
+
 
         If KeyCode = "112" Then 'F1 wszyscy
             TabelaZA.RowsDefaultCellStyle.SelectionBackColor = Color.White
@@ -178,13 +183,13 @@ Public Class PinKod
             TabelaZA.Rows.Clear()
             TabelaZA.Refresh()
 
-            Dim strSQL2 As String = "SELECT * FROM zaloga WHERE [PinStatus] LIKE " & 0 & _
+            Dim strSQL2 As String = "SELECT * FROM zaloga WHERE ([PinStatus] LIKE " & 0 & _
                                     "  or [PinStatus] LIKE " & 1 & _
                                     "  or [PinStatus] LIKE " & 2 & _
                                     " or [PinStatus] LIKE " & 3 & _
                                     " or [PinStatus] LIKE " & 4 & _
                                     " or [PinStatus] LIKE " & 5 & _
-                                    " AND [Przepustki] = 'nie' ORDER BY Lp"
+                                    ") AND [Przepustki] = 'nie' ORDER BY Lp"
 
             Dim Polaczenie2 As New Connection
             Dim Rekordy2 As New Recordset

@@ -59,6 +59,19 @@ Public Class PinListaKartaTests
     End Sub
 
     <Fact>
+    Public Sub F2PokazujeUprawnionychBezPrzepustek()
+        NowaBaza()
+        Uruchom().Close()
+        Wpisz("zaloga", "Nazwisko", "Kowalski", "PinStatus", "0", "Przepustki", "nie")
+        Wpisz("zaloga", "Nazwisko", "Nowak", "PinStatus", "0", "Przepustki", "tak")
+        Wpisz("zaloga", "Nazwisko", "Dudek", "PinStatus", "", "Przepustki", "nie")
+        Dim p = OtworzPinKod()
+        GetType(PinKod).GetMethod("Karty_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, {p, New KeyEventArgs(Keys.F2)})
+        Assert.Equal({"Kowalski"}, p.TabelaZA.Rows.Cast(Of DataGridViewRow).Select(Function(w) CStr(w.Cells(1).Value)))
+        p.Close()
+    End Sub
+
+    <Fact>
     Public Sub LogowanieNazwiskoIPinWymagaNazwiska()
         NowaBaza()
         Uruchom().Close()
