@@ -138,7 +138,7 @@ Partial Public Class Szablony
         ' wyszukiwanie szablonu
         TabelaSzablon.Rows.Clear()
         ' Single quotes in the name are doubled so the name cannot end the SQL string early.
-        Dim Wyszukaj As String = "SELECT * FROM szablony WHERE [Sz_Nazwa] LIKE '" & Replace(txtNazwaSzablonu.Text, "'", "''") & "' ORDER BY Lp"
+        Dim Wyszukaj As String = "SELECT * FROM szablony WHERE [Sz_Nazwa] = '" & Replace(txtNazwaSzablonu.Text, "'", "''") & "' ORDER BY Lp"
         Dim ConWyszukaj As New ADODB.Connection
         ConWyszukaj.Open(string_bazy)
         Dim definicja_szablonu As New ADODB.Recordset
@@ -175,9 +175,9 @@ Partial Public Class Szablony
             ' jest ustaione kiedy szablon był pierwszy - MUSI BYĆ ZAPISANE W BAZIE - sprawdza czy nie był błąd - nie można inaczej
             Dim licznik_dni As Integer = 0
 
-            ' The walk stops only when the date equals today exactly, so the stored first day must
-            ' be a whole date no later than today. Each step adds one day and counts it.
-            While PoczatekSzablonuJakoData <> CDate(Mid(Now, 1, 10))
+            ' The walk stops once the date reaches today or passes it. Each step adds one day and
+            ' counts it.
+            While PoczatekSzablonuJakoData < CDate(Mid(Now, 1, 10))
                 ' Whenever the day count is a whole multiple of the template length, that date
                 ' starts a new cycle. PoczatekSzablonu ends up holding the first day of the
                 ' current cycle.
@@ -197,6 +197,8 @@ Partial Public Class Szablony
             TabelaSzablon.Rows(licznik_dni).Cells("Sz_UtworzonyDnia").Value = Dzisiaj
         Else
             MsgBox("Bład w pliku szablonu - brak daty utworzenia", MsgBoxStyle.Critical, "Zalvanix")
+            definicja_szablonu.Close()
+            ConWyszukaj.Close()
             Exit Sub
         End If
         definicja_szablonu.Close()
