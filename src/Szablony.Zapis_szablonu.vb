@@ -47,8 +47,8 @@ Partial Public Class Szablony
     End Sub
     Private Sub Klawisz_Zapisz_Szablon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Zapisz_Szablon.Click
 
-        ' Under On Error Resume Next any failing statement, including the connection open or an
-        ' Update, is skipped without a message, and the form is still reset afterwards.
+        ' Under On Error Resume Next a failing statement is skipped without a message; the database
+        ' part below reports its errors and leaves the template in the grid.
         On Error Resume Next
         Dim Formularz As ADODB.Connection
         Dim Numer_dnia_tygodnia As Integer
@@ -89,6 +89,7 @@ Partial Public Class Szablony
         Dim Nazwa As String
         Nazwa = txtNazwaSzablonu.Text
 
+        On Error GoTo Blad_zapisu
         Formularz = New ADODB.ConnectionClass
         ' Single quotes are doubled so the name stays one SQL string literal. Ordering by Lp gives
         ' the record order that the update loop pairs with grid rows.
@@ -193,6 +194,7 @@ Partial Public Class Szablony
         End If
         Klasa_toRCPMod.Close()
         Formularz.Close()
+        On Error Resume Next
 
 
         Call Wpisywanie_jednego_szablonu_wszystkim()
@@ -211,6 +213,14 @@ Partial Public Class Szablony
         txtNazwaSzablonu.Text = ""
         txtNazwaSzablonu.Refresh()
         TabelaSzablon.Rows.Clear()
+        Exit Sub
+
+Blad_zapisu:
+        MsgBox("Nie udało się zapisać szablonu: " & Err.Description, MsgBoxStyle.Critical, "Zalvanix")
+        Resume Zamkniecie_polaczenia
+Zamkniecie_polaczenia:
+        On Error Resume Next
+        Formularz.Close()
 
     End Sub
 
