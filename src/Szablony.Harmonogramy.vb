@@ -16,7 +16,7 @@ Partial Public Class Szablony
         If Not TabelaSzablon.CurrentCell.ColumnIndex = Kolumna Or Not TabelaSzablon.CurrentRow.Index = Wiersz Then
             Dim Wpisana_wartosc As String = ""
             Wpisana_wartosc = TabelaSzablon.Rows(Wiersz).Cells(Kolumna).Value
-            If TabelaSzablon.CurrentCell.ColumnIndex = "4" Or TabelaSzablon.CurrentCell.ColumnIndex = "5" Then
+            If Kolumna = "4" Or Kolumna = "5" Then
                 If Not Wpisana_wartosc = "N" Then
                     TabelaSzablon.Rows(Wiersz).Cells(Kolumna).Value = ""
                 Else
@@ -93,6 +93,11 @@ Partial Public Class Szablony
         Dim RS1 As New Recordset
         RS1.ActiveConnection = polaczenie
         RS1.Open(polecenie, polaczenie, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description)
+            polaczenie.Close()
+            Exit Sub
+        End If
         Tasma.Minimum = 0
         ' The +1 keeps Value, which ends at RecordCount, below Maximum. Some cursor types report
         ' RecordCount as -1. Then Maximum is 0 and the guard below skips the loop.
