@@ -217,13 +217,13 @@ Partial Public Class Szablony
                     ' Characters 9-10 are the day part of a "yyyy-MM-dd" value. Records with "xx"
                     ' there are not listed.
                     If Mid(.Fields("Data").Value, 9, 2) <> "xx" Then
-                        TabelaHarmonogram.Rows.Add(.Fields("Data").Value, .Fields("Dz_tyg").Value)
+                        Dim Nowy_wiersz As Integer = TabelaHarmonogram.Rows.Add(.Fields("Data").Value, .Fields("Dz_tyg").Value)
                         ' The "A" prefix makes a null Wolne compare as "A", which keeps the
                         ' default colour. "S" rows are light green and "D" rows light grey.
                         If "A" & .Fields("Wolne").Value = "AS" Then
-                            TabelaHarmonogram.Rows.Item(Wiersz).DefaultCellStyle.BackColor = Color.LightGreen
+                            TabelaHarmonogram.Rows.Item(Nowy_wiersz).DefaultCellStyle.BackColor = Color.LightGreen
                         ElseIf "A" & .Fields("Wolne").Value = "AD" Then
-                            TabelaHarmonogram.Rows.Item(Wiersz).DefaultCellStyle.BackColor = Color.LightGray
+                            TabelaHarmonogram.Rows.Item(Nowy_wiersz).DefaultCellStyle.BackColor = Color.LightGray
                         End If
                     End If
 
