@@ -89,6 +89,10 @@ Partial Public Class Zaloga
         Adodb_rekordy = New ADODB.Recordset
         Adodb_rekordy.ActiveConnection = Adodb_polaczenie
         Adodb_rekordy.Open(Komenda_sql, Adodb_polaczenie, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockOptimistic)
+        If Adodb_rekordy.State <> 1 Then
+            Adodb_polaczenie.Close()
+            Exit Sub
+        End If
         ' The first column is a display counter starting at 1 and is not tied to Lp. The record's
         ' Lp goes into the KodPrac column.
         licznik_wierszy = "1"
@@ -121,6 +125,10 @@ Partial Public Class Zaloga
         Adodb_rekordy = New ADODB.Recordset
         Adodb_rekordy.ActiveConnection = Adodb_polaczenie
         Adodb_rekordy.Open(Komenda_sql, Adodb_polaczenie, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockOptimistic)
+        If Adodb_rekordy.State <> 1 Then
+            Adodb_polaczenie.Close()
+            Exit Sub
+        End If
         While Not Adodb_rekordy.EOF
             wpisywana_nazwa = Adodb_rekordy.Fields("Nazwa").Value
             cboDzial.Items.Add(wpisywana_nazwa)
@@ -148,6 +156,10 @@ Partial Public Class Zaloga
         Adodb_rekordy = New ADODB.Recordset
         Adodb_rekordy.ActiveConnection = Adodb_polaczenie
         Adodb_rekordy.Open(Komenda_sql, Adodb_polaczenie, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockOptimistic)
+        If Adodb_rekordy.State <> 1 Then
+            Adodb_polaczenie.Close()
+            Exit Sub
+        End If
         licznik_wierszy = "1"
         While Not Adodb_rekordy.EOF
             ' "A" & a Null or empty DataZwol gives just "A", so only employees without a release
@@ -177,6 +189,10 @@ Partial Public Class Zaloga
         Adodb_rekordy = New ADODB.Recordset
         Adodb_rekordy.ActiveConnection = Adodb_polaczenie
         Adodb_rekordy.Open(Komenda_sql, Adodb_polaczenie, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        If Adodb_rekordy.State <> 1 Then
+            Adodb_polaczenie.Close()
+            Exit Sub
+        End If
         While Not Adodb_rekordy.EOF
             ' Only gates of type "E3" appear in the terminal grid.
             If Adodb_rekordy.Fields("Typ").Value = "E3" Then
