@@ -195,7 +195,6 @@ Partial Public Class Zaloga
     Private Sub Klawisz_Zmiany_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Klawisz_Zmiany.Click
         'metka obsługi wciśniecia klawisza zmiany danych pracownika
         On Error Resume Next
-        TabelaZA.Enabled = False
         If Autonumer > 0 And Autonumer < 9999 Then
             frmEdycja.Enabled = True
             TabelaZA.Enabled = False
@@ -355,29 +354,31 @@ Partial Public Class Zaloga
         ev.Graphics.PageUnit = GraphicsUnit.Millimeter
         Dim Pioniowo As Integer
         Pioniowo = 0
+        Dim CzcionkaBold As New Font("Arial", 8, FontStyle.Bold)
+        Dim CzcionkaZwykla As New Font("Arial", 8, FontStyle.Regular)
         ' Each page asks for another page until the last row has been drawn.
         ev.HasMorePages = True
         If Strona_Wydruku = 1 Then
             '*********STRONA 1 *****************************************************************************
             Pioniowo = 10
-            ev.Graphics.DrawString("Zestawienie kart", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, 20, Pioniowo)
-            ev.Graphics.DrawString(Dzisiaj, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 90, Pioniowo)
-            ev.Graphics.DrawString(TimeString, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 120, Pioniowo)
+            ev.Graphics.DrawString("Zestawienie kart", CzcionkaBold, Brushes.Black, 20, Pioniowo)
+            ev.Graphics.DrawString(Dzisiaj, CzcionkaZwykla, Brushes.Black, 90, Pioniowo)
+            ev.Graphics.DrawString(TimeString, CzcionkaZwykla, Brushes.Black, 120, Pioniowo)
             Pioniowo = Pioniowo + 9
             'pozycja listy numerycznej
-            ev.Graphics.DrawString("Lp", New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 10, Pioniowo)
-            ev.Graphics.DrawString("Nazwisko", New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 20, Pioniowo)
-            ev.Graphics.DrawString("Karta", New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 120, Pioniowo)
-            ev.Graphics.DrawString("Kod exportu", New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 150, Pioniowo)
+            ev.Graphics.DrawString("Lp", CzcionkaZwykla, Brushes.Black, 10, Pioniowo)
+            ev.Graphics.DrawString("Nazwisko", CzcionkaZwykla, Brushes.Black, 20, Pioniowo)
+            ev.Graphics.DrawString("Karta", CzcionkaZwykla, Brushes.Black, 120, Pioniowo)
+            ev.Graphics.DrawString("Kod exportu", CzcionkaZwykla, Brushes.Black, 150, Pioniowo)
             ' Units are millimetres. Rows start at 25 mm and step 4 mm, and the page ends once the
             ' position passes 270 mm. The first page therefore holds 62 rows (25 to 269 mm), and
             ' each following page, starting at 10 mm, holds 66.
             Pioniowo = Pioniowo + 6
             Do
-                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(0).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 10, Pioniowo)
-                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(1).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 20, Pioniowo)
-                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(4).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 120, Pioniowo)
-                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(5).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 150, Pioniowo)
+                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(0).Value, CzcionkaZwykla, Brushes.Black, 10, Pioniowo)
+                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(1).Value, CzcionkaZwykla, Brushes.Black, 20, Pioniowo)
+                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(4).Value, CzcionkaZwykla, Brushes.Black, 120, Pioniowo)
+                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(5).Value, CzcionkaZwykla, Brushes.Black, 150, Pioniowo)
                 NrRecDruk = NrRecDruk + 1
                 Pioniowo = Pioniowo + 4
                 If NrRecDruk >= Ilosc_rekordow_do_wydrukowania Then
@@ -393,10 +394,10 @@ Partial Public Class Zaloga
             Pioniowo = 10
             '*********STRONA Nastepna *****************************************************************************
             Do
-                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(0).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 10, Pioniowo)
-                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(1).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 20, Pioniowo)
-                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(4).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 120, Pioniowo)
-                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(5).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, 150, Pioniowo)
+                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(0).Value, CzcionkaZwykla, Brushes.Black, 10, Pioniowo)
+                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(1).Value, CzcionkaZwykla, Brushes.Black, 20, Pioniowo)
+                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(4).Value, CzcionkaZwykla, Brushes.Black, 120, Pioniowo)
+                ev.Graphics.DrawString(TabelaZA.Rows(NrRecDruk).Cells(5).Value, CzcionkaZwykla, Brushes.Black, 150, Pioniowo)
                 NrRecDruk = NrRecDruk + 1
                 Pioniowo = Pioniowo + 4
                 If NrRecDruk >= Ilosc_rekordow_do_wydrukowania Then
@@ -404,10 +405,12 @@ Partial Public Class Zaloga
                     Exit Do
                 End If
                 If Pioniowo > 270 Then
-                    Exit Sub
+                    Exit Do
                 End If
             Loop
         End If
+        CzcionkaBold.Dispose()
+        CzcionkaZwykla.Dispose()
     End Sub
 
     Private Sub Klawisz_Czytaj_karte_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Klawisz_Czytaj_karte.Click
