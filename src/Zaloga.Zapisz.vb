@@ -5,9 +5,9 @@ Partial Public Class Zaloga
     Inherits System.Windows.Forms.Form
 
     Private Sub Klawisz_Zapisz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Zapisz.Click
-        ' Every runtime error is skipped and the next statement runs, so a failed Open, Update or
-        ' field write does not stop the rest of the save.
-        On Error Resume Next
+        ' A runtime error stops the save and is reported, so a failed Open, Update or field write
+        ' does not let the rest of the save run.
+        On Error GoTo Blad_zapisu
         If Len(txtDataZatr.Text) > 0 Then
             ' Only the century prefix and the dash positions are checked. "2009-04-05" passes, and
             ' "2009-4-5" is rejected. Month and day values are not range-checked. An empty hire
@@ -74,7 +74,7 @@ Partial Public Class Zaloga
                 ktora_litera = ktora_litera + 1
             End While
         Else
-            txtNumKarty.Text = "FFFFFFFF"
+            pomoc_wprowadzony_ciag_liter = "FFFFFFFF"
             txtNumKarty.Refresh()
         End If
         'Nie wolno robić tego przedtem, bo się grzebie w tym
@@ -453,6 +453,10 @@ Partial Public Class Zaloga
         ' a record first.
         Autonumer = "99999"
         NumerKartyPrzedZmiana = ""
+        Exit Sub
+Blad_zapisu:
+        frmEdycja.Enabled = True
+        MsgBox("Błąd zapisu: " & Err.Description, MsgBoxStyle.Critical, "Zalvanix")
     End Sub
 
 End Class

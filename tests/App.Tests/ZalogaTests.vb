@@ -57,6 +57,9 @@ Public Class ZalogaTests
         NowyPracownik(z, "Nowak", "00ab12cd")
         Assert.Contains("W wykazie jest już karta o takim numerze, posiada ją Kowalski", Komunikaty.Last())
         Assert.Equal(1, Pole("RecordCount", "SELECT * FROM zaloga"))
+        ' Saved with no card, a person gets the empty card FFFFFFFF.
+        NowyPracownik(z, "Nowak", "")
+        Assert.Equal("FFFFFFFF", Pole("NumKarty", "SELECT * FROM zaloga WHERE [Nazwisko] = ?", "Nowak"))
         z.Close()
     End Sub
 
