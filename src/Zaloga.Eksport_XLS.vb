@@ -76,14 +76,15 @@ Partial Public Class Zaloga
 #Region " Programowanie w formacie XLS "
     ''' <summary>
     ''' Rebuilds Pracownicy.xls from the Wz.xls template in the current directory and writes every
-    ''' zaloga record into it, ordered by Lp. Because of On Error Resume Next, any failing step is
-    ''' skipped and the closing message is still shown.
+    ''' zaloga record into it, ordered by Lp. Only a missing old export is skipped; any other
+    ''' failing step stops the export and shows the error instead of the closing message.
     ''' </summary>
     Private Sub Klawisz_Export_XLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Export.Click
         On Error Resume Next
         ' Deleting the previous export first means the copy starts from the bare template. If
         ' there is no old file, the error is skipped.
         Kill(FolderPlikow & "\Pracownicy.xls")
+        On Error GoTo Blad_Exportu
         Sleep(300)
         FileCopy((My.Computer.FileSystem.CurrentDirectory & "\Wz.xls"), (FolderPlikow & "\Pracownicy.xls"))
 
@@ -148,7 +149,6 @@ Partial Public Class Zaloga
         Dim Licznik As Integer = 1
         If rs.RecordCount > 0 Then
             rs1.Open("Select * from [Arkusz1$]", conn1, 3, 3)
-            rs1.AddNew()
             While rs.EOF = False
                 ' Shows a running row number starting at 1. Refresh repaints the form so the count
                 ' updates during the loop.
@@ -197,6 +197,9 @@ Partial Public Class Zaloga
         rs.Close()
         conn.Close()
         MsgBox("Dane zostały zapisane", MsgBoxStyle.Information, "Zalvanix")
+        Exit Sub
+Blad_Exportu:
+        MsgBox("Błąd eksportu danych: " & Err.Description, MsgBoxStyle.Critical, "Zalvanix")
     End Sub
 #End Region
 End Class
