@@ -57,6 +57,13 @@ Partial Public Class Zaloga
         ' The sheet must be named Arkusz1. By default its first row is taken as headers, so data
         ' starts on the second row, and columns are read by position, not by name.
         rst.Open("Select * from [Arkusz1$]", cnn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        If rst.State <> 1 Then
+            MsgBox("Nie można odczytać pliku Pracownicy.xls", vbCritical, "Zalvanix")
+            rstZAL.Close()
+            CnStrzaloga.Close()
+            cnn.Close()
+            Exit Sub
+        End If
 
         '----------------------------------- zapisywanie ------------------------------------------------
 
@@ -391,6 +398,7 @@ Partial Public Class Zaloga
         Wpisywany_blad.Refresh()
 
         Autonumer = "1"
+        Dim Ile_kart As Integer = 0
 
         '------------------------------------------------------------------------------------
 
@@ -403,6 +411,11 @@ Partial Public Class Zaloga
         Dim rst As New ADODB.Recordset
         rst.ActiveConnection = CnStrzaloga
         rst.Open(SQLzaloga, CnStrzaloga, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        If rst.State <> 1 Then
+            MsgBox("Nie można odczytać bazy danych", vbCritical, "Zalvanix")
+            CnStrzaloga.Close()
+            Exit Sub
+        End If
 
         While Not rst.EOF
 
@@ -428,6 +441,7 @@ Partial Public Class Zaloga
             Wpisywany_rekord.Refresh()
 
             X_Wpisz_na_adresie()
+            Ile_kart = Ile_kart + 1
 
             ' A write counts as good when Od6A to Od9A joined, or Od6A to Od12A joined, equal
             ' Karta. The error counter grows only when neither matches.
@@ -451,7 +465,7 @@ Partial Public Class Zaloga
         rst.Close()
         CnStrzaloga.Close()
 
-        MsgBox("Wpisywanie kart zostało zakończone " & vbCrLf & vbCrLf & "ilość kart wpisanych   " & Wpisywany_rekord.Text & vbCrLf & "ilość błędów   " & Wpisywany_blad.Text, vbInformation, "Wpisywanie wykazu kart")
+        MsgBox("Wpisywanie kart zostało zakończone " & vbCrLf & vbCrLf & "ilość kart wpisanych   " & Ile_kart & vbCrLf & "ilość błędów   " & Wpisywany_blad.Text, vbInformation, "Wpisywanie wykazu kart")
 
     End Sub
 
