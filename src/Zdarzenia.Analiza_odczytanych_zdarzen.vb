@@ -180,8 +180,8 @@ Partial Public Class Zdarzenia
                                 If (TimZone = "1") And (Mid("A" & Gate_baza.Fields("L1").Value, 1, 3) = "A&5") Then Potwierdzenie_otwarcia = "tak"
                                 If (TimZone = "2") And (Mid("A" & Gate_baza.Fields("L2").Value, 1, 3) = "A&5") Then Potwierdzenie_otwarcia = "tak"
                                 If (TimZone = "3") And (Mid("A" & Gate_baza.Fields("L3").Value, 1, 3) = "A&5") Then Potwierdzenie_otwarcia = "tak"
-                                Gate_baza.Close()
                             End If
+                            Gate_baza.Close()
                             If Potwierdzenie_otwarcia = "tak" Then
                                 'W programie przepustki gosc moze sie zarejstrowac tylko 1 raz z dana karta
                                 'Ustawienie pola Nowy na X
