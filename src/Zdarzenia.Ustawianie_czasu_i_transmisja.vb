@@ -32,7 +32,7 @@ Partial Public Class Zdarzenia
         ' lines from Koniec_Ustaw onward still run.
         On Error Resume Next
         Dim SQL_Q_GATES As String
-        SQL_Q_GATES = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
+        SQL_Q_GATES = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "' "
         Blad_Odczytu_Danych = "nie"
         Dim MyConn As New ADODB.Connection
         MyConn.Open(string_bazy)
@@ -120,6 +120,8 @@ Koniec_Ustaw:
             StatusBR = RsGATES.Fields("Status").Value
             TypBR = RsGATES.Fields("Typ").Value
             Blad_Odczytu_Danych = "nie"
+            Od1 = 0 : Od2 = 0 : Od3 = 0 : Od4 = 0 : Od5 = 0 : Od6 = 0 : Od7 = 0 : Od8 = 0 : Od9 = 0 : Od10 = 0 : Od11 = 0 : Od12 = 0 : Od13 = 0 : Od14 = 0 : Od15 = 0 : Od16 = 0
+            Od1A = "" : Od2A = "" : Od3A = "" : Od4A = "" : Od5A = "" : Od6A = "" : Od7A = "" : Od8A = "" : Od9A = "" : Od10A = "" : Od11A = "" : Od12A = "" : Od13A = "" : Od14A = "" : Od15A = "" : Od16A = ""
             If ("A" & RsGATES.Fields("Status").Value = "AB") Then Parametr.Rows(Liczba).Cells("Status").Value = "B" : Parametr.Rows(Liczba).Cells("Data").Value = "" : Parametr.Rows(Liczba).Cells("Godzina").Value = "" : Parametr.Rows(Liczba).Cells("Zdarzen").Value = "" : Parametr.Rows(Liczba).Cells("Zajeta").Value = "" : GoTo Koniec_Ustaw
             If TypBR = "E1" Or TypBR = "E2" Or TypBR = "E3" Or TypBR = "E4" Then
                 Call X_Ustaw_Czas()
@@ -132,9 +134,9 @@ Koniec_Ustaw:
                     LiczbaW1 = 0 : LiczbaW2 = 0
                     LiczbaW1 = ((Od12 * 256 * 256) + (Od13 * 256) + (Od14)) / 16
                     LiczbaW2 = ((Od21 * 256 * 256) + (Od22 * 256) + (Od23)) / 16
-                    Parametr.Rows(Ktora).Cells("Zdarzen").Value = LiczbaW1 + LiczbaW2
-                    If Od3A = "00" Then Parametr.Rows(Ktora).Cells("Zdarzen").Value = CStr(LiczbaW1) : Parametr.Rows(Ktora).Cells("Zajeta").Value = (LiczbaW1 * 100) \ (8192) & " %"
-                    If Od3A <> "00" Then Parametr.Rows(Ktora).Cells("Zdarzen").Value = CStr(LiczbaW1 + LiczbaW2) : Parametr.Rows(Ktora).Cells("Zajeta").Value = ((LiczbaW1 + LiczbaW2) * 100) \ (500000) & " %"
+                    Parametr.Rows(Liczba).Cells("Zdarzen").Value = LiczbaW1 + LiczbaW2
+                    If Od3A = "00" Then Parametr.Rows(Liczba).Cells("Zdarzen").Value = CStr(LiczbaW1) : Parametr.Rows(Liczba).Cells("Zajeta").Value = (LiczbaW1 * 100) \ (8192) & " %"
+                    If Od3A <> "00" Then Parametr.Rows(Liczba).Cells("Zdarzen").Value = CStr(LiczbaW1 + LiczbaW2) : Parametr.Rows(Liczba).Cells("Zajeta").Value = ((LiczbaW1 + LiczbaW2) * 100) \ (500000) & " %"
                 Else : Parametr.Rows(Liczba).Cells("Status").Value = "ERR" : Parametr.Rows(Liczba).Cells("Data").Value = "" : Parametr.Rows(Liczba).Cells("Godzina").Value = "" : Parametr.Rows(Liczba).Cells("Zdarzen").Value = "" : Parametr.Rows(Liczba).Cells("Zajeta").Value = ""
                 End If
             End If
