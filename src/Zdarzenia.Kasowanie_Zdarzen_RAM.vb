@@ -44,6 +44,13 @@ poczatek_probowania:
         Od16 = 0
         Od17 = 0
         Od18 = 0
+        Od19 = 0
+        Od20 = 0
+        Od21 = 0
+        Od22 = 0
+        Od23 = 0
+        Od24 = 0
+        Od25 = 0
         Od1A = ""
         Od2A = ""
         Od3A = ""
@@ -62,6 +69,13 @@ poczatek_probowania:
         Od16A = ""
         Od17A = ""
         Od18A = ""
+        Od19A = ""
+        Od20A = ""
+        Od21A = ""
+        Od22A = ""
+        Od23A = ""
+        Od24A = ""
+        Od25A = ""
 
         Przyszlo_LAN = ""
         Dim ClientThread As Thread
@@ -111,13 +125,13 @@ poczatek_probowania:
         ClientThread.Start()
         Datagram = Encoding.Default.GetBytes(NowaRamka)
 
-        Client.Send(Datagram, Datagram.Length, ClientIPEndPoint)
         Przyszlo_LAN = ""
+        Client.Send(Datagram, Datagram.Length, ClientIPEndPoint)
         CzasStart = DateAndTime.Timer
 poczekanie11:
         ' This loop polls for up to two seconds. DoEvents keeps the form responsive while it
         ' waits.
-        If CzasStart + 2 > DateAndTime.Timer Then
+        If ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3 Then
             Application.DoEvents()
             ' All 25 bytes must be present before any of them are read.
             If Len(Przyszlo_LAN) > 24 Then
