@@ -26,7 +26,7 @@ Partial Public Class Zdarzenia
         OdczytanychJuz = 0 : PozostaloDoOdczytania = 10 : Blad_Odczytu_Danych = "nie"
         Dim LadowaniRazy As Integer = 10
 
-        Tasma.Maximum = 4 : Tasma.Value = CStr(0)
+        Tasma.Maximum = LadowaniRazy : Tasma.Value = CStr(0)
         Adres_HHI = CStr(0) : Adres_HI = CStr(0) : Adres_LO = CStr(0)
         ' This loop ends only through Exit Sub.
         While 1 = 1
@@ -77,7 +77,6 @@ Partial Public Class Zdarzenia
             ReceivingTHREAD.Start()
             Wysylane = System.Text.Encoding.Default.GetBytes(strDisp)
             Client.Send(Wysylane, Wysylane.Length, RemoteEndPoint)
-            Przyszlo_LAN = ""
             CzasStart = DateAndTime.Timer
             '****************************************
             While CzasStart + 2 > DateAndTime.Timer
@@ -160,6 +159,7 @@ Partial Public Class Zdarzenia
             Else
                 '***************************************
                 Tasma.Value = 0
+                LadowaniRazy = 10
                 '***************************************
 
                 If Mid(Od2A, 1, 1) = "E" And Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A = "00000000000000" And OdczytanychJuz >= CInt(Me.DoOdczytania.Text) Then Exit Sub
