@@ -7,9 +7,9 @@ Partial Module Zmiana_dane_demo
     Dim Now As Date = Date.Now
 
     Public Sub Wpisywanie_tabeli_Fil_wszystkim_pracownikom()
-        ' Any failing step is skipped and execution continues with the next line, so a failed Open
-        ' or Update does not stop the loops.
-        On Error Resume Next
+        ' Any failing step raises an error to the caller, so a failed Open or Update stops the
+        ' loops.
+        On Error GoTo 0
         Dim rs1, rs2 As Recordset
         Dim ADOpolaczenie As Connection
         Dim RCsql As String
@@ -44,7 +44,7 @@ Partial Module Zmiana_dane_demo
                 ' Every row written for this employee carries this Lp as Autonumer, which links
                 ' the calendar rows to the staff record.
                 Autonumer = rs1.Fields("Lp").Value
-                Dim RC_szablon As String = rs1.Fields("Szablon").Value
+                Dim RC_szablon As String = "" & rs1.Fields("Szablon").Value
                 Dim Szablon_godziny(), Skrot_szab_robocz As String
 
                 Dim Dzien, Dzien2 As Date
@@ -198,7 +198,7 @@ Partial Module Zmiana_dane_demo
 
 
     Public Sub Wpisywanie_szablonow_wszystkim_pracownikom()
-        On Error Resume Next
+        On Error GoTo 0
         Dim rs1, rs2, rs3, rs4, rs5 As Recordset
         Dim ADOpolaczenie As Connection
         Dim RCsql As String
