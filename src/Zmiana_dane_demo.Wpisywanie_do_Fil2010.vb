@@ -70,10 +70,14 @@ wstawianie_danych:
             .Open(sql_s, cn_plany, 3, 3)
             ' The "A" prefix lets a null or empty first day be detected by length. The row count
             ' of the template is the length of its rotation cycle.
+            praca_ciagla_tak = "A"
             praca_ciagla_tak = "A" & .Fields("Sz_PierwszyDzienSzablonu").Value
             If Len(praca_ciagla_tak) > 1 Then
                 Data = .Fields("Sz_PierwszyDzienSzablonu").Value
                 ile_swiat = .RecordCount
+            Else
+                .Close()
+                GoTo Nastepna_os
             End If
         End With
 
@@ -82,9 +86,14 @@ wstawianie_danych:
         ' example, month 3 gives "103" and then "03".
         Data_ostatniego_dnia_w_miesiacu = Year(Data) & "-" & Mid(CStr(Month(Data) + 100), 2, 2) & "-" & Mid(CStr(DateAndTime.Day(Data) + 100), 2, 2)
 
-        ' A start after January 1 of the current year is counted forward to today, and filling
-        ' starts today. An earlier start is counted to January 1, and filling starts there.
+        ' A start after today fills from the start date itself. A start after January 1 of the
+        ' current year is counted forward to today, and filling starts today. An earlier start is
+        ' counted to January 1, and filling starts there.
         If Data_ostatniego_dnia_w_miesiacu > Year(Now) & "-01-01" Then
+            If Data_ostatniego_dnia_w_miesiacu > Year(Now) & "-" & Mid(CStr(Month(Now) + 100), 2, 2) & "-" & Mid(CStr(DateAndTime.Day(Now) + 100), 2, 2) Then
+                Data_filtr = Data_ostatniego_dnia_w_miesiacu
+                GoTo wstawianie_formatki
+            End If
             GoTo dod_dzien
         Else
             Do While Data_ostatniego_dnia_w_miesiacu <> Year(Now) & "-01-01"
