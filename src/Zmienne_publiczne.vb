@@ -2,9 +2,23 @@ Imports ADODB
 
 Namespace RCP
 Module Zmienne_publiczne
-    Private Now As Date = Date.Now
-    Private Dzisiaj As String = Now.Year & "-" & Mid(Now.Month + 100, 2, 2) & "-" & Mid(Now.Day + 100, 2, 2)
-    Private Dzis_DEC As String = (Now.Year & Mid(Now.Month + 100, 2, 2) & Mid(Now.Day + 100, 2, 2))
+    Private ReadOnly Property Now As Date
+        Get
+            Return Date.Now
+        End Get
+    End Property
+    Private ReadOnly Property Dzisiaj As String
+        Get
+            Dim n As Date = Now
+            Return n.Year & "-" & Mid(n.Month + 100, 2, 2) & "-" & Mid(n.Day + 100, 2, 2)
+        End Get
+    End Property
+    Private ReadOnly Property Dzis_DEC As String
+        Get
+            Dim n As Date = Now
+            Return (n.Year & Mid(n.Month + 100, 2, 2) & Mid(n.Day + 100, 2, 2))
+        End Get
+    End Property
     Public Client As New System.Net.Sockets.UdpClient(1007)
 
     Public Blokada_Excel As String = "nie"
@@ -151,7 +165,7 @@ Module Zmienne_publiczne
         End If
         NastepnyWiersz = 0
         Wiersz = 0
-        Do Until Ktora_data_szablonu.Year & "-" & Mid(Ktora_data_szablonu.Month + 100, 2, 2) & "-" & Mid(Ktora_data_szablonu.Day + 100, 2, 2) = Szablon_OdJakiejDatyWpisywac
+        Do Until Ktora_data_szablonu.Year & "-" & Mid(Ktora_data_szablonu.Month + 100, 2, 2) & "-" & Mid(Ktora_data_szablonu.Day + 100, 2, 2) >= Szablon_OdJakiejDatyWpisywac
             Ktora_data_szablonu = Ktora_data_szablonu.AddDays(1)
             Wiersz = Wiersz + 1
         Loop
@@ -253,6 +267,10 @@ Nastepny_rocznie:
         rs.ActiveConnection = conn1
 
         rs.Open(sql, conn1, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        If rs.State <> 1 Then
+            conn1.Close()
+            Exit Sub
+        End If
 
         Do Until rs.EOF()
             RokDoPoliczenia = Mid(Dzisiaj, 1, 4)
@@ -344,7 +362,7 @@ Nastepny_rocznie:
             rs.Open(sql, conn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
             If rs.EOF Then
                 If Wykonano_petle = 2 Then
-                    sql2 = "SELECT * FROM Fil WHERE [Data] LIKE '" & Mid(Dzisiaj, 1, 4) & "%' ORDER BY Lp"
+                    sql2 = "SELECT * FROM Fil WHERE [Data] LIKE '" & Replace(RokDoPoliczenia, "'", "''") & "%' ORDER BY Lp"
                     rs2 = New Recordset
                     rs2.ActiveConnection = conn1
                     rs2.Open(sql2, conn1, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockOptimistic)
