@@ -130,7 +130,7 @@ NowaPetla:
         CzasStart = DateAndTime.Timer
 
         ' Timer counts seconds, so each attempt waits about 2 seconds for a reply.
-        While CzasStart + 2 > DateAndTime.Timer
+        While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
 
             ' Lets the form and the progress bar repaint while this method polls.
             Application.DoEvents()

@@ -87,7 +87,7 @@ Partial Public Class Zdarzenia
             Przyszlo_LAN = ""
             CzasStart = CInt(DateAndTime.Timer)
             ' Each attempt waits about two seconds by Timer, in seconds.
-            Do While CzasStart + 2 > DateAndTime.Timer
+            Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
                 ' Keeps the form responsive while Przyszlo_LAN is polled.
                 Application.DoEvents()
 
