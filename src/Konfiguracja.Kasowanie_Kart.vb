@@ -122,11 +122,11 @@ NowaPetla:
         ' Each character must encode to exactly one byte, or the reader gets a frame of the wrong
         ' length.
         sendBytes = System.Text.Encoding.Default.GetBytes(Polecenie)
-        Client.Send(sendBytes, sendBytes.Length, epReceive)
-
-        ' The buffer is cleared after the send, so only data that arrives after it counts as the
+        ' The buffer is cleared before the send, so only data that arrives after it counts as the
         ' reply.
         Przyszlo_LAN = ""
+        Client.Send(sendBytes, sendBytes.Length, epReceive)
+
         CzasStart = DateAndTime.Timer
 
         ' Timer counts seconds, so each attempt waits about 2 seconds for a reply.

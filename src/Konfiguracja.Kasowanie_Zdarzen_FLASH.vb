@@ -143,8 +143,8 @@ Namespace RCP
                 ' Chr and Encoding.Default both use the system ANSI code page, so on single-byte
                 ' code pages each of the 25 values becomes exactly one byte.
                 telegram = System.Text.Encoding.Default.GetBytes(Komenda)
-                Client.Send(telegram, telegram.Length, ip)
                 Przyszlo_LAN = ""
+                Client.Send(telegram, telegram.Length, ip)
                 ' Timer counts seconds since midnight. Storing it in an Integer rounds it to a
                 ' whole second, so each wait lasts roughly 1.5 to 2.5 seconds.
                 CzasStart = DateAndTime.Timer

@@ -75,9 +75,9 @@ Partial Public Class Konfiguracja
             receiveThread.Start()
 
             sdata = System.Text.Encoding.Default.GetBytes(stringdata)
+            Przyszlo_LAN = ""
             Client.Send(sdata, sdata.Length, RE)
 
-            Przyszlo_LAN = ""
             ' CzasStart is an Integer, so Timer's fraction is rounded. At 100.6 s the wait lasts
             ' until 103 (about 2.4 s); at 100.4 s it lasts until 102 (about 1.6 s).
             CzasStart = DateAndTime.Timer

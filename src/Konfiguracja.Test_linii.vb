@@ -92,8 +92,8 @@ Partial Public Class Konfiguracja
             ' Each Chr value must map back to the same byte under Encoding.Default, so the frame
             ' bytes depend on the system ANSI code page.
             Send_byte = System.Text.Encoding.Default.GetBytes(KOMENDA_DO_WYSLANIA)
-            Client.Send(Send_byte, Send_byte.Length, EP)
             Przyszlo_LAN = ""
+            Client.Send(Send_byte, Send_byte.Length, EP)
             ' Timer counts seconds since midnight, and CInt rounds it. At 10.4 the wait runs until
             ' 12 (1.6 s); at 10.6 it runs until 13 (2.4 s).
             CzasStart = CInt(DateAndTime.Timer)

@@ -65,8 +65,8 @@ PonownyOdczyt:
         ThreadProcesEvents = New System.Threading.Thread(AddressOf Receivedata)
         ThreadProcesEvents.IsBackground = True
         ThreadProcesEvents.Start()
-        Zmienne_publiczne.Client.Send(BytesSend, BytesSend.Length, EP)
         Przyszlo_LAN = ""
+        Zmienne_publiczne.Client.Send(BytesSend, BytesSend.Length, EP)
         CzasStart = DateAndTime.Timer
         ' Timer counts seconds as a Double but CzasStart is an Integer, so the start time is
         ' rounded. The wait is therefore between about 1.5 and 2.5 seconds: with Timer at 100.4

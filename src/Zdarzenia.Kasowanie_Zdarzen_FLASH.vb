@@ -83,8 +83,8 @@ Partial Public Class Zdarzenia
             ReceiveThread.Start()
 
             Odczyt = System.Text.Encoding.Default.GetBytes(Wysylana_Ramka) ' wyslanie
-            Client.Send(Odczyt, Odczyt.Length, wysylka)
             Przyszlo_LAN = ""
+            Client.Send(Odczyt, Odczyt.Length, wysylka)
             CzasStart = CInt(DateAndTime.Timer)
             ' Each attempt waits about two seconds by Timer, in seconds.
             Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3

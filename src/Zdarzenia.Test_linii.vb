@@ -92,10 +92,9 @@ wyslij:
         ' one byte only when that page is single-byte.
         send_buffer_byte = Encoding.Default.GetBytes(SEND_STR)
 
-        Zmienne_publiczne.Client.Send(send_buffer_byte, send_buffer_byte.Length, RemoteIpEndPointX)
-
         ' Cleared right before sending so data left from an earlier try is not examined.
         Przyszlo_LAN = ""
+        Zmienne_publiczne.Client.Send(send_buffer_byte, send_buffer_byte.Length, RemoteIpEndPointX)
 
         ' Timer is seconds since midnight as a Double, and storing it in an Integer rounds it. The
         ' wait therefore lasts about 1.5 to 2.5 seconds: a start of 100.6 becomes 101, and the
