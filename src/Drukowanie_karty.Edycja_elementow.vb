@@ -8,6 +8,7 @@ ByVal e As System.EventArgs) Handles K7.Click
         ' Selects text element 7 for editing: highlights it, shows the text editor and loads its
         ' stored settings into the shared boxes.
         On Error Resume Next
+        Odznacz_teksty()
         T7.BackColor = Color.Yellow
         frmTekst.Visible = True
         ' The box becomes editable so its text can be changed before saving, and Enabled marks it
@@ -27,6 +28,7 @@ ByVal e As System.EventArgs) Handles K7.Click
 ByVal e As System.EventArgs) Handles K8.Click
         ' Same steps as for element 7, applied to element 8.
         On Error Resume Next
+        Odznacz_teksty()
         T8.BackColor = Color.Yellow
         frmTekst.Visible = True
         T8.ReadOnly = False
@@ -49,8 +51,8 @@ ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
         rs_baza1.ActiveConnection = cnn
         Dim sel_temp As String
         ' Only the first enabled box in the order T1 to T8 is saved, and only one row is updated
-        ' per click. Selecting a second element before saving leaves both enabled, so the
-        ' lower-numbered one is saved with whatever the shared editor boxes hold at that moment.
+        ' per click. Choosing an element with its K button disables the others, so the element
+        ' chosen last is saved.
         If T1.Enabled = True Then
             ' LIKE with no wildcard matches only the exact value, so this selects the row whose
             ' Num is 1. The element number is the row key in table foto.
@@ -339,6 +341,14 @@ ByVal e As System.EventArgs) Handles K16.Click
         DaneFont.Text = Font16
         DaneSize.Text = Size16
         DaneStyl.Text = Styl16
+    End Sub
+    'Odznacza wszystkie pola tekstow T1 do T8
+    Private Sub Odznacz_teksty()
+        For Each t As TextBox In New TextBox() {T1, T2, T3, T4, T5, T6, T7, T8}
+            t.Enabled = False
+            t.ReadOnly = True
+            t.BackColor = SystemColors.Control
+        Next
     End Sub
     'Odznacza wszystkie pola danych T9 do T16
     Private Sub Odznacz_dane()

@@ -548,6 +548,7 @@ skopiuj:
     ''' </summary>
     Private Sub K1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K1.Click
         On Error Resume Next
+        Odznacz_teksty()
         Me.T1.BackColor = Color.Yellow
         frmTekst.Visible = True
         T1.ReadOnly = False
@@ -562,6 +563,7 @@ skopiuj:
     ''' </summary>
     Private Sub K2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K2.Click
         On Error Resume Next
+        Odznacz_teksty()
         Me.T2.BackColor = Color.Yellow
         frmTekst.Visible = True
         T2.ReadOnly = False
@@ -573,6 +575,7 @@ skopiuj:
 
     Private Sub K3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K3.Click
         On Error Resume Next
+        Odznacz_teksty()
         Me.T3.BackColor = Color.Yellow
         frmTekst.Visible = True
         T3.ReadOnly = False
@@ -584,6 +587,7 @@ skopiuj:
 
     Private Sub K4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K4.Click
         On Error Resume Next
+        Odznacz_teksty()
         Me.T4.BackColor = Color.Yellow
         frmTekst.Visible = True
         T4.ReadOnly = False
@@ -595,6 +599,7 @@ skopiuj:
 
     Private Sub K5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K5.Click
         On Error Resume Next
+        Odznacz_teksty()
         Me.T5.BackColor = Color.Yellow
         frmTekst.Visible = True
         T5.ReadOnly = False
@@ -606,6 +611,7 @@ skopiuj:
 
     Private Sub K6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles K6.Click
         On Error Resume Next
+        Odznacz_teksty()
         Me.T6.BackColor = Color.Yellow
         frmTekst.Visible = True
         T6.ReadOnly = False
