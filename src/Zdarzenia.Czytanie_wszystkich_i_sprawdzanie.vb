@@ -398,7 +398,7 @@ SPRAWDZENIE_ZAKONCZONE:
         Dim dbnaz As ADODB.Connection
         Dim rs As ADODB.Recordset
 
-        SQL = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
+        SQL = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "' "
 
         dbnaz = New ADODB.Connection
         dbnaz.Open(string_bazy)
