@@ -87,9 +87,8 @@ Partial Public Class Szablony
         On Error Resume Next
         Dim polaczenie As New Connection
         polaczenie.Open(string_bazy)
-        ' Quotes are doubled for the SQL literal. LIKE still treats % or _ in the template name as
-        ' wildcards.
-        Dim polecenie As String = "SELECT * FROM zaloga WHERE [Szablon] LIKE '" & Replace(txtNazwaSzablonu.Text, "'", "''") & "' ORDER BY Lp"
+        ' Quotes are doubled for the SQL literal.
+        Dim polecenie As String = "SELECT * FROM zaloga WHERE [Szablon] = '" & Replace(txtNazwaSzablonu.Text, "'", "''") & "' ORDER BY Lp"
         Dim RS1 As New Recordset
         RS1.ActiveConnection = polaczenie
         RS1.Open(polecenie, polaczenie, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
@@ -148,7 +147,7 @@ Partial Public Class Szablony
         TabelaHarmonogram.Rows.Clear()
         Dim RS1 As Recordset
         ' The date prefix with % selects rows of the chosen month, sorted by their first-day text.
-        Dim polecenie As String = "SELECT * FROM szablony WHERE [Sz_Nazwa] LIKE '" & Replace(txtNazwaHarmonogramu.Text, "'", "''") & "' AND [Sz_PierwszyDzienSzablonu] like '" & Replace(Harmonogram_WybranyMiesiac, "'", "''") & "%' ORDER BY Sz_PierwszyDzienSzablonu"
+        Dim polecenie As String = "SELECT * FROM szablony WHERE [Sz_Nazwa] = '" & Replace(txtNazwaHarmonogramu.Text, "'", "''") & "' AND [Sz_PierwszyDzienSzablonu] like '" & Replace(Harmonogram_WybranyMiesiac, "'", "''") & "%' ORDER BY Sz_PierwszyDzienSzablonu"
         Dim polaczenie As New Connection
         polaczenie.Open(string_bazy)
         RS1 = New Recordset

@@ -44,10 +44,10 @@ Partial Public Class Szablony
 
         Dim ADO As New ADODB.Connection
         ADO.Open(string_bazy)
-        ' The name and type filters use LIKE without wildcards, so they match only that exact name
-        ' and the 'Harm' rows. The trailing % keeps only days in the chosen month. Sorting by
+        ' The name is compared exactly and the type filter uses LIKE without wildcards, so they
+        ' match only that name and the 'Harm' rows. The trailing % keeps only days in the chosen month. Sorting by
         ' first day puts the records in the same order as the grid rows.
-        Dim strSQL As String = "SELECT * FROM Szablony WHERE [Sz_Nazwa] like '" & Replace(txtNazwaHarmonogramu.Text, "'", "''") & "' AND [Sz_Progr] like 'Harm' AND [Sz_PierwszyDzienSzablonu] like '" & Replace(Harmonogram_WybranyMiesiac, "'", "''") & "%' ORDER BY Sz_PierwszyDzienSzablonu"
+        Dim strSQL As String = "SELECT * FROM Szablony WHERE [Sz_Nazwa] = '" & Replace(txtNazwaHarmonogramu.Text, "'", "''") & "' AND [Sz_Progr] like 'Harm' AND [Sz_PierwszyDzienSzablonu] like '" & Replace(Harmonogram_WybranyMiesiac, "'", "''") & "%' ORDER BY Sz_PierwszyDzienSzablonu"
         Dim RsAdotabela As New ADODB.Recordset
         RsAdotabela.ActiveConnection = ADO
         ' 3, 3 is a static cursor with optimistic locking. A static cursor gives a usable
@@ -177,7 +177,7 @@ dalej14:        RsAdotabela.Update()
         ' The >= test compares text, so it follows the calendar only while both sides are
         ' fixed-width year-month-day strings. Only the first ten characters of Dzisiaj take part
         ' in the test.
-        Dim strSQL As String = "SELECT * FROM szablony WHERE [Sz_Progr] LIKE 'Harm' AND [Sz_Nazwa] LIKE '" & Replace(Harmonogram_Nazwa, "'", "''") & "' AND [Sz_PierwszyDzienSzablonu] LIKE '" & Replace(Harmonogram_WybranyMiesiac, "'", "''") & "%' AND [Sz_PierwszyDzienSzablonu] >= '" & Replace(Mid(Dzisiaj, 1, 10), "'", "''") & "' ORDER BY Sz_PierwszyDzienSzablonu"
+        Dim strSQL As String = "SELECT * FROM szablony WHERE [Sz_Progr] LIKE 'Harm' AND [Sz_Nazwa] = '" & Replace(Harmonogram_Nazwa, "'", "''") & "' AND [Sz_PierwszyDzienSzablonu] LIKE '" & Replace(Harmonogram_WybranyMiesiac, "'", "''") & "%' AND [Sz_PierwszyDzienSzablonu] >= '" & Replace(Mid(Dzisiaj, 1, 10), "'", "''") & "' ORDER BY Sz_PierwszyDzienSzablonu"
         Dim RsAdotabela As New ADODB.Recordset
         RsAdotabela.ActiveConnection = ADO
         RsAdotabela.Open(strSQL, ADO, 3, 3)
@@ -188,7 +188,7 @@ dalej14:        RsAdotabela.Update()
         While Not RsAdotabela.EOF
 
             Dim JD_Szablony_PierwszyDzienSzablonu As String = RsAdotabela("Sz_PierwszyDzienSzablonu").Value
-            strSQL = "SELECT * FROM Fil2010 WHERE [Sz_Nazwa] LIKE '" & Replace(Harmonogram_Nazwa, "'", "''") & "' AND [Sz_KodSzabl] LIKE '99' AND [Data] LIKE '" & Replace(JD_Szablony_PierwszyDzienSzablonu, "'", "''") & "' ORDER BY Lp"
+            strSQL = "SELECT * FROM Fil2010 WHERE [Sz_Nazwa] = '" & Replace(Harmonogram_Nazwa, "'", "''") & "' AND [Sz_KodSzabl] LIKE '99' AND [Data] LIKE '" & Replace(JD_Szablony_PierwszyDzienSzablonu, "'", "''") & "' ORDER BY Lp"
             Dim RsAdotabela2 As New ADODB.Recordset
             RsAdotabela2.ActiveConnection = ADO
             ' The index is set before Open, with a keyset cursor (1) and optimistic locking (3).

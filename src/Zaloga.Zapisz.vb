@@ -384,7 +384,7 @@ Partial Public Class Zaloga
                 ' Mid$(Dzisiaj, 1, 8) is the "YYYY-MM-" prefix. Only template days in the current
                 ' month that fall on or after today are applied. Quotes in the template name are
                 ' doubled for the SQL literal.
-                sql = "SELECT * FROM szablony WHERE [Sz_Progr] LIKE 'Harm' AND [Sz_Nazwa] LIKE '" & Replace(cboSzablon.Text, "'", "''") & "' AND [Sz_PierwszyDzienSzablonu] LIKE '" & Mid$(Dzisiaj, 1, 8) & "%' AND [Sz_PierwszyDzienSzablonu] >= '" & Dzisiaj & "' ORDER BY Sz_PierwszyDzienSzablonu"
+                sql = "SELECT * FROM szablony WHERE [Sz_Progr] LIKE 'Harm' AND [Sz_Nazwa] = '" & Replace(cboSzablon.Text, "'", "''") & "' AND [Sz_PierwszyDzienSzablonu] LIKE '" & Mid$(Dzisiaj, 1, 8) & "%' AND [Sz_PierwszyDzienSzablonu] >= '" & Dzisiaj & "' ORDER BY Sz_PierwszyDzienSzablonu"
                 tabel_sz.Open(sql, baza_sz, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
                 ' When no template days match, the rows reset above stay with only the name and
                 ' code set.
