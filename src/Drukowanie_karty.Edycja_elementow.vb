@@ -8,6 +8,7 @@ ByVal e As System.EventArgs) Handles K7.Click
         ' Selects text element 7 for editing: highlights it, shows the text editor and loads its
         ' stored settings into the shared boxes.
         On Error Resume Next
+        Odznacz_teksty()
         T7.BackColor = Color.Yellow
         frmTekst.Visible = True
         ' The box becomes editable so its text can be changed before saving, and Enabled marks it
@@ -27,6 +28,7 @@ ByVal e As System.EventArgs) Handles K7.Click
 ByVal e As System.EventArgs) Handles K8.Click
         ' Same steps as for element 7, applied to element 8.
         On Error Resume Next
+        Odznacz_teksty()
         T8.BackColor = Color.Yellow
         frmTekst.Visible = True
         T8.ReadOnly = False
@@ -40,17 +42,17 @@ ByVal e As System.EventArgs) Handles K8.Click
     'Klawisz zapisz dla tekstów
     Private Sub Klawisz_Te_Koniec_Click(ByVal sender As Object, _
 ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
-        ' Any failing statement is skipped and the next one runs, so a failed Open or field write
-        ' does not stop the reset and reload below.
-        On Error Resume Next
+        ' A failing statement jumps to Blad_zapisu_tekstu, so a failed Open or field write is
+        ' reported and the reset and reload below do not run.
+        On Error GoTo Blad_zapisu_tekstu
         Dim cnn As New ADODB.Connection
         cnn.Open(string_bazy)
         Dim rs_baza1 As New ADODB.Recordset
         rs_baza1.ActiveConnection = cnn
         Dim sel_temp As String
         ' Only the first enabled box in the order T1 to T8 is saved, and only one row is updated
-        ' per click. Selecting a second element before saving leaves both enabled, so the
-        ' lower-numbered one is saved with whatever the shared editor boxes hold at that moment.
+        ' per click. Choosing an element with its K button disables the others, so the element
+        ' chosen last is saved.
         If T1.Enabled = True Then
             ' LIKE with no wildcard matches only the exact value, so this selects the row whose
             ' Num is 1. The element number is the row key in table foto.
@@ -181,11 +183,12 @@ ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
                 End If
             End If
         End If
-        ' If no box was enabled, no recordset was opened, so Update and Close fail and are skipped
-        ' under On Error Resume Next. The form is still reset and the preview reloaded, and
-        ' nothing is written.
-        rs_baza1.Update()
-        rs_baza1.Close()
+        ' If no box was enabled, no recordset was opened, so Update and Close are skipped. The
+        ' form is still reset and the preview reloaded, and nothing is written.
+        If rs_baza1.State = 1 Then
+            rs_baza1.Update()
+            rs_baza1.Close()
+        End If
         cnn.Close()
         ' The reset after saving is what makes the next save work: the Save chain picks its row by
         ' Enabled state, so every box must go back to disabled and read-only here.
@@ -218,6 +221,9 @@ ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
         frmTekst.Visible = False
         ' Reloads the print parameters so the preview shows the values just saved.
         Wczytywanie_parametrow_drukowania()
+        Exit Sub
+Blad_zapisu_tekstu:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
 
@@ -226,6 +232,7 @@ ByVal e As System.EventArgs) Handles Klawisz_Teksty_Zapisz.Click
 ByVal e As System.EventArgs) Handles K9.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         ' Enabling the box is what marks element 9 as selected for Klawisz_Da_Zapisz. Unlike the
         ' text elements, ReadOnly is left unchanged, so the box is not made editable.
         T9.Enabled = True
@@ -242,6 +249,7 @@ ByVal e As System.EventArgs) Handles K9.Click
 ByVal e As System.EventArgs) Handles K10.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T10.Enabled = True
         T10.BackColor = Color.Yellow
         DaneX.Text = X10
@@ -255,6 +263,7 @@ ByVal e As System.EventArgs) Handles K10.Click
 ByVal e As System.EventArgs) Handles K11.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T11.Enabled = True
         T11.BackColor = Color.Yellow
         DaneX.Text = X11
@@ -268,6 +277,7 @@ ByVal e As System.EventArgs) Handles K11.Click
 ByVal e As System.EventArgs) Handles K12.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T12.Enabled = True
         T12.BackColor = Color.Yellow
         DaneX.Text = X12
@@ -281,6 +291,7 @@ ByVal e As System.EventArgs) Handles K12.Click
 ByVal e As System.EventArgs) Handles K13.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T13.Enabled = True
         T13.BackColor = Color.Yellow
         DaneX.Text = X13
@@ -294,6 +305,7 @@ ByVal e As System.EventArgs) Handles K13.Click
 ByVal e As System.EventArgs) Handles K14.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T14.Enabled = True
         T14.BackColor = Color.Yellow
         DaneX.Text = X14
@@ -307,6 +319,7 @@ ByVal e As System.EventArgs) Handles K14.Click
 ByVal e As System.EventArgs) Handles K15.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T15.Enabled = True
         T15.BackColor = Color.Yellow
         DaneX.Text = X15
@@ -320,6 +333,7 @@ ByVal e As System.EventArgs) Handles K15.Click
 ByVal e As System.EventArgs) Handles K16.Click
         On Error Resume Next
         frmDane.Visible = True
+        Odznacz_dane()
         T16.Enabled = True
         T16.BackColor = Color.Yellow
         DaneX.Text = X16
@@ -328,20 +342,34 @@ ByVal e As System.EventArgs) Handles K16.Click
         DaneSize.Text = Size16
         DaneStyl.Text = Styl16
     End Sub
+    'Odznacza wszystkie pola tekstow T1 do T8
+    Private Sub Odznacz_teksty()
+        For Each t As TextBox In New TextBox() {T1, T2, T3, T4, T5, T6, T7, T8}
+            t.Enabled = False
+            t.ReadOnly = True
+            t.BackColor = SystemColors.Control
+        Next
+    End Sub
+    'Odznacza wszystkie pola danych T9 do T16
+    Private Sub Odznacz_dane()
+        For Each t As Control In New Control() {T9, T10, T11, T12, T13, T14, T15, T16}
+            t.Enabled = False
+            t.BackColor = SystemColors.Control
+        Next
+    End Sub
     ''' <summary>
     ''' Saves the selected data element, 9 to 16, to table foto, then resets the data boxes and
     ''' reloads the print parameters.
     ''' </summary>
     Private Sub Klawisz_Da_Zapisz_Click(ByVal sender As Object, _
 ByVal e As System.EventArgs) Handles Klawisz_Dane_Zapisz.Click
-        On Error Resume Next
+        On Error GoTo Blad_zapisu_danych
         Dim cnn As New ADODB.Connection
         cnn.Open(string_bazy)
         Dim rs_baza9 As New ADODB.Recordset
         rs_baza9.ActiveConnection = cnn
         Dim sel_temp As String
-        ' As with the text save, the first enabled box from T9 to T16 decides the row, so lower
-        ' numbers win when several are enabled.
+        ' The enabled box from T9 to T16, the element chosen last, decides the row.
         If T9.Enabled = True Then
             sel_temp = "SELECT * FROM foto WHERE [Num] LIKE '" & 9 & "'"
             rs_baza9.Open(sel_temp, cnn, 3, 3)
@@ -458,8 +486,10 @@ ByVal e As System.EventArgs) Handles Klawisz_Dane_Zapisz.Click
                 End If
             End If
         End If
-        rs_baza9.Update()
-        rs_baza9.Close()
+        If rs_baza9.State = 1 Then
+            rs_baza9.Update()
+            rs_baza9.Close()
+        End If
         cnn.Close()
         T9.BackColor = SystemColors.Control
         T10.BackColor = SystemColors.Control
@@ -490,6 +520,9 @@ ByVal e As System.EventArgs) Handles Klawisz_Dane_Zapisz.Click
         T16.ReadOnly = True
         ' Reloads the print parameters so the preview shows the saved data element.
         Wczytywanie_parametrow_drukowania()
+        Exit Sub
+Blad_zapisu_danych:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
     'Edycja obrazka przez klikniecie w lewy gorny rog
     Private Sub K0_Click(ByVal sender As Object, _

@@ -122,15 +122,15 @@ NowaPetla:
         ' Each character must encode to exactly one byte, or the reader gets a frame of the wrong
         ' length.
         sendBytes = System.Text.Encoding.Default.GetBytes(Polecenie)
-        Client.Send(sendBytes, sendBytes.Length, epReceive)
-
-        ' The buffer is cleared after the send, so only data that arrives after it counts as the
+        ' The buffer is cleared before the send, so only data that arrives after it counts as the
         ' reply.
         Przyszlo_LAN = ""
+        Client.Send(sendBytes, sendBytes.Length, epReceive)
+
         CzasStart = DateAndTime.Timer
 
         ' Timer counts seconds, so each attempt waits about 2 seconds for a reply.
-        While CzasStart + 2 > DateAndTime.Timer
+        While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
 
             ' Lets the form and the progress bar repaint while this method polls.
             Application.DoEvents()

@@ -143,12 +143,12 @@ Namespace RCP
                 ' Chr and Encoding.Default both use the system ANSI code page, so on single-byte
                 ' code pages each of the 25 values becomes exactly one byte.
                 telegram = System.Text.Encoding.Default.GetBytes(Komenda)
-                Client.Send(telegram, telegram.Length, ip)
                 Przyszlo_LAN = ""
+                Client.Send(telegram, telegram.Length, ip)
                 ' Timer counts seconds since midnight. Storing it in an Integer rounds it to a
                 ' whole second, so each wait lasts roughly 1.5 to 2.5 seconds.
                 CzasStart = DateAndTime.Timer
-                Do While CzasStart + 2 > DateAndTime.Timer
+                Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
                     ' Keeps the form painting while the loop polls Przyszlo_LAN.
                     Application.DoEvents()
                     ' At least 25 characters must have arrived before any byte is read.

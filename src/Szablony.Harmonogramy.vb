@@ -16,7 +16,7 @@ Partial Public Class Szablony
         If Not TabelaSzablon.CurrentCell.ColumnIndex = Kolumna Or Not TabelaSzablon.CurrentRow.Index = Wiersz Then
             Dim Wpisana_wartosc As String = ""
             Wpisana_wartosc = TabelaSzablon.Rows(Wiersz).Cells(Kolumna).Value
-            If TabelaSzablon.CurrentCell.ColumnIndex = "4" Or TabelaSzablon.CurrentCell.ColumnIndex = "5" Then
+            If Kolumna = "4" Or Kolumna = "5" Then
                 If Not Wpisana_wartosc = "N" Then
                     TabelaSzablon.Rows(Wiersz).Cells(Kolumna).Value = ""
                 Else
@@ -87,12 +87,16 @@ Partial Public Class Szablony
         On Error Resume Next
         Dim polaczenie As New Connection
         polaczenie.Open(string_bazy)
-        ' Quotes are doubled for the SQL literal. LIKE still treats % or _ in the template name as
-        ' wildcards.
-        Dim polecenie As String = "SELECT * FROM zaloga WHERE [Szablon] LIKE '" & Replace(txtNazwaSzablonu.Text, "'", "''") & "' ORDER BY Lp"
+        ' Quotes are doubled for the SQL literal.
+        Dim polecenie As String = "SELECT * FROM zaloga WHERE [Szablon] = '" & Replace(txtNazwaSzablonu.Text, "'", "''") & "' ORDER BY Lp"
         Dim RS1 As New Recordset
         RS1.ActiveConnection = polaczenie
         RS1.Open(polecenie, polaczenie, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description)
+            polaczenie.Close()
+            Exit Sub
+        End If
         Tasma.Minimum = 0
         ' The +1 keeps Value, which ends at RecordCount, below Maximum. Some cursor types report
         ' RecordCount as -1. Then Maximum is 0 and the guard below skips the loop.
@@ -143,7 +147,7 @@ Partial Public Class Szablony
         TabelaHarmonogram.Rows.Clear()
         Dim RS1 As Recordset
         ' The date prefix with % selects rows of the chosen month, sorted by their first-day text.
-        Dim polecenie As String = "SELECT * FROM szablony WHERE [Sz_Nazwa] LIKE '" & Replace(txtNazwaHarmonogramu.Text, "'", "''") & "' AND [Sz_PierwszyDzienSzablonu] like '" & Replace(Harmonogram_WybranyMiesiac, "'", "''") & "%' ORDER BY Sz_PierwszyDzienSzablonu"
+        Dim polecenie As String = "SELECT * FROM szablony WHERE [Sz_Nazwa] = '" & Replace(txtNazwaHarmonogramu.Text, "'", "''") & "' AND [Sz_PierwszyDzienSzablonu] like '" & Replace(Harmonogram_WybranyMiesiac, "'", "''") & "%' ORDER BY Sz_PierwszyDzienSzablonu"
         Dim polaczenie As New Connection
         polaczenie.Open(string_bazy)
         RS1 = New Recordset

@@ -83,11 +83,11 @@ Partial Public Class Zdarzenia
             ReceiveThread.Start()
 
             Odczyt = System.Text.Encoding.Default.GetBytes(Wysylana_Ramka) ' wyslanie
-            Client.Send(Odczyt, Odczyt.Length, wysylka)
             Przyszlo_LAN = ""
+            Client.Send(Odczyt, Odczyt.Length, wysylka)
             CzasStart = CInt(DateAndTime.Timer)
             ' Each attempt waits about two seconds by Timer, in seconds.
-            Do While CzasStart + 2 > DateAndTime.Timer
+            Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
                 ' Keeps the form responsive while Przyszlo_LAN is polled.
                 Application.DoEvents()
 

@@ -92,16 +92,15 @@ wyslij:
         ' one byte only when that page is single-byte.
         send_buffer_byte = Encoding.Default.GetBytes(SEND_STR)
 
-        Zmienne_publiczne.Client.Send(send_buffer_byte, send_buffer_byte.Length, RemoteIpEndPointX)
-
         ' Cleared right before sending so data left from an earlier try is not examined.
         Przyszlo_LAN = ""
+        Zmienne_publiczne.Client.Send(send_buffer_byte, send_buffer_byte.Length, RemoteIpEndPointX)
 
         ' Timer is seconds since midnight as a Double, and storing it in an Integer rounds it. The
         ' wait therefore lasts about 1.5 to 2.5 seconds: a start of 100.6 becomes 101, and the
         ' loop ends at 103.
         CzasStart = DateAndTime.Timer
-        While CzasStart + 2 > DateAndTime.Timer
+        While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
             ' Keeps the form responsive while polling, so the bar can repaint during the wait.
             System.Windows.Forms.Application.DoEvents()
             ' Only a reply of at least 25 characters is parsed. Shorter data keeps the loop
