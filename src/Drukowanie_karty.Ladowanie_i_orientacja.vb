@@ -84,7 +84,7 @@ Partial Public Class Drukowanie_karty
             If My.Computer.FileSystem.FileExists(FolderPlikow & "\Foto\" & NazwaZdjecia) Then
                 Dim staraFoto As Drawing.Image = Karta_foto.Image
                 Karta_foto.Image = CType(System.Drawing.Image.FromFile(FolderPlikow & "\Foto\" & NazwaZdjecia), Bitmap)
-                If staraFoto IsNot Nothing AndAlso staraFoto IsNot Karta_foto.Image Then staraFoto.Dispose()
+                If staraFoto IsNot Nothing Then staraFoto.Dispose()
             End If
         Else
             Karta_foto.Visible = False
