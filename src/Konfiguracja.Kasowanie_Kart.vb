@@ -130,7 +130,7 @@ NowaPetla:
         CzasStart = DateAndTime.Timer
 
         ' Timer counts seconds, so each attempt waits about 2 seconds for a reply.
-        While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+        While Sekundy_od(CzasStart) < 2
 
             ' Lets the form and the progress bar repaint while this method polls.
             Application.DoEvents()

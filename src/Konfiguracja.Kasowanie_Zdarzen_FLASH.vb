@@ -148,7 +148,7 @@ Namespace RCP
                 ' Timer counts seconds since midnight. Storing it in an Integer rounds it to a
                 ' whole second, so each wait lasts roughly 1.5 to 2.5 seconds.
                 CzasStart = DateAndTime.Timer
-                Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+                Do While Sekundy_od(CzasStart) < 2
                     ' Keeps the form painting while the loop polls Przyszlo_LAN.
                     Application.DoEvents()
                     ' At least 25 characters must have arrived before any byte is read.

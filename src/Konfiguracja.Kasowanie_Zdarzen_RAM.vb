@@ -101,7 +101,7 @@ PONOWNIE:
         ' Timer is seconds since midnight as a Single. Storing it in an Integer rounds it, so
         ' Timer = 100.4 gives CzasStart = 100 and a wait of about 1.6 s.
         CzasStart = Microsoft.VisualBasic.DateAndTime.Timer
-        While ((Microsoft.VisualBasic.DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+        While Sekundy_od(CzasStart) < 2
             ' Keeps the form responding and repainting while it waits.
             System.Windows.Forms.Application.DoEvents()
             ' Parsing starts only once at least 25 characters have arrived.

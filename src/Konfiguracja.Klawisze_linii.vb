@@ -346,7 +346,7 @@ Partial Public Class Konfiguracja
 
         ' Waits at most 2 seconds, since Timer counts seconds. DoEvents keeps the form responsive
         ' while polling.
-        Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+        Do While Sekundy_od(CzasStart) < 2
             Application.DoEvents()
 
             ' More than 24 characters means a full 25-byte reply has arrived.

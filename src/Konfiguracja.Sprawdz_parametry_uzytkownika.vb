@@ -81,7 +81,7 @@ Partial Public Class Konfiguracja
             ' CzasStart is an Integer, so Timer's fraction is rounded. At 100.6 s the wait lasts
             ' until 103 (about 2.4 s); at 100.4 s it lasts until 102 (about 1.6 s).
             CzasStart = DateAndTime.Timer
-            Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+            Do While Sekundy_od(CzasStart) < 2
                 ' Lets the form repaint and handle input while this loop spins.
                 Application.DoEvents()
                 ' At least 25 characters must be present; anything after the 25th is ignored.

@@ -97,7 +97,7 @@ Partial Public Class Konfiguracja
             ' Timer counts seconds since midnight, and CInt rounds it. At 10.4 the wait runs until
             ' 12 (1.6 s); at 10.6 it runs until 13 (2.4 s).
             CzasStart = CInt(DateAndTime.Timer)
-            While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3 'przez przynajmniej 2 sekundy ma mielic i ladowac w bufor
+            While Sekundy_od(CzasStart) < 2 'przez przynajmniej 2 sekundy ma mielic i ladowac w bufor
 
                 ' DoEvents keeps the form painting and responding during the busy wait.
                 Application.DoEvents()

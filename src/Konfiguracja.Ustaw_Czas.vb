@@ -103,7 +103,7 @@ Partial Public Class Konfiguracja
                 ' Timer is seconds since midnight and is rounded into an Integer, so the wait
                 ' lasts roughly two seconds.
                 CzasStart = DateAndTime.Timer
-                While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+                While Sekundy_od(CzasStart) < 2
                     Application.DoEvents()
                     ' At least 25 characters are needed. Only the first 25 are read, and replies
                     ' not starting with EB are ignored until the window ends.

@@ -149,7 +149,7 @@ Partial Public Class Konfiguracja
         ' between about 1.5 and 2.5 seconds.
         CzasStart = CInt(Microsoft.VisualBasic.DateAndTime.Timer)
 
-        Do While ((Microsoft.VisualBasic.DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+        Do While Sekundy_od(CzasStart) < 2
             ' DoEvents keeps the form responsive while polling for the reply.
             Application.DoEvents()
 

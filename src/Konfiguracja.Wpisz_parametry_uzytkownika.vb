@@ -71,7 +71,7 @@ PonownyOdczyt:
         ' Timer counts seconds as a Double but CzasStart is an Integer, so the start time is
         ' rounded. The wait is therefore between about 1.5 and 2.5 seconds: with Timer at 100.4
         ' the loop stops at 102, after 1.6 s.
-        Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+        Do While Sekundy_od(CzasStart) < 2
             ' Keeps the window painting and responding during the wait. The Sleep below does not.
             Application.DoEvents()
             ' A full reply is 25 characters, and shorter data keeps the loop waiting.

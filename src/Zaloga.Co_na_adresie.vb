@@ -124,7 +124,7 @@ t.Start()
 sendByte = System.Text.Encoding.Default.GetBytes(Cos)
 Client.Send(sendByte, sendByte.Length, adres)
 CzasStart = DateAndTime.Timer
-Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+Do While Sekundy_od(CzasStart) < 2
     Application.DoEvents()
     ' More than 24 characters means the whole 25-byte frame has arrived.
     If Len(Przyszlo_LAN) > 24 Then

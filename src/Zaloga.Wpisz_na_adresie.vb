@@ -221,7 +221,7 @@ Powtarzaj:
 
         ' Waits while the whole-second start value plus 2 is above Timer; the Integer assignment
         ' rounds Timer, so a wait lasts roughly 1.5 to 2.5 seconds.
-        Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3 'odczekanie na sekundy zadane powyżej
+        Do While Sekundy_od(CzasStart) < 2 'odczekanie na sekundy zadane powyżej
             Application.DoEvents()
 
             ' A reply is taken only once it has at least 25 characters and starts with EB, like

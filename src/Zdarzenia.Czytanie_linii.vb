@@ -79,7 +79,7 @@ Partial Public Class Zdarzenia
             Client.Send(Wysylane, Wysylane.Length, RemoteEndPoint)
             CzasStart = DateAndTime.Timer
             '****************************************
-            While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+            While Sekundy_od(CzasStart) < 2
                 Application.DoEvents()
                 ' A full answer is at least 25 characters and starts with byte EC. The request
                 ' starts with EB.

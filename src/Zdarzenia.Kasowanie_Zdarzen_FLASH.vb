@@ -87,7 +87,7 @@ Partial Public Class Zdarzenia
             Client.Send(Odczyt, Odczyt.Length, wysylka)
             CzasStart = CInt(DateAndTime.Timer)
             ' Each attempt waits about two seconds by Timer, in seconds.
-            Do While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+            Do While Sekundy_od(CzasStart) < 2
                 ' Keeps the form responsive while Przyszlo_LAN is polled.
                 Application.DoEvents()
 

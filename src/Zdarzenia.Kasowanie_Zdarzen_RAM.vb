@@ -131,7 +131,7 @@ poczatek_probowania:
 poczekanie11:
         ' This loop polls for up to two seconds. DoEvents keeps the form responsive while it
         ' waits.
-        If ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3 Then
+        If Sekundy_od(CzasStart) < 2 Then
             Application.DoEvents()
             ' All 25 bytes must be present before any of them are read.
             If Len(Przyszlo_LAN) > 24 Then

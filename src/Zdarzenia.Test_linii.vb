@@ -100,7 +100,7 @@ wyslij:
         ' wait therefore lasts about 1.5 to 2.5 seconds: a start of 100.6 becomes 101, and the
         ' loop ends at 103.
         CzasStart = DateAndTime.Timer
-        While ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) < 3
+        While Sekundy_od(CzasStart) < 2
             ' Keeps the form responsive while polling, so the bar can repaint during the wait.
             System.Windows.Forms.Application.DoEvents()
             ' Only a reply of at least 25 characters is parsed. Shorter data keeps the loop

@@ -82,7 +82,7 @@ Partial Public Class Zdarzenia
             ' 100.4 it ends 1.6 s later.
             CzasStart = DateAndTime.Timer
 
-            Do Until ((DateAndTime.Timer - CzasStart + 86401) Mod 86400) >= 3
+            Do Until Sekundy_od(CzasStart) >= 2
                 System.Windows.Forms.Application.DoEvents()
 
                 ' A reply counts only once it holds at least 25 characters and starts with byte

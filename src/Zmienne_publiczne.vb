@@ -35,6 +35,11 @@ Module Zmienne_publiczne
     Public Sub Sleep(ByVal dwMilliseconds As Integer)
         System.Threading.Thread.Sleep(dwMilliseconds)
     End Sub
+    ' Seconds since Start, a Timer value rounded to an Integer, also when midnight lies between;
+    ' the rounding can make it as low as -0.5.
+    Public Function Sekundy_od(ByVal Start As Integer) As Double
+        Return (DateAndTime.Timer - Start + 86401) Mod 86400 - 1
+    End Function
     Public Pokazuj_obliczenia_do_testowania = "nie"
 
     Public Druk_karty_Nazwisko
