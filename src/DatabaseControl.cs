@@ -1377,7 +1377,9 @@ namespace RCP {
 				address integer,
 				date_of_last_event datetime,
 				is_first_time boolean
-			);", connection);
+			);
+
+			INSERT INTO last_address (address, date_of_last_event, is_first_time) SELECT 0,'2000-01-01 00:00:00','true' WHERE NOT EXISTS (SELECT * FROM last_address);", connection);
 				if (command.ExecuteNonQuery() > 0) {
 					repaired = true;
 				}

@@ -23,7 +23,7 @@ namespace RCP
                 smtp.Port = 587;
                 smtp.EnableSsl = true;
                 smtp.UseDefaultCredentials = false;
-                smtp.Credentials = new System.Net.NetworkCredential("supportrcp@mail.example", "<SMTP_PASSWORD>");
+                smtp.Credentials = new System.Net.NetworkCredential(Properties.Settings.Default.smtplogin, Properties.Settings.Default.smtppassword);
                 smtp.Send(message);
                 return true;
             }
@@ -57,7 +57,7 @@ namespace RCP
                 smtp.Port = 587;
                 smtp.EnableSsl = true;
                 smtp.UseDefaultCredentials = false;
-                smtp.Credentials = new System.Net.NetworkCredential("supportrcp@mail.example", "<SMTP_PASSWORD>");
+                smtp.Credentials = new System.Net.NetworkCredential(Properties.Settings.Default.smtplogin, Properties.Settings.Default.smtppassword);
                 smtp.Send(message);
                 return true;
             }
@@ -95,7 +95,7 @@ namespace RCP
                 smtp.Port = 587;
                 smtp.EnableSsl = true;
                 smtp.UseDefaultCredentials = false;
-                smtp.Credentials = new System.Net.NetworkCredential("supportrcp@mail.example", "<SMTP_PASSWORD>");
+                smtp.Credentials = new System.Net.NetworkCredential(Properties.Settings.Default.smtplogin, Properties.Settings.Default.smtppassword);
                 smtp.Send(message);
                 attachment.Dispose();
                 return true;
@@ -131,7 +131,7 @@ namespace RCP
                 smtp.Port = 587;
                 smtp.EnableSsl = true;
                 smtp.UseDefaultCredentials = false;
-                smtp.Credentials = new System.Net.NetworkCredential("supportrcp@mail.example", "<SMTP_PASSWORD>");
+                smtp.Credentials = new System.Net.NetworkCredential(Properties.Settings.Default.smtplogin, Properties.Settings.Default.smtppassword);
                 smtp.Send(message);
                 return true;
             }

@@ -145,6 +145,10 @@ Partial Public Class Konfiguracja
         rs = New ADODB.Recordset()
         rs.ActiveConnection = conn
         rs.Open(vSQL, conn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        If rs.State <> 1 Then
+            conn.Close()
+            Exit Sub
+        End If
         ' Each row overwrites ch_Linia_zablokowana, so the box shows only the last gate's state.
         ' Any gate not marked "B" also unchecks zdarzenia_RCP_TRX.
         Do Until rs.EOF

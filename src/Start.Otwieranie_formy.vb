@@ -1266,11 +1266,12 @@ Partial Public Class Start
                         Data_pierwszego_dnia_powinna_byc = Kiedy_rozpocznie.Year & "-" & Mid(Kiedy_rozpocznie.Month + 100, 2, 2) & "-" & Mid(Kiedy_rozpocznie.Day + 100, 2, 2)
                         ' Dates compare correctly as yyyy-MM-dd text. When the template starts
                         ' after 1 January, days are counted from its first day up to today, and
-                        ' filling starts today. Otherwise days are counted up to 1 January and
-                        ' filling starts there. Example: first day 2023-12-29 in year 2024 takes 3
-                        ' steps to reach 2024-01-01, so a = 3 Mod period.
+                        ' filling starts today, or on the first day when that is later. Otherwise
+                        ' days are counted up to 1 January and filling starts there. Example: first
+                        ' day 2023-12-29 in year 2024 takes 3 steps to reach 2024-01-01, so
+                        ' a = 3 Mod period.
                         If Data_pierwszego_dnia_powinna_byc > Mid(Dzisiaj, 1, 4) + "-01-01" Then
-                            Do Until Data_pierwszego_dnia_powinna_byc = Mid(Dzisiaj, 1, 10)
+                            Do Until Data_pierwszego_dnia_powinna_byc >= Mid(Dzisiaj, 1, 10)
                                 Kiedy_rozpocznie = Kiedy_rozpocznie.AddDays(1)
                                 Data_pierwszego_dnia_powinna_byc = Kiedy_rozpocznie.Year & "-" & Mid(Kiedy_rozpocznie.Month + 100, 2, 2) & "-" & Mid(Kiedy_rozpocznie.Day + 100, 2, 2)
                                 a = a + 1
@@ -1278,7 +1279,7 @@ Partial Public Class Start
                             ' The remainder is the position within the template on the start date.
                             ' Example: 10 days with a 7-row period gives row 3.
                             a = a Mod Powinien_byc_tu_ktory
-                            Kiedy_jest_dzisiaj = Dzisiaj
+                            Kiedy_jest_dzisiaj = Data_pierwszego_dnia_powinna_byc
                         Else
                             Do Until Data_pierwszego_dnia_powinna_byc = (Mid(Dzisiaj, 1, 4) + "-01-01")
                                 Kiedy_rozpocznie = Kiedy_rozpocznie.AddDays(1)

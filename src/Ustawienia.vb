@@ -557,7 +557,7 @@ Public Class Ustawienia
                     Dim szablony_SQL As String = "SELECT * FROM szablony WHERE [Sz_Nazwa] = '" & Replace(szablon_nazwa, "'", "''") & "' ORDER BY Lp"
                     Dim szablony As New ADODB.Recordset
                     szablony.ActiveConnection = SerwerBaz
-                    szablony.Open(szablony_SQL, SerwerBaz, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockOptimistic)
+                    szablony.Open(szablony_SQL, SerwerBaz, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
                     ' The "A" prefix turns a null or empty first-day value into just "A", so the
                     ' length test below catches it. The value comes from the first template row in
                     ' Lp order.
@@ -573,9 +573,9 @@ Public Class Ustawienia
                     ' Dates in zero-padded yyyy-MM-dd compare correctly as strings. This tests
                     ' whether the template starts after 1 January of the current year.
                     If pozycja_string > Mid(Dzisiaj, 1, 4) & "-01-01" Then
-                        ' Counts day by day from the template's first day up to today. It only
-                        ' ends when that first day is not later than today.
-                        Do While pozycja_string <> Dzisiaj
+                        ' Counts day by day from the template's first day up to today. A first
+                        ' day later than today is itself the start, at the template's first row.
+                        Do While pozycja_string < Dzisiaj
                             szablony_sz_dat = szablony_sz_dat.AddDays(1)
                             pozycja_string = szablony_sz_dat.Year & "-" &
                                                             Mid(szablony_sz_dat.Month + 100, 2, 2) & "-" &
@@ -583,7 +583,7 @@ Public Class Ustawienia
                             pozycja += 1
                         Loop
                         pozycja = pozycja Mod szablony_ilosc_wpisow
-                        DataStartu = Dzisiaj
+                        DataStartu = pozycja_string
                     Else
                         ' Counts days from the template's first day to 1 January of the current
                         ' year. For example, a first day of 2023-12-29 gives 3, and 3 Mod 7 = 3

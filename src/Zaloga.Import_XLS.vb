@@ -5,7 +5,7 @@ Partial Public Class Zaloga
     Private Sub Klawisz_Import_XLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Import.Click
 
         ' Any failing statement is skipped and the next one runs, so a bad row or a failed Update
-        ' neither stops the loop nor shows an error.
+        ' does not stop the loop; the error is reported at the end instead of success.
         On Error Resume Next
 
         If My.Computer.FileSystem.FileExists(FolderPlikow & "\Pracownicy.xls") Then
@@ -358,8 +358,10 @@ Partial Public Class Zaloga
         cnn.Close()
 
         ' The End after this message stops the whole application, which is why the user is asked
-        ' to restart.
-        MsgBox("dane zostały zaimportowane - proszę ponownie uruchomić program", vbInformation, "Zalvanix")
+        ' to restart. Any error skipped above is reported instead of success.
+        Dim Komunikat As String = "dane zostały zaimportowane", Styl As MsgBoxStyle = vbInformation
+        If Err.Number <> 0 Then Komunikat = "Błąd importu danych" : Styl = vbCritical
+        MsgBox(Komunikat & " - proszę ponownie uruchomić program", Styl, "Zalvanix")
         End
 
     End Sub

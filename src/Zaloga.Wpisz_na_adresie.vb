@@ -46,6 +46,11 @@ Partial Public Class Zaloga
             Poz = New ADODB.Recordset
             Poz.ActiveConnection = Egzemplarz_polaczenia_z_baza
             Poz.Open(zapytanie_SQL, Egzemplarz_polaczenia_z_baza, 3, 3)
+            If Poz.State <> 1 Then
+                MsgBox("Nie można odczytać bazy danych", vbCritical, "Zalvanix")
+                Egzemplarz_polaczenia_z_baza.Close()
+                Exit Sub
+            End If
 
             Do Until Poz.EOF
 

@@ -523,6 +523,10 @@ PO_WSZYSTKIM:
         rs = New ADODB.Recordset
         rs.ActiveConnection = dbnaz
         rs.Open(SQL, dbnaz, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        If rs.State <> 1 Then
+            dbnaz.Close()
+            Exit Sub
+        End If
 
 
         ' PoleC counts grid rows in Lp order, starting from the first row.
@@ -581,11 +585,11 @@ PO_WSZYSTKIM:
 
 
             If "A" & rs.Fields("Status").Value = "AB" Then
-                Parametr.Rows(Ktora).Cells("Status").Value = "B"
-                Parametr.Rows(Ktora).Cells("Data").Value = ""
-                Parametr.Rows(Ktora).Cells("Godzina").Value = ""
-                Parametr.Rows(Ktora).Cells("Zdarzen").Value = ""
-                Parametr.Rows(Ktora).Cells("Zajeta").Value = ""
+                Parametr.Rows(PoleC).Cells("Status").Value = "B"
+                Parametr.Rows(PoleC).Cells("Data").Value = ""
+                Parametr.Rows(PoleC).Cells("Godzina").Value = ""
+                Parametr.Rows(PoleC).Cells("Zdarzen").Value = ""
+                Parametr.Rows(PoleC).Cells("Zajeta").Value = ""
                 GoTo PO_WSZYSTKIM
             End If
 
@@ -605,14 +609,14 @@ PO_WSZYSTKIM:
                     Odcz1 = 0
                     Odcz1 = (Od21 * 256 * 256 + Od22 * 256 + Od23) / 16
 
-                    Parametr.Rows(Ktora).Cells("Zdarzen").Value = Odcz2 + Odcz1
+                    Parametr.Rows(PoleC).Cells("Zdarzen").Value = Odcz2 + Odcz1
 
                     If Od3A = "00" Then
-                        Parametr.Rows(Ktora).Cells("Zdarzen").Value = CStr(Odcz2)
-                        Parametr.Rows(Ktora).Cells("Zajeta").Value = CStr(Odcz2 * 100 \ 8192) & " %"
+                        Parametr.Rows(PoleC).Cells("Zdarzen").Value = CStr(Odcz2)
+                        Parametr.Rows(PoleC).Cells("Zajeta").Value = CStr(Odcz2 * 100 \ 8192) & " %"
                     Else
-                        Parametr.Rows(Ktora).Cells("Zdarzen").Value = CStr(Odcz2 + Odcz1)
-                        Parametr.Rows(Ktora).Cells("Zajeta").Value = CStr((Odcz2 + Odcz1) * 100 \ 500000) & " %"
+                        Parametr.Rows(PoleC).Cells("Zdarzen").Value = CStr(Odcz2 + Odcz1)
+                        Parametr.Rows(PoleC).Cells("Zajeta").Value = CStr((Odcz2 + Odcz1) * 100 \ 500000) & " %"
 
                     End If
                 Else

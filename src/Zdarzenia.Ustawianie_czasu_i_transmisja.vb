@@ -105,6 +105,10 @@ Koniec_Ustaw:
         Dim RsGATES As New ADODB.Recordset
         RsGATES.ActiveConnection = MyConn
         RsGATES.Open(SQL_Q_GATES, MyConn, 3, 3)
+        If RsGATES.State <> 1 Then
+            MyConn.Close()
+            Exit Sub
+        End If
         Liczba = 0
         Do While RsGATES.EOF <> True
             ' The current row is painted yellow and refreshed so progress shows during each gate
@@ -170,6 +174,10 @@ Koniec_Ustaw:
         Dim RsGATES As New ADODB.Recordset
         RsGATES.ActiveConnection = MyConn
         RsGATES.Open(SQL_Q_GATES, MyConn, 3, 3)
+        If RsGATES.State <> 1 Then
+            MyConn.Close()
+            Exit Sub
+        End If
         Do While RsGATES.EOF <> True
             ' Only gates with status B get a third value here. The other rows start with it empty.
             If ("A" & RsGATES.Fields("Status").Value = "AB") Then Parametr.Rows.Add(RsGATES.Fields("Num").Value, RsGATES.Fields("Nazwa").Value, RsGATES.Fields("Status").Value) Else Parametr.Rows.Add(RsGATES.Fields("Num").Value, RsGATES.Fields("Nazwa").Value)

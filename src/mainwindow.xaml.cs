@@ -733,8 +733,9 @@ namespace RCP
 
                                 int index = MainWindowViewModel.workerslist.FindIndex(item => item.IDdatabase == addworker.worker.IDdatabase);
                                 MainWindowViewModel.workerslist[index] = addworker.worker;
+                                Worker editedworker = RFIDfound.worker;
                                 foreach(Token token in MainWindowViewModel.tokenslist)
-                                    if(token.worker == RFIDfound.worker)
+                                    if(token.worker == editedworker)
                                         token.worker = addworker.worker;
                                            
                                 refreshWorkerslist();

@@ -36,6 +36,12 @@ Partial Public Class Start
             recordset.ActiveConnection = connection
 
             recordset.Open(zapytanie, connection, (CursorTypeEnum.adOpenStatic), (LockTypeEnum.adLockOptimistic))
+            ' Without an open recordset the conditions below fail, and a failing condition would
+            ' resume into its Then branch, so nobody is logged in.
+            If recordset.State <> 1 Then
+                connection.Close()
+                Exit Sub
+            End If
 
             If (recordset.RecordCount = 1) Then
                 If "A" & recordset.Fields("PinKod").Value = "A" & (SzyfrowaniePin((CStr(1000 + CInt((recordset.Fields("Lp").Value)))))) Then
@@ -111,6 +117,7 @@ Partial Public Class Start
         Dim rekordy As Recordset
         Dim baza_danych As New ADODB.Connection
         baza_danych.Open(string_bazy)
+        If baza_danych.State <> 1 Then GoTo Wyjscie
 
         If SposobLogowania = "tylkoPIN" Then
             zapytanie = "SELECT * FROM zaloga ORDER BY Lp"

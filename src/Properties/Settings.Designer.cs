@@ -199,5 +199,21 @@ namespace RCP.Properties {
                 this["tutorial4"] = value;
             }
         }
+        
+        [global::System.Configuration.ApplicationScopedSettingAttribute()]
+        [global::System.Configuration.DefaultSettingValueAttribute("supportrcp@mail.example")]
+        public string smtplogin {
+            get {
+                return ((string)(this["smtplogin"]));
+            }
+        }
+        
+        [global::System.Configuration.ApplicationScopedSettingAttribute()]
+        [global::System.Configuration.DefaultSettingValueAttribute("<SMTP_PASSWORD>")]
+        public string smtppassword {
+            get {
+                return ((string)(this["smtppassword"]));
+            }
+        }
     }
 }

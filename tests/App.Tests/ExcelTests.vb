@@ -74,6 +74,26 @@ Public Class ExcelTests
     End Sub
 
     <Fact>
+    Public Sub ImportArkuszaBezKolumnZglaszaBlad()
+        Przygotuj()
+        Dim b As New HSSFWorkbook, s = b.CreateSheet("Arkusz1")
+        For r = 0 To 1
+            Dim w = s.CreateRow(r)
+            For k = 0 To 3
+                w.CreateCell(k).SetCellValue({"KodExportu|KodPracownika|Nazwisko|Imie", "K1|S1|Kowalski|Jan"}(r).Split("|"c)(k))
+            Next
+        Next
+        Using f = IO.File.Create(FolderPlikow & "\Pracownicy.xls")
+            b.Write(f)
+        End Using
+        Dim z = ZalogaTests.Otworz()
+        Odpowiedz = DialogResult.Yes
+        DoKomunikatu("Błąd importu danych", AddressOf z.Klawisz_Import.PerformClick)
+        z.Close()
+        Assert.Contains("Błąd importu danych - proszę ponownie uruchomić program", Komunikaty)
+    End Sub
+
+    <Fact>
     Public Sub ImportOdmawiaGdyZalogaMaWiersze()
         Przygotuj()
         Wpisz("zaloga", "Nazwisko", "Kowalski", "Imie", "Jan", "DataZwol", "2024-01-31")

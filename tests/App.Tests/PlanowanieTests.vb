@@ -136,7 +136,8 @@ Public Class PlanowanieTests
 
     <Fact>
     Public Sub SprawdzanieBazyOdtwarzaKartotekeZSzablonem()
-        Baza("Biuro8")
+        Baza("Biuro8", "Jutro")
+        Dim Jutro = Date.Today.AddDays(1)
         For d = 1 To 7
             Wiersze("szablony", Sub(rs)
                                     rs.AddNew()
@@ -145,17 +146,21 @@ Public Class PlanowanieTests
                                     rs.Fields("Sz_Nomin").Value = If(d > 1 And d < 7, "8:00", "")
                                     rs.Fields("Sz_PierwszyDzienSzablonu").Value = Format(Date.Today.AddDays(-Date.Today.DayOfWeek), "yyyy-MM-dd")
                                 End Sub, False)
+            Wpisz("szablony", "Sz_Nazwa", "Jutro", "Sz_Nomin", d & ":00", "Sz_PierwszyDzienSzablonu", Format(Jutro, "yyyy-MM-dd"))
         Next
         Wiersze("Fil2010", Sub(rs) rs.Delete())
         Dim u As New Ustawienia
         u.Show()
         u.Klawisz_Sprawdzanie_bazy.PerformClick()
         Dim Dni = 0
-        Wiersze("SELECT * FROM Fil2010 WHERE [Data] >= ? AND [Data] NOT LIKE '%xx' ORDER BY Lp",
+        Wiersze("SELECT * FROM Fil2010 WHERE [Autonumer] = '1' AND [Data] >= ? AND [Data] NOT LIKE '%xx' ORDER BY Lp",
                 Sub(rs)
                     Assert.Equal(If(InStr("pn wt sr cz pt", rs.Fields("Dz_tyg").Value) > 0, "8:00", ""), rs.Fields("Sz_Nomin").Value & "")
                     Dni += 1
                 End Sub, Wartosci:={Format(Date.Today, "yyyy-MM-dd")})
+        ' A template that starts tomorrow fills from tomorrow on, from its first row.
+        Wiersze("SELECT * FROM Fil2010 WHERE [Autonumer] = '2' AND [Data] NOT LIKE '%xx'",
+                Sub(rs) Assert.Equal(If(CDate(rs.Fields("Data").Value) < Jutro, "", (CDate(rs.Fields("Data").Value) - Jutro).Days Mod 7 + 1 & ":00"), rs.Fields("Sz_Nomin").Value & ""))
         Assert.Equal(CInt((New Date(Now.Year, 12, 31) - Date.Today).TotalDays) + 1, Dni)
         Assert.Contains("tworzenie kartoteki", IO.File.ReadAllText(FolderPlikow & "\Logi_sprawdzenie_baz.txt"))
         u.Close()

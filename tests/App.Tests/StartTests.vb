@@ -49,7 +49,14 @@ Public Class StartTests
         f.TextPin.Text = "1111"
         f.Klawisz_Czytaj_Pin.PerformClick()
         Assert.True(f.RamkaPIN.Visible)
+        ' With the database out of reach nobody is logged in.
+        Dim Baza = string_bazy
+        string_bazy = "Provider=SQLOLEDB;Data Source=INNY-SERWER;Initial Catalog=zalvanix"
         f.TextPin.Text = "4321"
+        f.Klawisz_Czytaj_Pin.PerformClick()
+        string_bazy = Baza
+        Assert.True(f.RamkaPIN.Visible)
+        Assert.False(f.RamkaNowyPin.Visible)
         f.Klawisz_Czytaj_Pin.PerformClick()
         Assert.False(f.RamkaPIN.Visible)
         Assert.Equal("zalogowany: Nowak Jan", f.NapisZalogowany.Text)
@@ -64,8 +71,12 @@ Public Class StartTests
         NowaBaza()
         Uruchom().Close()
         Wpisz("zaloga", "Nazwisko", "Nowak", "Dzial", "Biuro", "RCP", "tak", "Szablon", "Tydzien")
+        ' A template that starts tomorrow fills from tomorrow on, from its first row.
+        Wpisz("zaloga", "Nazwisko", "Kowalski", "Dzial", "Biuro", "RCP", "tak", "Szablon", "Jutro")
+        Dim Jutro = Date.Today.AddDays(1)
         For d = 1 To 7
             Wpisz("szablony", "Sz_Nazwa", "Tydzien", "Sz_Ktory", CStr(d), "Sz_Nomin", d & ":00", "Sz_PierwszyDzienSzablonu", "2020-01-01")
+            Wpisz("szablony", "Sz_Nazwa", "Jutro", "Sz_Ktory", CStr(d), "Sz_Nomin", d & ":00", "Sz_PierwszyDzienSzablonu", Format(Jutro, "yyyy-MM-dd"))
         Next
         Uruchom().Close()
         Dim con As New ConnectionClass
@@ -75,7 +86,8 @@ Public Class StartTests
         Do Until rs.EOF
             Dim Data As String = rs.Fields("Data").Value
             If Not Data.EndsWith("xx") Then
-                Assert.Equal(Data & " " & ((CDate(Data) - #1/1/2020#).Days Mod 7 + 1) & ":00", Data & " " & rs.Fields("Sz_Nomin").Value)
+                Dim Od = If(rs.Fields("Autonumer").Value = "1", #1/1/2020#, Jutro)
+                Assert.Equal(Data & " " & If(CDate(Data) < Od, "", (CDate(Data) - Od).Days Mod 7 + 1 & ":00"), Data & " " & rs.Fields("Sz_Nomin").Value)
                 Dni += 1
             End If
             rs.MoveNext()

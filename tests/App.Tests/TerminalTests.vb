@@ -114,6 +114,20 @@ Public Class TerminalTests
     End Sub
 
     <Fact>
+    Public Sub SprawdzWszystkiePiszeWWierszuBramy()
+        ' Gate 1 stands in row 0: Sprawdź wszystkie gives its events in that row.
+        Dim t = Terminal("E1")
+        Try
+            NowaBaza()
+            Uruchom().Close()
+            Wpisz("gate", "Num", "1", "Nazwa", "Brama", "Typ", "E1", "Adres", "127.0.0.2", "Port", "1007")
+            Assert.Equal("0", Sprawdz("Zdarzen"))
+        Finally
+            t.Kill()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UstawiaWybranyCzasIZegarKomputera()
         ZTerminalem("E3", "", Sub(k)
             k.Taka_data.Value = New Date(2021, 5, 3)
