@@ -357,6 +357,8 @@ namespace RCP {
 					// type_byte values 0 to 4 are card actions. Anything higher goes through the
 					// actiontypes switch below.
 					if (Convert.ToInt32(reader[0]) < 5) {
+						// A card action whose token row was deleted has no rfid and no card to show it under.
+						if (reader.IsDBNull(1)) continue;
 						// The token is stored as an integer, and BitConverter gives 8 bytes,
 						// lowest first. Resizing to 5 keeps the low 5 bytes, which is the card ID
 						// layout the Token constructor takes. For example, 0x0102030405 becomes
@@ -414,6 +416,7 @@ namespace RCP {
 					var id = Convert.ToInt32(reader[4]);
 					Abstractevent newevent;
 					if (Convert.ToInt32(reader[0]) < 5) {
+						if (reader.IsDBNull(1)) continue;
 						// This rebuilds the 5-byte card ID the same way importActions does: 8
 						// little-endian bytes from the stored integer, cut to the low 5.
 						byte[] ULRFIDbytearray = BitConverter.GetBytes(Convert.ToUInt64(reader[1]));

@@ -227,8 +227,8 @@ Partial Public Class Konfiguracja
 
     Private Sub Klawisz_SQL_udostepnij_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_SQL_udostepnij.Click
         ' Any failing step is skipped, such as CREATE LOGIN for an existing login. A rerun for the
-        ' same account still reaches the user and the grants, and the final message appears either
-        ' way.
+        ' same account still reaches the user and the grants, and the final message tells whether
+        ' the grants were given.
         On Error Resume Next
         ' Runs only when FolderPlikow starts with "C", which this form treats as being on the
         ' server.
@@ -282,6 +282,7 @@ Partial Public Class Konfiguracja
 
             Dim SQL3 As New ADODB.Connection
             SQL3 = New ADODB.Connection
+            Err.Clear()
             SQL3.Open("Provider=SQLOLEDB;Data Source=" & Lokalizacja_bazy & ";Integrated Security=SSPI;Initial Catalog=zalvanix")
             ' Rights are granted table by table, so a table not listed here gets no rights for
             ' this account from this form.
@@ -296,7 +297,11 @@ Partial Public Class Konfiguracja
             SQL3.Execute("GRANT ALL ON [zalvanix].[dbo].[zaloga] TO [" & Nazwa_konta & "]")
             SQL3.Execute("GRANT ALL ON [zalvanix].[dbo].[Zmi2010] TO [" & Nazwa_konta & "]")
             SQL3.Close()
-            MsgBox("Polecenie wykonane", MsgBoxStyle.Information, "Zalvanix")
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description, MsgBoxStyle.Critical, "Zalvanix")
+            Else
+                MsgBox("Polecenie wykonane", MsgBoxStyle.Information, "Zalvanix")
+            End If
         Else
             MsgBox("Ta funkcja działa tylko na serwerze", MsgBoxStyle.Critical, "Zalvanix")
         End If

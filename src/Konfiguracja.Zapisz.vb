@@ -585,11 +585,11 @@ Partial Public Class Konfiguracja
                 End If
 
                 Rekord_urzadzenia.Fields("Typ").Value = "E4"
-                ' This type reads the Frame2430 caption for the row's Par1 to Par3 fields and
+                ' This type reads the Frame2440 caption for the row's Par1 to Par3 fields and
                 ' stores an empty Par4 field.
-                Rekord_urzadzenia.Fields("Par1").Value = VB.Mid(Frame2430.Text, 3, 2)
-                Rekord_urzadzenia.Fields("Par2").Value = VB.Mid(Frame2430.Text, 5, 2)
-                Rekord_urzadzenia.Fields("Par3").Value = VB.Mid(Frame2430.Text, 7, 2)
+                Rekord_urzadzenia.Fields("Par1").Value = VB.Mid(Frame2440.Text, 3, 2)
+                Rekord_urzadzenia.Fields("Par2").Value = VB.Mid(Frame2440.Text, 5, 2)
+                Rekord_urzadzenia.Fields("Par3").Value = VB.Mid(Frame2440.Text, 7, 2)
 
 
                 ' Only four lines, Ln0-Ln3, are saved for this type.

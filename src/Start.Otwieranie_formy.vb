@@ -1215,13 +1215,12 @@ Partial Public Class Start
             rs12.ActiveConnection = con
             rs12.Open(power12, con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
             Ilosc_pracownikow = rs12.RecordCount
-            rs12.Close()
 
-            ' The counter is used as the Lp value, so only employees with Lp from 1 up to the
-            ' number of RCP employees are reached.
+            ' Each pass takes the next RCP employee of rs12 by its Lp, so gaps in Lp and
+            ' employees outside RCP do not hide anyone.
             For ld = 1 To Ilosc_pracownikow
                 Dim power29 As String
-                power29 = "SELECT * FROM zaloga WHERE [Lp] LIKE '" & ld & "' AND [RCP] = 'tak'"
+                power29 = "SELECT * FROM zaloga WHERE [Lp] LIKE '" & rs12.Fields("Lp").Value & "' AND [RCP] = 'tak'"
                 Dim rszaloga2 As Recordset
                 rszaloga2 = New RecordsetClass
                 rszaloga2.ActiveConnection = con
@@ -1293,7 +1292,7 @@ Partial Public Class Start
                         '--------------------------------------------------------------------------------------------
                         '---- wpisywanie do tabeli Fil2010 - 1 pracownik
                         Dim power25 As String
-                        power25 = "SELECT * FROM Fil2010 WHERE [Autonumer] = '" & ld & "'" + "ORDER BY Lp"
+                        power25 = "SELECT * FROM Fil2010 WHERE [Autonumer] = '" & rs12.Fields("Lp").Value & "'" + "ORDER BY Lp"
                         rs22 = New RecordsetClass
                         rs22.ActiveConnection = con
                         rs22.Open(power25, con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
@@ -1394,7 +1393,9 @@ Pracuj:
                     End If
                     rs.Close()
                 End If
+                rs12.MoveNext()
             Next
+            rs12.Close()
         End If
 betka:
         '--- wpisywanie szablonów

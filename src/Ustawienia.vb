@@ -726,6 +726,12 @@ Public Class Ustawienia
         Dim Zaloga As New ADODB.Recordset
         Zaloga.ActiveConnection = SerwerBaz
         Zaloga.Open(ZmiennaSQL, SerwerBaz, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        If Zaloga.State <> 1 Then
+            MsgBox("Nie można odczytać bazy danych", MsgBoxStyle.Critical, "Zalvanix")
+            SerwerBaz.Close()
+            Ramka_Sprawdzanie_Baz.Visible = False
+            Exit Sub
+        End If
         Do While Zaloga.EOF = False
             RokDoPoliczenia = cboRok.Text
             ' Liczenie_roku_jednej_osobie reads the module's Autonumer and RokDoPoliczenia, set

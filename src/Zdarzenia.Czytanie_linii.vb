@@ -7,8 +7,8 @@ Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Reads records one by one until the end marker is seen, the address limit is reached, or
-    ''' retries run out. Only the last of these sets Blad_Odczytu_Danych to "tak".
+    ''' Reads records one by one until the end marker is seen, the address limit is reached,
+    ''' retries run out or a record can't be written. The last two set Blad_Odczytu_Danych to "tak".
     ''' </summary>
     Private Sub X_Czytanie_linii_RAM(Optional ByVal Rozkaz As String = "58")
         On Error Resume Next
@@ -167,13 +167,16 @@ Partial Public Class Zdarzenia
                 Me.Odczytanych.Text = (OdczytanychJuz) : Me.Odczytanych.Refresh()
                 Me.txtRekord.Text = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & Od24A & Od25A : Me.txtRekord.Refresh()
                 ' Each record is appended to the daily file and to tmp.txt. Each file is closed
-                ' after every line.
+                ' after every line. A record that could not be written ends the read as an error,
+                ' so the caller does not clear the events.
+                Err.Clear()
                 FileOpen(1, FolderPlikow & "\Rptxt\" & DataDzisiejsza & ".txt", OpenMode.Append)
                 PrintLine(1, Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & Od24A & Od25A)
                 FileClose(1)
                 FileOpen(2, FolderPlikow & "\tmp.txt", OpenMode.Append)
                 PrintLine(2, Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & Od24A & Od25A)
                 FileClose(2)
+                If Err.Number <> 0 Then Blad_Odczytu_Danych = "tak" : Exit Sub
                 ' For other reader types, the address is never changed and the same address is
                 ' sent each time.
                 If TypBR = "E1" Or TypBR = "E2" Or TypBR = "E3" Or TypBR = "E4" Then

@@ -67,6 +67,10 @@ RESTART:
         rs = New ADODB.Recordset
         rs.ActiveConnection = dbnaz
         rs.Open(SQL, dbnaz, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        If rs.State <> 1 Then
+            dbnaz.Close()
+            Exit Sub
+        End If
 
         If rs.RecordCount = 1 Then
             PortBR = rs.Fields("Port").Value
@@ -186,9 +190,9 @@ RESTART:
 
 Przeskocz_odczyt_flasha:
 
-            ' No RAM events skips everything after this point, including flash reading, analysis
+            ' No RAM and no flash events skips everything after this point, including analysis
             ' and clock setting.
-            If DoOdczytania.Text = "0" Then
+            If DoOdczytania.Text = "0" And (DoOdczytaniaFlash.Text = "" Or DoOdczytaniaFlash.Text = "0") Then
                 GoTo PO_WSZYSTKIM
             End If
 

@@ -218,8 +218,8 @@ Partial Public Class Zdarzenia
                 DoOdczytaniaFlash.Refresh()
             End If
 
-            ' A zero RAM count skips flash reading, analysis and clock setting.
-            If DoOdczytania.Text = "0" Then
+            ' Zero RAM and flash counts skip analysis and clock setting.
+            If DoOdczytania.Text = "0" And (DoOdczytaniaFlash.Text = "" Or DoOdczytaniaFlash.Text = "0") Then
                 GoTo Instrukcja_Goto
             End If
 

@@ -26,8 +26,8 @@ Partial Module Zmiana_dane_demo
         Dim nr_rek As Long
 
 
-        ' Employees are visited by Lp from 1 up to the row count of zaloga, so only Lp values in
-        ' that range are processed.
+        ' Employees are visited in Lp order, one pass for each row of zaloga, so gaps in Lp do
+        ' not hide anyone.
         nr_rek = 1
         cn_plany.Open(Zmienne_publiczne.string_bazy)
         sql_zal = "SELECT * FROM zaloga ORDER BY Lp"
@@ -36,7 +36,6 @@ Partial Module Zmiana_dane_demo
             .ActiveConnection = cn_plany
             .Open(sql_zal, cn_plany, 3, 3)
             ile_rek_zalogi = .RecordCount
-            .Close()
         End With
 
 wstawianie_danych:
@@ -44,7 +43,7 @@ wstawianie_danych:
         Dim sql As String
         ' LIKE without wildcards matches the exact Lp; only employees with RCP set to 'tak' are
         ' selected.
-        sql = "SELECT * FROM zaloga WHERE [Lp] LIKE '" & nr_rek & "' AND [RCP] = 'tak'"
+        sql = "SELECT * FROM zaloga WHERE [Lp] LIKE '" & Rs_zaloga.Fields("Lp").Value & "' AND [RCP] = 'tak'"
         Dim Nazwa_szabl As String
         Rs_pomoc = New ADODB.Recordset
         With Rs_pomoc
@@ -123,7 +122,7 @@ wstawianie_formatki:
         Rs_fil2010 = New ADODB.Recordset
         ' Fil2010 rows belong to the employee whose zaloga Lp equals Autonumer. Ordering by Lp
         ' keeps the days in sequence.
-        sql_f = "SELECT * FROM Fil2010 WHERE [Autonumer] = " & "'" & nr_rek & "'ORDER BY Lp"
+        sql_f = "SELECT * FROM Fil2010 WHERE [Autonumer] = " & "'" & Rs_zaloga.Fields("Lp").Value & "'ORDER BY Lp"
         With Rs_fil2010
             .ActiveConnection = cn_plany
             .Open(sql_f, cn_plany, 3, 3)
@@ -212,9 +211,11 @@ nastepny:
             Rs_szablony.Close()
         End With
 Nastepna_os:
+        Rs_zaloga.MoveNext()
         nr_rek = nr_rek + 1
         If nr_rek <= ile_rek_zalogi Then GoTo wstawianie_danych
 
+        Rs_zaloga.Close()
         cn_plany.Close()
 
     End Sub
@@ -235,7 +236,7 @@ Nastepna_os:
         Dim sql_f As String
         cn_plany.Open(Zmienne_publiczne.string_bazy)
 
-        sql_f = "SELECT * FROM Fil2010 " & "WHERE [Data] = " & "'" & Year(Now) & "-01-01'" & "ORDER BY Lp"
+        sql_f = "SELECT * FROM Fil2010 " & "WHERE [Data] = " & "'" & Year(Now) & "-01-01' OR [Data] = '" & Year(Now) & "-01-06'" & "ORDER BY Lp"
 
 
         Rs_fil2010 = New ADODB.Recordset
@@ -297,7 +298,7 @@ Nastepna_os:
             Loop
             .Close()
         End With
-        sql_f = "SELECT * FROM Fil2010 " & "WHERE [Data] = " & "'" & Year(Now) & "-11-01'" & "ORDER BY Lp"
+        sql_f = "SELECT * FROM Fil2010 " & "WHERE [Data] = " & "'" & Year(Now) & "-11-01' OR [Data] = '" & Year(Now) & "-11-11'" & "ORDER BY Lp"
 
 
         Rs_fil2010 = New ADODB.Recordset
@@ -312,7 +313,7 @@ Nastepna_os:
             Loop
             .Close()
         End With
-        sql_f = "SELECT * FROM Fil2010 " & "WHERE [Data] = " & "'" & Year(Now) & "-12-25'" & "ORDER BY Lp"
+        sql_f = "SELECT * FROM Fil2010 " & "WHERE [Data] = " & "'" & Year(Now) & "-12-25' OR [Data] = '" & Year(Now) & "-12-24'" & "ORDER BY Lp"
 
 
         Rs_fil2010 = New ADODB.Recordset

@@ -365,6 +365,11 @@ Nastepny_rocznie:
             rs.ActiveConnection = conn1
             rs.Index = "Fil2010AutonumerData"
             rs.Open(sql, conn1, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
+            If rs.State <> 1 Then
+                MsgBox("Nie można odczytać bazy danych", MsgBoxStyle.Critical, "Zalvanix")
+                conn1.Close()
+                Exit Sub
+            End If
             If rs.EOF Then
                 If Wykonano_petle = 2 Then
                     sql2 = "SELECT * FROM Fil WHERE [Data] LIKE '" & Replace(RokDoPoliczenia, "'", "''") & "%' ORDER BY Lp"
@@ -404,6 +409,8 @@ Nastepny_rocznie:
 
         Loop
         rs.MoveFirst()
+        ' Errors are still skipped row by row, and one is reported when the year is done.
+        Err.Clear()
 
         Do Until rs.EOF()
 
@@ -1491,6 +1498,7 @@ Nastepny_rok:
 
         rs.Close()
         conn1.Close()
+        If Err.Number <> 0 Then MsgBox("Błąd przeliczania roku: " & Err.Description, MsgBoxStyle.Critical, "Zalvanix")
 
     End Sub
 

@@ -2105,6 +2105,7 @@ namespace RCP
                 SetConnectButtonVisual(null, EventArgs.Empty);
                 MessageBoxControl.ShowMessage(Properties.Resources.textfirmwareupdatesuccess, "", MessageBoxButton.OK, MessageStyle.warning);
             });
+            Device.startTimerRFID(1);
 
         }
 

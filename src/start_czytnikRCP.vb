@@ -69,6 +69,7 @@ Partial Public Class Start
                         NapisZalogowany.Text = "zalogowany: " & Osoba_zalogowana_nazwisko
                     ElseIf (StatusPin = "4") Then
                         Klawisz_Zaloga.Enabled = False
+                        Klawisz_Zdarzenia.Enabled = False
                         Klawisz_Szablony.Enabled = False
                         Klawisz_Ustawienia.Enabled = False
                         Klawisz_PIN.Enabled = False

@@ -48,6 +48,17 @@ Public Class KonfiguracjaTests
     End Sub
 
     <Fact>
+    Public Sub UdostepnienieBazyBezNadanychPrawNieJestWykonane()
+        ' The stand-in's database gives no rights (GRANT), so sharing the database fails and says so.
+        Dim k = Otworz()
+        k.SQL_nazwa_komputera.Text = "vm"
+        k.SQL_nazwa_uzytkownika.Text = "jan"
+        k.Klawisz_SQL_udostepnij.PerformClick()
+        k.Close()
+        Assert.DoesNotContain("Polecenie wykonane", Komunikaty)
+    End Sub
+
+    <Fact>
     Public Sub ZapomnianySerwerJestPytanyPrzyStarcie()
         Dim k = Otworz()
         k.Klawisz_usun_nazwe_serwera.PerformClick()

@@ -175,6 +175,13 @@ Public Class PlanowanieTests
         Dim u As New Ustawienia
         u.Show()
         u.Klawisz_Przeliczanie_bazy.PerformClick()
+        Assert.Empty(Komunikaty)
+        ' Without the database the recalculation says so and ends.
+        Dim Polaczenie = string_bazy
+        string_bazy = "Provider=SQLOLEDB;Data Source=INNY-SERWER;Initial Catalog=zalvanix"
+        u.Klawisz_Przeliczanie_bazy.PerformClick()
+        string_bazy = Polaczenie
+        Assert.Equal({"Nie można odczytać bazy danych"}, Komunikaty.ToArray())
         u.Close()
         For Each Kod In {"1", "2"}
             Assert.Equal("10:05 10:00 2:00", Pole(Kod, Data, "Bilans") & " " & Pole(Kod, Data, "Faktyczny") & " " & Pole(Kod, Data, "Nadliczbowe"))

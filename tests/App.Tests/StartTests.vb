@@ -61,6 +61,7 @@ Public Class StartTests
         Assert.False(f.RamkaPIN.Visible)
         Assert.Equal("zalogowany: Nowak Jan", f.NapisZalogowany.Text)
         Assert.False(f.Klawisz_Konfiguracja.Enabled)
+        Assert.False(f.Klawisz_Zdarzenia.Enabled)
         Assert.True(f.Klawisz_Lista_obecnosci.Enabled)
         f.TimerPinKod.Enabled = False
         f.Close()
@@ -70,6 +71,8 @@ Public Class StartTests
     Public Sub StartWpisujeSzablonSiedmiuDniDoNowychWierszy()
         NowaBaza()
         Uruchom().Close()
+        ' Lp 1 is outside RCP: the others still get their templates.
+        Wpisz("zaloga", "Nazwisko", "Wisniewski", "Dzial", "Biuro", "RCP", "nie")
         Wpisz("zaloga", "Nazwisko", "Nowak", "Dzial", "Biuro", "RCP", "tak", "Szablon", "Tydzien")
         ' A template that starts tomorrow fills from tomorrow on, from its first row.
         Wpisz("zaloga", "Nazwisko", "Kowalski", "Dzial", "Biuro", "RCP", "tak", "Szablon", "Jutro")
@@ -86,7 +89,7 @@ Public Class StartTests
         Do Until rs.EOF
             Dim Data As String = rs.Fields("Data").Value
             If Not Data.EndsWith("xx") Then
-                Dim Od = If(rs.Fields("Autonumer").Value = "1", #1/1/2020#, Jutro)
+                Dim Od = If(rs.Fields("Autonumer").Value = "2", #1/1/2020#, Jutro)
                 Assert.Equal(Data & " " & If(CDate(Data) < Od, "", (CDate(Data) - Od).Days Mod 7 + 1 & ":00"), Data & " " & rs.Fields("Sz_Nomin").Value)
                 Dni += 1
             End If
@@ -156,7 +159,7 @@ Public Class DemoTests
         Uruchom().Close()
         Dim d As New Demo
         d.Show()
-        For Each k In {d.Klawisz_szablony, d.Klawisz_dzial, d.Klawisz_zaloga, d.Klawisz_Fil2010, d.Klawisz_szablony_wszystkim, d.Klawisz_zegar}
+        For Each k In {d.Klawisz_szablony, d.Klawisz_dzial, d.Klawisz_zaloga, d.Klawisz_Fil2010, d.Klawisz_swieta, d.Klawisz_szablony_wszystkim, d.Klawisz_zegar}
             k.PerformClick()
         Next
         Dim con As New ADODB.ConnectionClass
@@ -166,6 +169,16 @@ Public Class DemoTests
         Assert.Equal(9, rs.RecordCount)
         rs.Close()
         rs.Open("SELECT * FROM Fil2010 WHERE [Zdarz1] LIKE '____10'", con, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        Assert.True(rs.RecordCount > 0)
+        rs.Close()
+        rs.Open("SELECT * FROM Fil2010 WHERE [Data] = '" & Year(Now) & "-11-11' AND [Wolne] = 'S'", con, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        Assert.Equal(9, rs.RecordCount)
+        rs.Close()
+        ' With Lp 1 and 9 gone, the employee of Lp 8 still gets the templates from today.
+        con.Execute("DELETE FROM zaloga WHERE [Lp] = 1 OR [Lp] = 9")
+        con.Execute("UPDATE Fil2010 SET [Sz_Nazwa] = '' WHERE [Autonumer] = '8'")
+        d.Klawisz_szablony_od_dzisiaj.PerformClick()
+        rs.Open("SELECT * FROM Fil2010 WHERE [Autonumer] = '8' AND [Sz_Nazwa] = 'równoważny'", con, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
         Assert.True(rs.RecordCount > 0)
         rs.Close()
         con.Close()

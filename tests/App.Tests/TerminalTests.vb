@@ -84,6 +84,21 @@ Public Class TerminalTests
     End Sub
 
     <Fact>
+    Public Sub E4ZapisujeParametryZeSwojejRamki()
+        ZTerminalem("E4", "", Sub(k)
+            k.Klawisz_Zapisz.PerformClick()
+            Dim con As New ConnectionClass
+            con.Open(string_bazy)
+            Dim rs As New RecordsetClass
+            rs.Open("gate", con, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+            Assert.Equal(Mid(k.Frame2440.Text, 3, 6), rs.Fields("Par1").Value & rs.Fields("Par2").Value & rs.Fields("Par3").Value)
+            rs.Close()
+            con.Close()
+            k.Close()
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Linia1NieJestMylonaZLinia10()
         Dim t = Terminal("E1")
         Try
@@ -206,6 +221,43 @@ Public Class TerminalTests
             z.Klawisz_Czytaj.PerformClick()
             Assert.Equal(2, IO.File.ReadAllLines(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt").Length)
             z.Close()
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CzytaFlashGdyRamJestPusty()
+        For Each Wybrana In {False, True}
+            ZTerminalem("E3F", "F 2024-03-14 16:00 0012AB34 01", Sub(k)
+                k.Close()
+                Dim z As New Zdarzenia
+                z.Show()
+                If Wybrana Then
+                    z.Parametr.CurrentCell = z.Parametr.Rows(0).Cells(0)
+                    Klik(z.Parametr)
+                End If
+                z.Klawisz_Czytaj.PerformClick()
+                Assert.Single(IO.File.ReadAllLines(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt"))
+                z.Close()
+            End Sub)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub NieudanyOdczytZostawiaZdarzeniaWTerminalu()
+        ZTerminalem("E3", "2024-03-15 07:45 0012AB34 00 1", Sub(k)
+            k.Close()
+            Dim z As New Zdarzenia
+            z.Show()
+            ' Without the database Czytaj wszystkie ends at once.
+            Dim Baza = string_bazy
+            string_bazy = "Provider=SQLOLEDB;Data Source=INNY-SERWER;Initial Catalog=zalvanix"
+            z.Klawisz_Czytaj.PerformClick()
+            string_bazy = Baza
+            ' A folder in place of the day's file: the record can't be written.
+            IO.Directory.CreateDirectory(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt")
+            z.Klawisz_Czytaj.PerformClick()
+            z.Close()
+            Assert.Equal("1", Sprawdz("Zdarzen"))
         End Sub)
     End Sub
 

@@ -63,11 +63,13 @@ namespace Wpf.Tests
             db.disconnect();
         }
 
-        // Events read in this session (addActionRange) can be deleted and restored.
+        // Events read in this session (addActionRange) can be deleted and restored; a card action whose token row is
+        // deleted is left out of the import.
         [Fact]
         public void DeletesAndRestoresEvents()
         {
-            var db = TestDatabase.Open(new DatabaseControl());
+            var model = new MainWindowViewModel(new WorkTimeProcess());
+            var db = TestDatabase.Open(new DatabaseControl(model));
             var time = new DateTime(2023, 5, 17, 8, 0, 0);
             var events = new List<Abstractevent> { new CardEvent(254, time, card, 1, 0, 3), new CardEvent(254, time.AddHours(8), card, 2, 0, 3) };
             Assert.True(db.addActionRange(events));
@@ -81,6 +83,13 @@ namespace Wpf.Tests
             Assert.Equal(time, Assert.Single(deleted).eventdate);
 
             Assert.True(db.restoreDeletedAction(events[0]));
+            active.Clear();
+            Assert.True(db.importActions(active));
+            Assert.Equal(2, active.Count);
+
+            Assert.True(db.addActionRange(new List<Abstractevent> { new CardEvent(254, time, new byte[] { 1, 2, 3, 4, 5 }, 1, 0, 3) }));
+            Assert.True(db.importTokens(model.tokenslist));
+            Assert.True(db.deleteToken(model.tokenslist.Single(t => t.RFID[0] == 1)));
             active.Clear();
             Assert.True(db.importActions(active));
             Assert.Equal(2, active.Count);
