@@ -177,10 +177,7 @@ Public Class PlanowanieTests
         u.Klawisz_Przeliczanie_bazy.PerformClick()
         Assert.Empty(Komunikaty)
         ' Without the database the recalculation says so and ends.
-        Dim Polaczenie = string_bazy
-        string_bazy = "Provider=SQLOLEDB;Data Source=INNY-SERWER;Initial Catalog=zalvanix"
-        u.Klawisz_Przeliczanie_bazy.PerformClick()
-        string_bazy = Polaczenie
+        BezBazy(Sub() u.Klawisz_Przeliczanie_bazy.PerformClick())
         Assert.Equal({"Nie można odczytać bazy danych"}, Komunikaty.ToArray())
         u.Close()
         For Each Kod In {"1", "2"}

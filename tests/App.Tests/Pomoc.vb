@@ -57,6 +57,17 @@ Public Module Pomoc
         Next
     End Function
 
+    ' Runs Akcja with the program's database out of reach (a server that isn't there), then gives it back.
+    Public Sub BezBazy(Akcja As Action)
+        Dim Baza = string_bazy
+        string_bazy = "Provider=SQLOLEDB;Data Source=INNY-SERWER;Initial Catalog=zalvanix"
+        Try
+            Akcja()
+        Finally
+            string_bazy = Baza
+        End Try
+    End Sub
+
     ' A control's Click event, as a click raises it (for the grids, which have no PerformClick).
     Public Sub Klik(c As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})

@@ -50,11 +50,8 @@ Public Class StartTests
         f.Klawisz_Czytaj_Pin.PerformClick()
         Assert.True(f.RamkaPIN.Visible)
         ' With the database out of reach nobody is logged in.
-        Dim Baza = string_bazy
-        string_bazy = "Provider=SQLOLEDB;Data Source=INNY-SERWER;Initial Catalog=zalvanix"
         f.TextPin.Text = "4321"
-        f.Klawisz_Czytaj_Pin.PerformClick()
-        string_bazy = Baza
+        BezBazy(Sub() f.Klawisz_Czytaj_Pin.PerformClick())
         Assert.True(f.RamkaPIN.Visible)
         Assert.False(f.RamkaNowyPin.Visible)
         f.Klawisz_Czytaj_Pin.PerformClick()

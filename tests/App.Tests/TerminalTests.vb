@@ -156,6 +156,11 @@ Public Class TerminalTests
         End Sub)
     End Sub
 
+    ' The day's file of read records.
+    Private Shared Function PlikDnia() As String
+        Return FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt"
+    End Function
+
     ' Runs Sprawdź wszystkie in Zdarzenia and returns a cell of the first row.
     Private Shared Function Sprawdz(Kolumna As String) As Object
         Dim z As New Zdarzenia
@@ -188,7 +193,7 @@ Public Class TerminalTests
             Dim z As New Zdarzenia
             z.Show()
             z.Klawisz_Czytaj.PerformClick()
-            Dim Zapisane = IO.File.ReadAllLines(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt")
+            Dim Zapisane = IO.File.ReadAllLines(PlikDnia)
             Assert.Equal(17, Zapisane.Length)
             Assert.StartsWith("ECE3000000010012AB3400000024031507450000", Zapisane(0))
             Assert.Equal("OK", z.Parametr.Rows(0).Cells("Status").Value)
@@ -219,7 +224,7 @@ Public Class TerminalTests
             z.Parametr.CurrentCell = z.Parametr.Rows(0).Cells(0)
             Klik(z.Parametr)
             z.Klawisz_Czytaj.PerformClick()
-            Assert.Equal(2, IO.File.ReadAllLines(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt").Length)
+            Assert.Equal(2, IO.File.ReadAllLines(PlikDnia).Length)
             z.Close()
         End Sub)
     End Sub
@@ -236,7 +241,7 @@ Public Class TerminalTests
                     Klik(z.Parametr)
                 End If
                 z.Klawisz_Czytaj.PerformClick()
-                Assert.Single(IO.File.ReadAllLines(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt"))
+                Assert.Single(IO.File.ReadAllLines(PlikDnia))
                 z.Close()
             End Sub)
         Next
@@ -249,12 +254,9 @@ Public Class TerminalTests
             Dim z As New Zdarzenia
             z.Show()
             ' Without the database Czytaj wszystkie ends at once.
-            Dim Baza = string_bazy
-            string_bazy = "Provider=SQLOLEDB;Data Source=INNY-SERWER;Initial Catalog=zalvanix"
-            z.Klawisz_Czytaj.PerformClick()
-            string_bazy = Baza
+            BezBazy(Sub() z.Klawisz_Czytaj.PerformClick())
             ' A folder in place of the day's file: the record can't be written.
-            IO.Directory.CreateDirectory(FolderPlikow & "\Rptxt\" & Format(Now, "yyyyMMdd") & ".txt")
+            IO.Directory.CreateDirectory(PlikDnia)
             z.Klawisz_Czytaj.PerformClick()
             z.Close()
             Assert.Equal("1", Sprawdz("Zdarzen"))

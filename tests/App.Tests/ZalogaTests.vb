@@ -131,10 +131,7 @@ Public Class ZalogaTests
             Assert.Equal("1", z.Wpisywany_blad.Text)
             Assert.Equal({Drawing.Color.Empty, Drawing.Color.Red}, z.TabelaZA.Rows.Cast(Of DataGridViewRow).Select(Function(w) w.DefaultCellStyle.BackColor))
             ' With the database out of reach the check says so and ends.
-            Dim Baza = string_bazy
-            string_bazy = "Provider=SQLOLEDB;Data Source=INNY-SERWER;Initial Catalog=zalvanix"
-            z.Klawisz_sprawdz_karty.PerformClick()
-            string_bazy = Baza
+            BezBazy(Sub() z.Klawisz_sprawdz_karty.PerformClick())
             Assert.Contains("Nie można odczytać bazy danych", Komunikaty)
             z.Close()
         Finally
